@@ -110,7 +110,7 @@ Public Class NGSNA130_EC0
             ' GetTypeFromProgID returns Nothing when Excel is not registered; Fnc_CHK_ExcelFile
             ' reports that case. Its Returns result is tested as a Boolean, so any nonzero value
             ' aborts.
-            Dim clsType As Type = Type.GetTypeFromProgID(strClassName)
+            Dim clsType As Type = CreateObject(strClassName).GetType()
 
             ' StartUp returning True is treated as failure.
             If PobjEXCEL.StartUp() Then Return Returns.cFAIL

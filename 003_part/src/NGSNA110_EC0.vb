@@ -124,7 +124,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
             strOrgExcelPath = Path.Combine(FilePath, v8ExcelOrgName) ' 使用する雛形ExcelのPATH
             strExcelPath = Path.Combine(KONPath, v8ExcelName)     ' 作成するExcelのPATH
 
-            Dim typExcelType As Type = Type.GetTypeFromProgID("Excel.Application")   'EXCELクラスの型宣言
+            Dim typExcelType As Type = CreateObject("Excel.Application").GetType()   'EXCELクラスの型宣言
 
             'EXCEL起動
             If PobjEXCEL.StartUp <> Returns.Success Then

@@ -133,7 +133,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
             '出力用EXCELファイル
             strExcelName = Path.Combine(Common.KONPath, Common.v8ExcelName)
             'EXCELアプリケーション変数
-            objAppType = Type.GetTypeFromProgID("Excel.Application")
+            objAppType = CreateObject("Excel.Application").GetType()
             'Excel開始処理
             If PobjEXCEL.StartUp() <> Returns.RetNormal Then
                 ' GetTypeFromProgID returns Nothing when Excel is not registered. That case is not

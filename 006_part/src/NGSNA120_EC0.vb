@@ -135,7 +135,7 @@ Public Class NGSNA120_EC0
             strExcelName = System.IO.Path.Combine(Common.KONPath, Common.v8ExcelName)
             ' This is Nothing when no Excel application is registered. Fnc_CHK_ExcelFile reports
             ' that case before any COM object is created.
-            Dim typClassType As Type = Type.GetTypeFromProgID("Excel.Application")
+            Dim typClassType As Type = CreateObject("Excel.Application").GetType()
 
             If PobjEXCEL.StartUp() <> SysConst.Returns.RTN_NORMAL Then
                 Return SysConst.Returns.RTN_ERROR

@@ -12,18 +12,6 @@ Partial Public Class SKYM170F0
     '*  定数・フィールド宣言                                                        *
     '*------------------------------------------------------------------------------*
 
-    '====================================================================================
-    '対象データ
-    '====================================================================================
-    Public Property 対象名1 As String
-    Public Property 対象名2 As String
-    Public Property 対象名3 As String
-    Public Property 対象名4 As String
-    Public Property 対象人数1 As Integer
-    Public Property 対象人数2 As Integer
-    Public Property 対象人数3 As Integer
-    Public Property 対象人数4 As Integer
-    Public Property 学校区分 As Integer
 
 
     '*** 機能説明 *****************************************************************

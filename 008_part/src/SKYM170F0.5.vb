@@ -3,30 +3,6 @@ Imports ItsAppBase
 Partial Public Class SKYM170F0
     Inherits System.Windows.Forms.Form
 
-#Region "プロパティ"
-    Public Property W印刷設定 As ItsEntity.W印刷設定
-    Public Property 対象名1 As String
-    Public Property 対象名2 As String
-    Public Property 対象名3 As String
-    Public Property 対象名4 As String
-    Public Property 対象人数1 As Integer
-    Public Property 対象人数2 As Integer
-    Public Property 対象人数3 As Integer
-    Public Property 対象人数4 As Integer
-    Public Property 対象人数1_牛乳除去 As Integer
-    Public Property 対象人数2_牛乳除去 As Integer
-    Public Property 対象人数3_牛乳除去 As Integer
-    Public Property 対象人数4_牛乳除去 As Integer
-    Public Property 人数合計 As Decimal
-    Public Property 学年人数1 As Integer
-    Public Property 学年人数2 As Integer
-    Public Property 学年人数3 As Integer
-    Public Property 学年人数4 As Integer
-    Public Property 学年人数5 As Integer
-    Public Property 学年人数6 As Integer
-    Public Property 教員数 As Integer
-    Public Property 学校区分 As Integer
-#End Region
 
 #Region "数量セット処理"
     ''' <summary>数量ヘッダー情報をセットする</summary>

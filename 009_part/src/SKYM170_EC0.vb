@@ -217,7 +217,7 @@ Public Class SKYM170_EC0
             strFile_Moto = System.IO.Path.Combine(ItsAppBase.Common.FilePath, ItsAppBase.Common.v8ExcelOrgName)
             strFile = System.IO.Path.Combine(ItsAppBase.Common.KONPath, ItsAppBase.Common.v8ExcelName)
             ' Returns Nothing when Excel is not registered; Fnc_CHK_ExcelFile rejects that.
-            typClassType = Type.GetTypeFromProgID("Excel.Application")                              'OFFICE EXCELがインストール済かを調べる
+            typClassType = CreateObject("Excel.Application").GetType()                              'OFFICE EXCELがインストール済かを調べる
 
             ''' 初期処理
             If PobjEXCEL.StartUp <> ItsAppBase.SysConst.Returns.Success Then

@@ -1,0 +1,23 @@
+''' <summary>
+''' The start: a program id opens its screen on the parameter record.
+''' </summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub NGSNA010_OpensOnTheParameterRecordsNextMonth()
+        Database.Execute("UPDATE FDPARAF SET PARYY2 = 2031, PARMM2 = 5, PARHACPTN = 1, PARCTL = '1'")
+        Using scr As New ScreenDriver("NGSNA010")
+            Assert.Equal(2031D, scr.Control("gcr対象年").Value)
+            Assert.Equal(5D, scr.Control("gcr対象月").Value)
+            Assert.True(scr.Control("gcn学校コード").Visible)
+            Assert.False(scr.Control("gcnグループコード").Visible)
+            Assert.Equal(Common.FormTitle, scr.Form.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnknownProgramIdOpensNoScreen()
+        Assert.Null(Program.CreateScreen("NOSUCH", {}))
+    End Sub
+
+End Class
