@@ -6,20 +6,30 @@ Namespace ItsV8Tools
     Public Class TitleContainerCtrl
         Inherits UserControl
 
-        Private ReadOnly PlblTitle As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .BackColor = Color.Navy, .ForeColor = Color.White}
+        Private PstrTitleText As String = ""
 
         Public Sub New()
-            Controls.Add(PlblTitle)
+            BackColor = Color.Navy
+            ForeColor = Color.White
         End Sub
 
         Public Property TitleText As String
             Get
-                Return PlblTitle.Text
+                Return PstrTitleText
             End Get
             Set(value As String)
-                PlblTitle.Text = value
+                PstrTitleText = value
+                Invalidate()
             End Set
         End Property
+
+        ''' <summary>
+        ''' 使用不可のときも同じ色で描く。
+        ''' </summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            TextRenderer.DrawText(e.Graphics, PstrTitleText, Font, ClientRectangle, ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
+        End Sub
 
     End Class
 

@@ -16,6 +16,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub NGSNA010_ClosesWithoutParameterRecord()
+        Database.Execute("DELETE FROM FDPARAF")
+        Try
+            Using scr As New ScreenDriver("NGSNA010")
+                Assert.False(scr.Form.Visible)
+                Assert.Empty(scr.Dialogs)
+            End Using
+        Finally
+            Database.Execute("INSERT INTO FDPARAF (PARYY2, PARMM2) VALUES (2027, 1)")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnknownProgramIdOpensNoScreen()
         Assert.Null(Program.CreateScreen("NOSUCH", {}))
     End Sub
