@@ -122,3 +122,60 @@ BEGIN
 END //
 
 DELIMITER ;
+
+-- SKYHI020 週間献立予定表
+-- 献立試案（SKYM170 と共用）の月ごとの試案と、試案の昼の献立（日・料理・食品の行）。
+-- 対象区分は対象コード 1～4（FDPARAF.PARTAISYORYAK1～4）。名前は漢字とひらがなの両方を持つ。
+CREATE TABLE 週間献立明細 (
+    SIACODE INT NOT NULL,
+    対象区分 INT NOT NULL,
+    献立日 DATE NOT NULL,
+    料理順 INT NOT NULL,
+    料理名 VARCHAR(40) NOT NULL DEFAULT '',
+    料理名かな VARCHAR(40) NOT NULL DEFAULT '',
+    食品順 INT NOT NULL,
+    略名 VARCHAR(40) NOT NULL DEFAULT '',
+    略名かな VARCHAR(40) NOT NULL DEFAULT '',
+    食品名 VARCHAR(60) NOT NULL DEFAULT '',
+    食品名かな VARCHAR(60) NOT NULL DEFAULT '',
+    発注用食品名 VARCHAR(60) NOT NULL DEFAULT '',
+    発注用食品名かな VARCHAR(60) NOT NULL DEFAULT '',
+    購入先 VARCHAR(40) NOT NULL DEFAULT '',
+    PRIMARY KEY (SIACODE, 対象区分, 献立日, 料理順, 食品順)
+);
+
+DELIMITER //
+
+-- その月の既定の試案（試案コードの小さい順）
+CREATE PROCEDURE SKYHI020S000Get試案コード(IN i年月 VARCHAR(6))
+BEGIN
+    SELECT SIACODE FROM 献立試案 WHERE SIAYM = i年月 ORDER BY SIACODE;
+END //
+
+-- 試案がその月のものか（SIAYMD はその月の初日）
+CREATE PROCEDURE SKYHI020S100Check試案コード(IN i試案コード INT, IN i年月 VARCHAR(6))
+BEGIN
+    SELECT SIACODE, SIANAME, STR_TO_DATE(CONCAT(SIAYM, '01'), '%Y%m%d') AS SIAYMD FROM 献立試案
+    WHERE SIACODE = i試案コード AND SIAYM = i年月;
+END //
+
+-- 試案の、その月の献立のある日（日付順）。SDKCODE は試案コード。s件数は日数
+CREATE PROCEDURE SKYHI020S200Get対象データ(IN i試案コード INT, IN i年月 VARCHAR(6), IN i対応区分 INT, OUT s件数 INT)
+BEGIN
+    SELECT COUNT(DISTINCT 献立日) INTO s件数 FROM 週間献立明細
+    WHERE SIACODE = i試案コード AND 対象区分 = i対応区分 AND DATE_FORMAT(献立日, '%Y%m') = i年月;
+    SELECT DISTINCT SIACODE AS SDKCODE, 献立日 FROM 週間献立明細
+    WHERE SIACODE = i試案コード AND 対象区分 = i対応区分 AND DATE_FORMAT(献立日, '%Y%m') = i年月
+    ORDER BY 献立日;
+END //
+
+-- その日々の料理と食品（日付・料理順・食品順）。i学校コードは S200 の SDKCODE（試案コード）
+CREATE PROCEDURE SKYHI020S300Get対象データ_詳細(IN i試案コード INT, IN i年月 VARCHAR(6), IN i対応区分 INT, IN i学校コード INT)
+BEGIN
+    SELECT 献立日, 料理順, 料理名, 料理名かな, 食品順, 略名, 略名かな, 食品名, 食品名かな, 発注用食品名, 発注用食品名かな, 購入先
+    FROM 週間献立明細
+    WHERE SIACODE = i学校コード AND 対象区分 = i対応区分 AND DATE_FORMAT(献立日, '%Y%m') = i年月
+    ORDER BY 献立日, 料理順, 食品順;
+END //
+
+DELIMITER ;

@@ -173,6 +173,7 @@ Partial Public Class SKYHI020F0
                 FLG_起動エラー = True
                 ' FLG_起動エラー is set before Close so that FormClosing skips the exit confirmation.
                 Me.Close()
+                Return
             End If
 
             Me.cntBody.Enabled = True
