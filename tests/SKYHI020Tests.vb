@@ -35,25 +35,13 @@ Public Class SKYHI020Tests
         scr.Control("gcnスケジュールNo").Value = 12D
         scr.Control("gcn対象コード").Value = 2D
         scr.Answer(DialogResult.OK)
-        Press(scr, Keys.F3)
+        scr.Press(Keys.F3)
         Using wb As New XLWorkbook(strFile)
             Dim ws = wb.Worksheet(Common.v8ExcelSheetName)
             Return Enumerable.Range(1, ws.LastRowUsed().RowNumber()).
                 Select(Function(r) Enumerable.Range(1, 5).Select(Function(c) ws.Cell(r, c).GetString()).ToArray()).ToList()
         End Using
     End Function
-
-    ''' <summary>Presses a function key once the screen is the active form again, as a user's click would make it
-    ''' (GcShortcut acts only then; under Xvfb the window manager can be slow or, after a cancelled close, not do it).</summary>
-    Private Sub Press(ByVal scr As ScreenDriver, ByVal key As Keys)
-        If Form.ActiveForm IsNot scr.Form Then scr.Form.Activate()
-        Dim t0 = Now
-        Do While Form.ActiveForm IsNot scr.Form AndAlso (Now - t0).TotalSeconds < 5
-            Threading.Thread.Sleep(50)
-            Application.DoEvents()
-        Loop
-        scr.Press(key)
-    End Sub
 
     <Fact>
     Public Sub Opening_ShowsTheParameterMonthAndItsPlan_OrClosesOnAnotherPattern()
@@ -119,7 +107,7 @@ Public Class SKYHI020Tests
                          rows.Skip(1).Select(Function(r) If(r(1) = "曜日" OrElse r(0).StartsWith("第"), r(0), String.Join("|", r).TrimEnd("|"c))))
             scr.Control("gcn対象コード").Value = 1D
             scr.Answer(DialogResult.OK)
-            Press(scr, Keys.F3)
+            scr.Press(Keys.F3)
             Assert.Equal(1903, SysMsg.MessageID)
         End Using
     End Sub
@@ -146,7 +134,7 @@ Public Class SKYHI020Tests
             scr.Control("gcnスケジュールNo").Value = 13D
             scr.Control("gcc発注用食品名").Checked = True
             scr.Answer(DialogResult.OK)
-            Press(scr, Keys.F9)
+            scr.Press(Keys.F9)
             Assert.Equal(1D, scr.Control("gcn作成日月").Value)
             Assert.Equal(11D, scr.Control("gcnスケジュールNo").Value)
             Assert.True(scr.Control("gcc略名").Checked)
@@ -157,7 +145,7 @@ Public Class SKYHI020Tests
     Public Sub F10_AsksThenCloses()
         Using scr = Open()
             scr.Answer(DialogResult.Cancel)
-            Press(scr, Keys.F10)
+            scr.Press(Keys.F10)
             Assert.True(scr.Form.Visible)
             ' Under Mono the screen is not made active again after a cancelled close, so the second time the button is clicked.
             scr.Answer(DialogResult.OK)

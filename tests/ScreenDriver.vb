@@ -44,6 +44,7 @@ Public Class ScreenDriver
 
     ''' <summary>Presses a key as the message loop would: the form's message filters (GcShortcut) first, then the focused control.</summary>
     Public Sub Press(ByVal key As Keys)
+        Activate()
         Dim ctl As Control = If(FocusedControl(), Form)
         Dim m As Message = Message.Create(ctl.Handle, &H100, New IntPtr(CInt(key)), IntPtr.Zero)
         For Each fld In Form.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
@@ -55,6 +56,17 @@ Public Class ScreenDriver
         Next
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ctl, {New KeyEventArgs(key)})
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Makes the screen the active form, as a user's click on it would (the window manager may be slow,
+    ''' or leave no window active after a dialog).</summary>
+    Public Sub Activate()
+        If Form.ActiveForm IsNot Form Then Form.Activate()
+        Dim t0 = Now
+        Do While Form.ActiveForm IsNot Form AndAlso (Now - t0).TotalSeconds < 5
+            Threading.Thread.Sleep(50)
+            Application.DoEvents()
+        Loop
     End Sub
 
     ''' <summary>Double-clicks a control, as the mouse would.</summary>
