@@ -122,3 +122,50 @@ BEGIN
 END //
 
 DELIMITER ;
+
+-- NGSNA010 長崎県学校給食会用「注文書」: the orders (FDORDERFI) and the two procedures that read them
+-- 注文書種類 1:常温食品 2:冷凍･冷蔵食品 3:根菜･果実. 学校コード is the code ordered for (a school code, or
+-- a group code when orders are placed per group); 学校名共同調理場名 is its name.
+CREATE TABLE FDORDERFI (
+    対象年月度 DATE NOT NULL,
+    給食会コード INT NOT NULL,
+    学校コード INT NOT NULL,
+    学校名共同調理場名 VARCHAR(40) NOT NULL DEFAULT '',
+    注文書種類 INT NOT NULL,
+    分類コード INT NOT NULL,
+    分類名 VARCHAR(40) NOT NULL DEFAULT '',
+    物資コード INT NOT NULL,
+    品名 VARCHAR(40) NOT NULL DEFAULT '',
+    規格名 VARCHAR(40) NOT NULL DEFAULT '',
+    使用日 DATE NOT NULL,
+    数量_整数部 INT NOT NULL DEFAULT 0,
+    数量_小数部 INT NOT NULL DEFAULT 0,
+    単位 VARCHAR(10) NOT NULL DEFAULT '',
+    PRIMARY KEY (対象年月度, 給食会コード, 学校コード, 注文書種類, 分類コード, 物資コード, 使用日)
+);
+
+DELIMITER //
+
+-- 常温食品と冷凍･冷蔵食品 (注文書種類 1, 2) of the month; コード 0 = every code. In 分類 order (a page per 分類).
+CREATE PROCEDURE NGSNA010S000Get給食会物資注文書(IN i対象年月 DATETIME, IN i給食会コード INT, IN iコード INT)
+BEGIN
+    SELECT 対象年月度, 学校コード, 学校名共同調理場名, 分類コード, 分類名, 物資コード, 品名, 規格名,
+           DATE_FORMAT(使用日, '%c/%e') AS 使用日, 数量_整数部, 数量_小数部, 単位
+    FROM FDORDERFI
+    WHERE DATE_FORMAT(対象年月度, '%Y%m') = DATE_FORMAT(i対象年月, '%Y%m') AND 給食会コード = i給食会コード AND (iコード = 0 OR 学校コード = iコード)
+      AND 注文書種類 IN (1, 2)
+    ORDER BY 分類コード, 物資コード, FDORDERFI.使用日, 学校コード;
+END //
+
+-- 根菜･果実 (注文書種類 3) of the month; コード 0 = every code. In 分類, 物資 order (a page per 物資).
+CREATE PROCEDURE NGSNA010S100Get給食会物資注文書_根菜(IN i対象年月 DATETIME, IN i給食会コード INT, IN iコード INT)
+BEGIN
+    SELECT 対象年月度, 学校コード, 学校名共同調理場名, 分類コード, 分類名, 物資コード, 品名, 規格名,
+           DATE_FORMAT(使用日, '%c/%e') AS 使用日, 数量_整数部, 数量_小数部, 単位
+    FROM FDORDERFI
+    WHERE DATE_FORMAT(対象年月度, '%Y%m') = DATE_FORMAT(i対象年月, '%Y%m') AND 給食会コード = i給食会コード AND (iコード = 0 OR 学校コード = iコード)
+      AND 注文書種類 = 3
+    ORDER BY 分類コード, 物資コード, FDORDERFI.使用日, 学校コード;
+END //
+
+DELIMITER ;

@@ -797,9 +797,8 @@ Public Class NGSNA010F0
         gcr学校名.Text = String.Empty
 
         gcnグループコード.Value = gcnグループコード.MinValue
-        ' Validates the default group 1 so that its name is filled in. If group 1 is not found,
-        ' the not-found message appears while the screen loads.
-        Fnc_CHK_グループコード(True)
+        ' Validates the default group 1 so that its name is filled in, without messages.
+        Fnc_CHK_グループコード(False)
 
         ' The year and month editors are disabled in the designer, so this parameter month is the
         ' only target month the user can export.
