@@ -1,0 +1,117 @@
+Imports ClosedXML.Excel
+
+''' <summary>
+''' SKYM170 献立使用材料表（予定）: plan No. → print range → serial → school code, then Excel (F3).
+''' Plan 9170 (2031/05) has menu days 7 and 8; school 100001 eats as group 2 (児童).
+''' </summary>
+Public Class SKYM170Tests
+
+    Private Const Plan As Integer = 9170
+
+    ''' <summary>The parameter record, plan 9170 with its days, school 100001 and its headcounts; no menu rows.</summary>
+    Private Shared Sub Prepare(Optional ByVal intPattern As Integer = 0, Optional ByVal intStaff As Integer = 0)
+        Database.Execute("UPDATE FDPARAF SET PARYY2 = 2031, PARMM2 = 5, PARTAISYOKBN = @p0, PARCKUBUN = @p1, PARSZEIRITU = 10, PARCNAME = '中央給食センター'", intPattern, intStaff)
+        For Each strTable In {"献立試案", "SKYM170献立日", "SKYM170献立明細", "学校別日別献立", "FDSCHOOLHD"}
+            Database.Execute("DELETE FROM " & strTable)
+        Next
+        Database.Execute("INSERT INTO 献立試案 VALUES (@p0, '五月の試案', '203105'), (9171, '六月の試案', '203106')", Plan)
+        Database.Execute("INSERT INTO SKYM170献立日 (SIACODE, SIMYMD, KONRENBAN, KONNM1, KONNM2, KONKBNM) VALUES " &
+                         "(@p0, '2031-05-07', 1, 'ごはん', '牛乳', '通常'), (@p0, '2031-05-08', 2, 'パン', '牛乳', '通常')", Plan)
+        Database.Execute("INSERT INTO FDSCHOOLHD VALUES (100001, '第一小学校'), (200001, '第一中学校')")
+    End Sub
+
+    ''' <summary>Headcounts of a school on a day for one group: NINZU, NINZU_JO, NINZU7 (staff).</summary>
+    Private Shared Sub Heads(ByVal strDay As String, ByVal intSchool As Integer, ByVal intGroup As Integer, ByVal intCount As Integer, Optional ByVal intMilkFree As Integer = 0, Optional ByVal intStaff As Integer = 0)
+        Database.Execute("INSERT INTO 学校別日別献立 (SDKCODE, SDKYMD, SDKSCHCODE, SDKTAIKB, NINZU, NINZU_JO, NINZU7) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)",
+                         Plan, strDay, intSchool, intGroup, intCount, intMilkFree, intStaff)
+    End Sub
+
+    ''' <summary>A menu row for groups 1-4: item seq, food order, food code, dish code, name, and "COL = value" extras.</summary>
+    Private Shared Sub Food(ByVal strDay As String, ByVal intSeq As Integer, ByVal intOrder As Integer, ByVal strSCode As String, ByVal intRCode As Integer, ByVal strName As String, Optional ByVal strExtra As String = "")
+        For intGroup As Integer = 1 To 4
+            Database.Execute("INSERT INTO SKYM170献立明細 SET SIACODE = @p0, SIMYMD = @p1, SIMSEQ = @p2, 食品順 = @p3, SIMTAIKB = @p4, SIMSCODE = @p5, SIMRCODE = @p6, " &
+                             If(strSCode = "0000000", "SIMRYORIMEI", "FODNAME") & " = @p7" & If(strExtra = "", "", ", " & strExtra),
+                             Plan, strDay, intSeq, intOrder, intGroup, strSCode, intRCode, strName)
+        Next
+    End Sub
+
+    ''' <summary>Day 7: dish 肉じゃが with じゃがいも 50 g at 8.00, and a standalone りんご 0.25 個 at 30.00.</summary>
+    Private Shared Sub Menu()
+        Food("2031-05-07", 1, 0, "0000000", 31001, "肉じゃが")
+        Food("2031-05-07", 1, 1, "1000001", 31001, "じゃがいも", "SIRRYAKUNM = '青果', SIMGSUU = 50, SIYORYO2 = 50, SIMYOTEI = 8, HOUNAME = 'g'")
+        Food("2031-05-07", 2, 0, "2000001", 0, "りんご", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 0.25, SIYORYO1 = 0.25, SIMYOTEI = 30, TANI1 = '個'")
+    End Sub
+
+    ''' <summary>Enters plan No., range 7-8, serial 1-99 and the school code, pressing Enter after each.</summary>
+    Private Shared Sub Enter(ByVal scr As ScreenDriver, ByVal intSchool As Integer)
+        scr.Control("gcnスケジュールNo").Value = CDec(Plan) : scr.Press(Keys.Enter)
+        scr.Press(Keys.Enter) : scr.Press(Keys.Enter)
+        scr.Control("gcn連番FR").Value = 1D : scr.Press(Keys.Enter)
+        scr.Control("gcn連番TO").Value = Nothing : scr.Press(Keys.Enter)
+        scr.Control("gcn学校コード").Value = CDec(intSchool) : scr.Press(Keys.Enter)
+    End Sub
+
+    ''' <summary>Presses F3 and reads back the first sheet of the written workbook.</summary>
+    Private Shared Function Export(ByVal scr As ScreenDriver) As IXLWorksheet
+        Dim strFile As String = IO.Path.Combine(Common.KONPath, Common.v8ExcelName)
+        If IO.File.Exists(strFile) Then IO.File.Delete(strFile)
+        scr.Press(Keys.F3)
+        Return New XLWorkbook(strFile).Worksheet(1)
+    End Function
+
+    <Fact>
+    Public Sub Opening_ShowsThePlanOfTheParameterMonth_AndClosesOnAnUnknownPattern()
+        Prepare()
+        Using scr As New ScreenDriver("SKYM170")
+            Assert.Equal(CDec(Plan), scr.Control("gcnスケジュールNo").Value)
+            Assert.False(scr.Control("gcbEXCEL表").Enabled)
+        End Using
+        Prepare(intPattern:=2)
+        Using scr As New ScreenDriver("SKYM170")
+            Assert.Equal(1905, SysMsg.MessageID)
+            Assert.True(scr.Form.IsDisposed OrElse Not scr.Form.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Enter_ChecksEachFieldInTurn_AndOpensTheOutputButtons()
+        Prepare()
+        Heads("2031-05-07", 100001, 2, 100)
+        Menu()
+        Using scr As New ScreenDriver("SKYM170")
+            scr.Control("gcnスケジュールNo").Value = 9999D : scr.Press(Keys.Enter)
+            Assert.Equal(1006, SysMsg.MessageID)
+            scr.Control("gcnスケジュールNo").Value = CDec(Plan) : scr.Press(Keys.Enter)
+            Assert.Equal({2031D, 5D, 7D, 8D}, {"gcn摘要日年", "gcn摘要日月", "gcn印刷範囲日FR", "gcn印刷範囲日TO"}.Select(Function(s) CDec(scr.Control(s).Value)))
+            Assert.Equal("gcn印刷範囲日FR", scr.FocusedControl().Name)
+            scr.Press(Keys.Enter) : scr.Press(Keys.Enter)
+            scr.Control("gcn連番FR").Value = 5D : scr.Press(Keys.Enter)
+            scr.Control("gcn連番TO").Value = 3D : scr.Press(Keys.Enter)
+            Assert.Equal(1913, SysMsg.MessageID)
+            Assert.Equal("gcn連番TO", scr.FocusedControl().Name)
+            scr.Control("gcn連番TO").Value = Nothing : scr.Press(Keys.Enter)
+            Assert.Equal(99D, scr.Control("gcn連番TO").Value)
+            scr.Control("gcn学校コード").Value = 100001D : scr.Press(Keys.Enter)
+            Assert.Equal("第一小学校", scr.Control("gct印刷学校名").Text)
+            Assert.Equal("中央給食センター", scr.Control("gct印刷ｾﾝﾀｰ名").Text)
+            Assert.True(scr.Control("gcbEXCEL表").Enabled)
+            Assert.Equal("gct印刷学校名", scr.FocusedControl().Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClick_PicksAPlanAndASchoolFromTheirLists()
+        Prepare()
+        Using scr As New ScreenDriver("SKYM170")
+            scr.Control("gcnスケジュールNo").Value = 0D
+            scr.Pick(CStr(Plan))
+            scr.DoubleClick("gcnスケジュールNo")
+            Assert.Equal(CDec(Plan), scr.Control("gcnスケジュールNo").Value)
+            Assert.Equal(7D, scr.Control("gcn印刷範囲日FR").Value)
+            scr.Pick("200001")
+            scr.DoubleClick("gcn学校コード")
+            Assert.Equal(200001D, scr.Control("gcn学校コード").Value)
+        End Using
+    End Sub
+
+End Class
