@@ -114,4 +114,40 @@ Public Class SKYM170Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub F3_WritesAPagePerMenuDayWithDishesFoodsQuantitiesAndAmounts()
+        Prepare()
+        Heads("2031-05-07", 100001, 2, 101)
+        Heads("2031-05-08", 100001, 2, 101)
+        Menu()
+        Food("2031-05-08", 1, 0, "3000001", 0, "みかん", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 1, SIMYOTEI = 20, TANI1 = '個'")
+        Using scr As New ScreenDriver("SKYM170")
+            Enter(scr, 100001)
+            Dim ws = Export(scr)
+            Assert.Equal({"ごはん", "肉じゃが", "　　じゃがいも", "りんご", "パン", "みかん"}, {"A4", "A11", "A12", "A14", "A54", "A61"}.Select(Function(a) ws.Cell(a).GetString()))
+            Assert.Equal({"第一小学校", "中央給食センター", "児童", "101"}, {"S54", "S55", "M57", "Q57"}.Select(Function(a) ws.Cell(a).GetString()))
+            Assert.Equal({"50.00", "g", "( 50.00 )", "8.00", "5.05", "808"}, {"M12", "N12", "O12", "P12", "Q12", "R12"}.Select(Function(a) ws.Cell(a).GetString()))
+            Assert.Equal({"", "101", "2020"}, {"A101", "Q61", "R61"}.Select(Function(a) ws.Cell(a).GetString()))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Headcounts_FollowTheStaffMode_AndMilkDishesUseMilkFreeCounts()
+        For Each intStaff In {0, 1}
+            Prepare(intStaff:=intStaff)
+            For intGroup As Integer = 1 To 4
+                Heads("2031-05-07", 500000 + intGroup, intGroup, 10 * intGroup, 3 * intGroup, intGroup)
+            Next
+            Food("2031-05-07", 1, 0, "0000000", 21001, "牛乳")
+            Food("2031-05-07", 1, 1, "4000001", 21001, "牛乳びん", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 1, SIMYOTEI = 50, TANI1 = '本'")
+            Using scr As New ScreenDriver("SKYM170")
+                Enter(scr, 0)
+                Dim ws = Export(scr)
+                Dim intStaff4 = If(intStaff = 0, 0, 1 + 2 + 3 + 4)
+                Assert.Equal({"10", "20", "30", CStr(40 + intStaff4), (100 + intStaff4) & "人分"}, {"K7", "Q7", "W7", "AC7", "AF7"}.Select(Function(a) ws.Cell(a).GetString()))
+                Assert.Equal({"3", "6", "9", CStr(12 + intStaff4)}, {"K12", "Q12", "W12", "AC12"}.Select(Function(a) ws.Cell(a).GetString()))
+            End Using
+        Next
+    End Sub
+
 End Class
