@@ -150,4 +150,21 @@ Public Class SKYM170Tests
         Next
     End Sub
 
+    <Fact>
+    Public Sub Quantities_RoundCountsUp_TurnGramsIntoKg_AndPagesHold39RowsWithTheDayTotalOnTheLast()
+        Prepare()
+        Heads("2031-05-07", 100001, 2, 99)
+        For i As Integer = 1 To 22
+            Food("2031-05-07", i, 0, CStr(5000000 + i), 0, "食品" & i, If(i Mod 2 = 0, "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 0.51, SIYORYO1 = 0.51, SIMYOTEI = 10, TANI1 = '個'", "SIMGSUU = 25, SIYORYO2 = 25, SIMYOTEI = 2.5, TANI2 = 'g'"))
+        Next
+        Using scr As New ScreenDriver("SKYM170")
+            Enter(scr, 100001)
+            Dim ws = Export(scr)
+            ' 25 g x 99 = 2.475 kg, 0.51 x 99 = 50.49 -> 51; 20 foods and their blank rows fill page 1
+            Assert.Equal({"2.48", "248", "51", "990"}, {"Q11", "R11", "Q13", "R13"}.Select(Function(a) ws.Cell(a).GetString()))
+            Assert.Equal({"食品20", "", "食品21", "食品22", ""}, {"A49", "R50", "A62", "A64", "A102"}.Select(Function(a) ws.Cell(a).GetString()))
+            Assert.Equal({"280.61", "13618"}, {"O100", "R100"}.Select(Function(a) ws.Cell(a).GetString().Trim()))
+        End Using
+    End Sub
+
 End Class
