@@ -132,6 +132,42 @@ Public Class SKYM170Tests
     End Sub
 
     <Fact>
+    Public Sub F9_AsksThenResetsToTheDefaults()
+        Prepare()
+        Heads("2031-05-07", 100001, 2, 100)
+        Menu()
+        Using scr As New ScreenDriver("SKYM170")
+            Enter(scr, 100001)
+            scr.Answer(DialogResult.Cancel)
+            scr.Press(Keys.F9)
+            Assert.Equal(100001D, scr.Control("gcn学校コード").Value)
+            scr.Answer(DialogResult.OK)
+            scr.Press(Keys.F9)
+            Assert.Equal(CDec(Plan), scr.Control("gcnスケジュールNo").Value)
+            Assert.Null(scr.Control("gcn学校コード").Value)
+            Assert.True(scr.Control("gcnスケジュールNo").Enabled)
+            Assert.False(scr.Control("gcbEXCEL表").Enabled)
+            Assert.Equal(2, scr.Dialogs.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub F10_AsksThenCloses()
+        Prepare()
+        Using scr As New ScreenDriver("SKYM170")
+            scr.Answer(DialogResult.Cancel)
+            scr.Press(Keys.F10)
+            Assert.True(scr.Form.Visible)
+            ' Mono does not make the screen active again after a cancelled close: the second time, the button is clicked
+            scr.Answer(DialogResult.OK)
+            scr.Control("gcb終了").PerformClick()
+            Application.DoEvents()
+            Assert.True(scr.Form.IsDisposed OrElse Not scr.Form.Visible)
+            Assert.Equal(2, scr.Dialogs.Count)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Headcounts_FollowTheStaffMode_AndMilkDishesUseMilkFreeCounts()
         For Each intStaff In {0, 1}
             Prepare(intStaff:=intStaff)
