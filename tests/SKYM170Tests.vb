@@ -123,9 +123,10 @@ Public Class SKYM170Tests
         Food("2031-05-08", 1, 0, "3000001", 0, "みかん", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 1, SIMYOTEI = 20, TANI1 = '個'")
         Using scr As New ScreenDriver("SKYM170")
             Enter(scr, 100001)
+            scr.Control("gct印刷学校名").Text = "第一小（本校）"
             Dim ws = Export(scr)
             Assert.Equal({"ごはん", "肉じゃが", "　　じゃがいも", "りんご", "パン", "みかん"}, {"A4", "A11", "A12", "A14", "A54", "A61"}.Select(Function(a) ws.Cell(a).GetString()))
-            Assert.Equal({"第一小学校", "中央給食センター", "児童", "101"}, {"S54", "S55", "M57", "Q57"}.Select(Function(a) ws.Cell(a).GetString()))
+            Assert.Equal({"第一小（本校）", "中央給食センター", "児童", "101"}, {"S54", "S55", "M57", "Q57"}.Select(Function(a) ws.Cell(a).GetString()))
             Assert.Equal({"50.00", "g", "( 50.00 )", "8.00", "5.05", "808"}, {"M12", "N12", "O12", "P12", "Q12", "R12"}.Select(Function(a) ws.Cell(a).GetString()))
             Assert.Equal({"", "101", "2020"}, {"A101", "Q61", "R61"}.Select(Function(a) ws.Cell(a).GetString()))
         End Using

@@ -815,9 +815,12 @@ Partial Public Class SKYM170F0
             Return Returns.入力エラー
         End If
 
+        ' 修正された印刷学校名・センター名は、学校コードの再チェックで元に戻さない
+        Dim str学校名 As String = gct印刷学校名.Text, strセンター名 As String = gct印刷ｾﾝﾀｰ名.Text
         If Fnc_CHK_学校コード() <> Returns.正常終了 Then
             Return Returns.入力エラー
         End If
+        gct印刷学校名.Text = str学校名 : gct印刷ｾﾝﾀｰ名.Text = strセンター名
 
         ' This validation also switches the controls to the plan-chosen state, so passing it
         ' enables the output buttons.
