@@ -70,10 +70,10 @@ Namespace ItsAppBase
         End Enum
 
         ''' <summary>
-        ''' 学校タイプ（学校コードの先頭桁）
+        ''' 学校タイプ（学校コードの先頭桁。給食センターは 5、SKYM170_EC0 の学校区分 5 と同じ）
         ''' </summary>
         Public Enum 学校タイプ As Integer
-            給食センター = 0
+            給食センター = 5
             小学校 = 1
             中学校 = 2
         End Enum
