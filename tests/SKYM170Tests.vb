@@ -8,7 +8,7 @@ Public Class SKYM170Tests
 
     Private Const Plan As Integer = 9170
 
-    ''' <summary>The parameter record, plan 9170 with its days, school 100001 and its headcounts; no menu rows.</summary>
+    ''' <summary>The parameter record, plans 9170 (days 7, 8) and 9171, two schools; no menu rows or headcounts.</summary>
     Private Shared Sub Prepare(Optional ByVal intPattern As Integer = 0, Optional ByVal intStaff As Integer = 0)
         Database.Execute("UPDATE FDPARAF SET PARYY2 = 2031, PARMM2 = 5, PARTAISYOKBN = @p0, PARCKUBUN = @p1, PARSZEIRITU = 10, PARCNAME = '中央給食センター'", intPattern, intStaff)
         For Each strTable In {"献立試案", "SKYM170献立日", "SKYM170献立明細", "学校別日別献立", "FDSCHOOLHD"}
@@ -159,7 +159,7 @@ Public Class SKYM170Tests
             scr.Answer(DialogResult.Cancel)
             scr.Press(Keys.F10)
             Assert.True(scr.Form.Visible)
-            ' Mono does not make the screen active again after a cancelled close: the second time, the button is clicked
+            ' Mono leaves the screen inactive after a cancelled close: the second time, click
             scr.Answer(DialogResult.OK)
             scr.Control("gcb終了").PerformClick()
             Application.DoEvents()
