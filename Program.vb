@@ -23,14 +23,30 @@ Public Module Program
         strProgramID = strProgramID.ToUpper()
         If Array.IndexOf(ProgramIDs, strProgramID) < 0 Then Return Nothing
         SetCommon(strProgramID)
+        Dim frm As Form = Nothing
         Select Case strProgramID
-            Case "NGSNA010" : Return New NGSNA010F0 With {.コマンドライン引数 = args}
-            Case "NGSNA110" : Return New NGSNA110F0 With {.コマンドライン引数 = args}
-            Case "SKYHI020" : Return New SKYHI020F0 With {.コマンドライン引数 = args}
-            Case "SKYM170" : Return New SKYM170F0 With {.コマンドライン引数 = args}
+            Case "NGSNA010" : frm = New NGSNA010F0 With {.コマンドライン引数 = args}
+            Case "NGSNA110" : frm = New NGSNA110F0 With {.コマンドライン引数 = args}
+            Case "SKYHI020" : frm = New SKYHI020F0 With {.コマンドライン引数 = args}
+            Case "SKYM170" : frm = New SKYM170F0 With {.コマンドライン引数 = args}
         End Select
-        Return Nothing
+        KeepActiveAfterCancelledClose(frm)
+        Return frm
     End Function
+
+    ''' <summary>
+    ''' Mono marks a form as closed in Close() even when its FormClosing cancels, and Form.ActiveForm
+    ''' then never returns it again: the screens' shortcut keys (F3, F10 ...), which act only on the
+    ''' active form, would stop working once the exit question is answered with Cancel. The mark is
+    ''' taken off once the cancelled Close has returned.
+    ''' </summary>
+    Private Sub KeepActiveAfterCancelledClose(ByVal frm As Form)
+        Dim fld = GetType(Form).GetField("closed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        If frm Is Nothing OrElse fld Is Nothing Then Return
+        AddHandler frm.FormClosing, Sub(s, e)
+                                        If e.Cancel Then frm.BeginInvoke(New MethodInvoker(Sub() fld.SetValue(frm, False)))
+                                    End Sub
+    End Sub
 
     ''' <summary>
     ''' 設定ファイルからプログラムの名前、フォルダ、Excel の名前を Common に入れる。

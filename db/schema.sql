@@ -122,3 +122,52 @@ BEGIN
 END //
 
 DELIMITER ;
+
+-- NGSNA110 給食用物資発注書
+-- 給食用物資の発注明細: 発注対象（コード: 学校・グループ、対象が無いときは 0）ごと、使用日ごと、業者ごとの品目と数量。
+-- 品名は正式名、品名略名は略名（食品名表示 1 のとき）。
+CREATE TABLE 給食用物資発注 (
+    明細番号 INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
+    コード INT NOT NULL DEFAULT 0,
+    対象年月度 DATE NOT NULL,
+    使用日付 DATE NOT NULL,
+    業者コード INT NOT NULL,
+    品名 VARCHAR(60) NOT NULL DEFAULT '',
+    品名略名 VARCHAR(30) NOT NULL DEFAULT '',
+    規格名 VARCHAR(40) NOT NULL DEFAULT '',
+    小学校数量_整数部 INT NOT NULL DEFAULT 0,
+    小学校数量_小数部 INT NOT NULL DEFAULT 0,
+    中学校数量_整数部 INT NOT NULL DEFAULT 0,
+    中学校数量_小数部 INT NOT NULL DEFAULT 0,
+    合計数量_整数部 INT NOT NULL DEFAULT 0,
+    合計数量_小数部 INT NOT NULL DEFAULT 0,
+    単位 VARCHAR(10) NOT NULL DEFAULT '',
+    KEY (コード, 対象年月度, 業者コード, 使用日付)
+);
+
+DELIMITER //
+
+-- 発注書の明細。業者コード順（業者ごとにページを分ける）、使用日付順。
+-- 業者名は仕入先、センター名はパラメータ、学校名共同調理場名は発注対象区分により学校・グループ、無ければセンター。
+CREATE PROCEDURE NGSNA110S000Get給食用物資発注書(IN iコード INT, IN i対象年月 DATE, IN i作成日付FR DATE, IN i作成日付TO DATE,
+    IN i対象業者コードFR INT, IN i対象業者コードTO INT, IN i食品名表示 INT)
+BEGIN
+    SELECT d.業者コード, COALESCE(s.SIRSIRNM, '') AS 業者名, d.対象年月度,
+           p.PARCNAME AS センター名, COALESCE(sc.SCHSCHNM, h.HOUNAME, p.PARCNAME) AS 学校名共同調理場名,
+           MONTH(d.使用日付) AS 使用日付_月, DAY(d.使用日付) AS 使用日付_日,
+           ELT(DAYOFWEEK(d.使用日付), '日', '月', '火', '水', '木', '金', '土') AS 使用日付_曜日,
+           IF(i食品名表示 = 1, d.品名略名, d.品名) AS 品名, d.規格名,
+           d.小学校数量_整数部, d.小学校数量_小数部, d.中学校数量_整数部, d.中学校数量_小数部,
+           d.合計数量_整数部, d.合計数量_小数部, d.単位
+    FROM 給食用物資発注 d
+    CROSS JOIN (SELECT PARHACPTN, PARCNAME FROM FDPARAF LIMIT 1) p
+    LEFT JOIN FDSIRMST s ON s.SIRCODE = d.業者コード
+    LEFT JOIN FDSCHOOLHD sc ON p.PARHACPTN = 1 AND sc.SCHCODE = d.コード
+    LEFT JOIN FDHOUKOK h ON p.PARHACPTN = 2 AND h.HOUKBN = 42 AND h.HOUCODE = d.コード
+    WHERE d.コード = iコード AND d.対象年月度 = i対象年月
+      AND d.使用日付 BETWEEN i作成日付FR AND i作成日付TO
+      AND d.業者コード BETWEEN i対象業者コードFR AND i対象業者コードTO
+    ORDER BY d.業者コード, d.使用日付, d.明細番号;
+END //
+
+DELIMITER ;
