@@ -5,15 +5,15 @@ Imports ClosedXML.Excel
 ''' </summary>
 Public Class NGSNA110Tests
 
-    ''' <summary>Parameter record (区分 1 = school), next month May 2031, one school and two suppliers, no orders.</summary>
+    ''' <summary>Parameter record (区分 1 = school), next month May 2031, one school and three suppliers, no orders.</summary>
     Private Shared Sub Prepare(Optional ByVal int区分 As Integer = 1)
         Database.Execute("UPDATE FDPARAF SET PARYY2 = 2031, PARMM2 = 5, PARHACPTN = @p0, PARCTL = '1', PARCNAME = '北センター'", int区分)
         Database.Execute("DELETE FROM 給食用物資発注")
         Database.Execute("DELETE FROM FDSCHOOLHD WHERE SCHCODE = 110001")
-        Database.Execute("DELETE FROM FDSIRMST WHERE SIRCODE IN (110010, 110020)")
+        Database.Execute("DELETE FROM FDSIRMST WHERE SIRCODE IN (110010, 110020, 110030)")
         Database.Execute("DELETE FROM FDHOUKOK WHERE HOUKBN = 42 AND HOUCODE = 3")
         Database.Execute("INSERT INTO FDSCHOOLHD VALUES (110001, '東小学校')")
-        Database.Execute("INSERT INTO FDSIRMST VALUES (110010, '山田青果'), (110020, '川口精肉')")
+        Database.Execute("INSERT INTO FDSIRMST VALUES (110010, '山田青果'), (110020, '川口精肉'), (110030, '海野水産')")
         Database.Execute("INSERT INTO FDHOUKOK VALUES (42, 3, '第三グループ')")
     End Sub
 
@@ -21,10 +21,11 @@ Public Class NGSNA110Tests
     Private Shared Sub AddOrders(ByVal int業者 As Integer, ByVal intCount As Integer, ByVal str品名 As String)
         For i As Integer = 1 To intCount
             Database.Execute("INSERT INTO 給食用物資発注 (コード, 対象年月度, 使用日付, 業者コード, 品名, 品名略名, 規格名, 合計数量_整数部, 単位) " &
-                             "VALUES (110001, '2031-05-01', @p0, @p1, @p2, 'R', '1kg', @p3, 'kg')", New Date(2031, 5, 1).AddDays((i - 1) Mod 31), int業者, str品名 & i, i)
+                             "VALUES (110001, '2031-05-01', @p0, @p1, @p2, 'R', '1kg', @p3, 'kg')", New Date(2031, 5, i), int業者, str品名 & i, i)
         Next
     End Sub
 
+    ''' <summary>Starts NGSNA110 as the start does.</summary>
     Private Shared Function Open() As ScreenDriver
         Return New ScreenDriver("NGSNA110")
     End Function
@@ -76,6 +77,7 @@ Public Class NGSNA110Tests
     <Fact>
     Public Sub Enter_ChecksEachInputAndMovesOn()
         Prepare()
+        Database.Execute("UPDATE FDPARAF SET PARMM2 = 6")
         Using scr = Open()
             scr.Control("gcn学校コード").Value = 0D
             scr.Press(Keys.Enter)
@@ -86,6 +88,7 @@ Public Class NGSNA110Tests
             scr.Control("gcn学校コード").Value = 110001D
             scr.Press(Keys.Enter)
             Assert.Equal("東小学校", scr.Control("gcr学校名").Text)
+            SysMsg.MessageID = 0
             scr.Control("gcn対象業者コードFR").Value = 110011D
             scr.Press(Keys.Enter)
             Assert.Equal(1912, SysMsg.MessageID)
@@ -101,6 +104,9 @@ Public Class NGSNA110Tests
             scr.Press(Keys.Enter)
             Assert.Equal(1902, SysMsg.MessageID)
             scr.Control("gcn作成日TO").Value = 31D
+            scr.Press(Keys.Enter)
+            Assert.Equal(1910, SysMsg.MessageID)
+            scr.Control("gcn作成日TO").Value = 30D
             scr.Press(Keys.Enter)
             Assert.Same(scr.Control("grb正式名"), scr.FocusedControl())
             ' The range rule is checked on F3: FROM 110020 after TO 110010.
@@ -134,7 +140,6 @@ Public Class NGSNA110Tests
     <Fact>
     Public Sub F3_WritesOnePageBlockPerSupplierInTheRange()
         Prepare()
-        Database.Execute("INSERT INTO FDSIRMST VALUES (110030, '海野水産') ON DUPLICATE KEY UPDATE SIRSIRNM = '海野水産'")
         AddOrders(110010, 2, "にんじん")
         AddOrders(110020, 1, "豚肉")
         AddOrders(110030, 1, "さば")
