@@ -30,17 +30,6 @@ Public Class NGSNA110Tests
         Return New ScreenDriver("NGSNA110")
     End Function
 
-    ''' <summary>Presses a function key once the window manager has made the screen the active form
-    ''' again (its shortcut keys act only then; after opening or a message box that takes a moment).</summary>
-    Private Shared Sub PressF(ByVal scr As ScreenDriver, ByVal key As Keys)
-        Dim t0 = Now
-        Do While Form.ActiveForm IsNot scr.Form AndAlso (Now - t0).TotalSeconds < 5
-            Threading.Thread.Sleep(20)
-            Application.DoEvents()
-        Loop
-        scr.Press(key)
-    End Sub
-
     ''' <summary>Starts NGSNA110 with school 110001 entered, as a user would before F3.</summary>
     Private Shared Function OpenWithSchool() As ScreenDriver
         Dim scr = Open()
@@ -110,7 +99,7 @@ Public Class NGSNA110Tests
             scr.Press(Keys.Enter)
             Assert.Same(scr.Control("grb正式名"), scr.FocusedControl())
             ' The range rule is checked on F3: FROM 110020 after TO 110010.
-            PressF(scr, Keys.F3)
+            scr.Press(Keys.F3)
             Assert.Equal(1913, SysMsg.MessageID)
             Assert.Same(scr.Control("gcn対象業者コードTO"), scr.FocusedControl())
         End Using
@@ -146,7 +135,7 @@ Public Class NGSNA110Tests
         Using scr = OpenWithSchool()
             scr.Control("gcn対象業者コードTO").Value = 110020D
             IO.File.Delete(ExportPath())
-            PressF(scr, Keys.F3)
+            scr.Press(Keys.F3)
         End Using
         Using book As New XLWorkbook(ExportPath())
             Dim ws = book.Worksheet(Common.v8ExcelSheetName)
@@ -167,11 +156,11 @@ Public Class NGSNA110Tests
     Public Sub F3_TellsNoRowsAndAFailedRead()
         Prepare()
         Using scr = OpenWithSchool()
-            PressF(scr, Keys.F3)
+            scr.Press(Keys.F3)
             Assert.Equal(1903, SysMsg.MessageID)
             Database.Execute("RENAME TABLE 給食用物資発注 TO 給食用物資発注_退避")
             Try
-                PressF(scr, Keys.F3)
+                scr.Press(Keys.F3)
             Finally
                 Database.Execute("RENAME TABLE 給食用物資発注_退避 TO 給食用物資発注")
             End Try
@@ -184,10 +173,10 @@ Public Class NGSNA110Tests
         Prepare()
         Using scr = Open()
             scr.Answer(DialogResult.Cancel)
-            PressF(scr, Keys.F10)
+            scr.Press(Keys.F10)
             Assert.True(scr.Form.Visible)
             scr.Answer(DialogResult.OK)
-            PressF(scr, Keys.F10)
+            scr.Press(Keys.F10)
             Assert.True(scr.Form.IsDisposed)
             Assert.Equal(2, scr.Dialogs.Where(Function(d) d.Contains("終了します")).Count())
         End Using
@@ -200,7 +189,7 @@ Public Class NGSNA110Tests
         AddOrders(110010, 27, "品")
         AddOrders(110020, 1, "豚肉")
         Using scr = OpenWithSchool()
-            PressF(scr, Keys.F3)
+            scr.Press(Keys.F3)
         End Using
         Using book As New XLWorkbook(ExportPath())
             Dim ws = book.Worksheet(Common.v8ExcelSheetName)
