@@ -17,14 +17,16 @@ Public Class StartTests
 
     <Fact>
     Public Sub NGSNA010_ClosesWithoutParameterRecord()
-        Database.Execute("DELETE FROM FDPARAF")
+        Database.Execute("RENAME TABLE FDPARAF TO FDPARAF_SAVED")
+        Database.Execute("CREATE TABLE FDPARAF LIKE FDPARAF_SAVED")
         Try
             Using scr As New ScreenDriver("NGSNA010")
                 Assert.False(scr.Form.Visible)
                 Assert.Empty(scr.Dialogs)
             End Using
         Finally
-            Database.Execute("INSERT INTO FDPARAF (PARYY2, PARMM2) VALUES (2027, 1)")
+            Database.Execute("DROP TABLE FDPARAF")
+            Database.Execute("RENAME TABLE FDPARAF_SAVED TO FDPARAF")
         End Try
     End Sub
 
