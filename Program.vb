@@ -47,6 +47,7 @@ Public Module Program
         Common.KONPath = fncFolder("KONPath", "output")
         Common.ReportFilePath = fncFolder("ReportFilePath", "reports")
         Common.LogPath = fncFolder("LogPath", "log")
+        Printer.PrintPath = fncFolder("PrintPath", "print")
         Common.v8ExcelOrgName = objSettings(strProgramID & ".ExcelOrgName")
         Common.v8ExcelName = objSettings(strProgramID & ".ExcelName")
         Dim strSheets As String() = If(objSettings(strProgramID & ".ExcelSheetName"), "").Split(","c)

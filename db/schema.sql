@@ -122,3 +122,21 @@ BEGIN
 END //
 
 DELIMITER ;
+
+-- SKYM170 print: 帳票管理 (the report layout file of each program, key 0)
+CREATE TABLE C帳票管理 (
+    プログラムID VARCHAR(20) NOT NULL,
+    キー INT NOT NULL,
+    レポートファイル VARCHAR(100) NOT NULL,
+    PRIMARY KEY (プログラムID, キー)
+);
+INSERT INTO C帳票管理 VALUES ('SKYM170', 0, 'SKYM170.rpx');
+
+DELIMITER //
+
+CREATE PROCEDURE MasterGetC帳票管理(IN iプログラムID VARCHAR(20), IN iキー INT)
+BEGIN
+    SELECT レポートファイル FROM C帳票管理 WHERE プログラムID = iプログラムID AND キー = iキー;
+END //
+
+DELIMITER ;
