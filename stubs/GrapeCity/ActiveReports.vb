@@ -153,13 +153,6 @@ Namespace GrapeCity.ActiveReports.Viewer.Win
             End Set
         End Property
 
-        ''' <summary>表示中のページの文字。</summary>
-        Public ReadOnly Property PageText As String
-            Get
-                Return PobjText.Text
-            End Get
-        End Property
-
         Private Sub ShowPage(ByVal intPage As Integer)
             Dim intCount As Integer = If(PobjDocument Is Nothing, 0, PobjDocument.Pages.Count)
             PintPage = Math.Max(Math.Min(intPage, intCount - 1), 0)
