@@ -85,7 +85,7 @@ Namespace GrapeCity.ActiveReports
         End Function
 
         ''' <summary>全角は2桁に数える。</summary>
-        Friend Shared Function TextWidth(ByVal strText As String) As Integer
+        Private Shared Function TextWidth(ByVal strText As String) As Integer
             Return strText.Sum(Function(c) If(AscW(c) > &HFF AndAlso Not (AscW(c) >= &HFF61 AndAlso AscW(c) <= &HFF9F), 2, 1))
         End Function
 
@@ -127,7 +127,7 @@ Namespace GrapeCity.ActiveReports.Viewer.Win
     Public Class Viewer
         Inherits UserControl
 
-        Private ReadOnly PobjText As New TextBox With {.Multiline = True, .ReadOnly = True, .WordWrap = False, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .Font = New Font(FontFamily.GenericMonospace, 10)}
+        Private ReadOnly PobjText As New TextBox With {.Multiline = True, .ReadOnly = True, .WordWrap = False, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .Font = New Font(MonospaceFamily(), 10)}
         Private ReadOnly PobjBar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
         Private ReadOnly PobjPrev As New Button With {.Text = "◀"}
         Private ReadOnly PobjNext As New Button With {.Text = "▶"}
@@ -153,10 +153,16 @@ Namespace GrapeCity.ActiveReports.Viewer.Win
             End Set
         End Property
 
+        ''' <summary>半角が全角の半分の幅の等幅フォント（無ければ既定の等幅）。</summary>
+        Private Shared Function MonospaceFamily() As FontFamily
+            Return If(FontFamily.Families.FirstOrDefault(Function(f) f.Name = "MS Gothic" OrElse f.Name = "IPAGothic"), FontFamily.GenericMonospace)
+        End Function
+
         Private Sub ShowPage(ByVal intPage As Integer)
             Dim intCount As Integer = If(PobjDocument Is Nothing, 0, PobjDocument.Pages.Count)
             PintPage = Math.Max(Math.Min(intPage, intCount - 1), 0)
             PobjText.Text = If(intCount = 0, "", PobjDocument.Pages(PintPage).ToString())
+            PobjText.Select(0, 0)
             PobjPageNo.Text = If(intCount = 0, "0 / 0", (PintPage + 1) & " / " & intCount)
         End Sub
 
