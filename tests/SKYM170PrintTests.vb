@@ -74,11 +74,10 @@ Public Class SKYM170PrintTests
         Using scr = Open()
             Dim strPage As String = Nothing
             ' The preview is a window, not a message box: read its page before the driver closes it.
-            Dim queAnswers = CType(GetType(ScreenDriver).GetField("PobjAnswers", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(scr), Queue(Of Action(Of Form)))
-            queAnswers.Enqueue(Sub(dlg)
-                                   strPage = dlg.Controls(0).Controls.OfType(Of TextBox)().Single().Text
-                                   dlg.DialogResult = DialogResult.OK
-                               End Sub)
+            scr.Handle(Sub(dlg)
+                           strPage = dlg.Controls(0).Controls.OfType(Of TextBox)().Single().Text
+                           dlg.DialogResult = DialogResult.OK
+                       End Sub)
             Dim strBefore As String() = PrintedFiles()
             scr.Press(Keys.F4)
             Assert.Equal("献立使用材料表|", scr.Dialogs.Single())

@@ -22,19 +22,24 @@ Public Class ScreenDriver
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Queues what is done with the next dialog (read it, then set its DialogResult).</summary>
+    Public Sub Handle(ByVal action As Action(Of Form))
+        PobjAnswers.Enqueue(action)
+    End Sub
+
     ''' <summary>Queues the answer to the next dialog.</summary>
     Public Sub Answer(ByVal enmResult As DialogResult)
-        PobjAnswers.Enqueue(Sub(dlg) dlg.DialogResult = enmResult)
+        Handle(Sub(dlg) dlg.DialogResult = enmResult)
     End Sub
 
     ''' <summary>Queues a pick in the next search list: the row whose first cell is strKey.</summary>
     Public Sub Pick(ByVal strKey As String)
-        PobjAnswers.Enqueue(Sub(dlg)
-                                Dim grd = dlg.Controls.OfType(Of DataGridView)().First()
-                                Dim row = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(0).Value.ToString() = strKey)
-                                grd.CurrentCell = row.Cells(0)
-                                dlg.DialogResult = DialogResult.OK
-                            End Sub)
+        Handle(Sub(dlg)
+                   Dim grd = dlg.Controls.OfType(Of DataGridView)().First()
+                   Dim row = grd.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(0).Value.ToString() = strKey)
+                   grd.CurrentCell = row.Cells(0)
+                   dlg.DialogResult = DialogResult.OK
+               End Sub)
     End Sub
 
     ''' <summary>The screen's control of that name (late-bound, as the screens' own controls are).</summary>
