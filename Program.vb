@@ -8,6 +8,8 @@ Public Module Program
     <STAThread>
     Public Sub Main(ByVal args As String())
         Application.EnableVisualStyles()
+        ' 画面と帳票の曜日・日付は日本語で出す
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
         Dim frm As Form = CreateScreen(If(args.Length > 0, args(0), ""), args)
         If frm Is Nothing Then
             MessageBox.Show("プログラムIDを指定してください: " & String.Join(", ", ProgramIDs), "起動", MessageBoxButtons.OK, MessageBoxIcon.Error)
