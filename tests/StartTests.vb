@@ -13,6 +13,11 @@ Public Class StartTests
             Assert.False(scr.Control("gcnグループコード").Visible)
             Assert.Equal(Common.FormTitle, scr.Form.Text)
         End Using
+        Database.Execute("UPDATE FDPARAF SET PARHACPTN = 3")
+        Using scr As New ScreenDriver("NGSNA010")
+            Assert.False(scr.Control("gcn学校コード").Visible)
+            Assert.False(scr.Control("gcnグループコード").Visible)
+        End Using
     End Sub
 
     <Fact>
