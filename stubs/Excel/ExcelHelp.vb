@@ -17,8 +17,6 @@ Namespace ExcelStandIn
         Friend Const MaxColumns As Integer = 16384
 
         ' Excel constants used by the stand-in.
-        Friend Const xlShiftToRight As Integer = -4161
-        Friend Const xlShiftToLeft As Integer = -4159
         Friend Const xlContinuous As Integer = 1
         Friend Const xlDash As Integer = -4115
         Friend Const xlDot As Integer = -4118

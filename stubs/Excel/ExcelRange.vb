@@ -169,11 +169,10 @@ Namespace ExcelStandIn
             Return True
         End Function
 
-        ' Inserts cells, shifting the existing ones down (whole rows: rows below move down;
-        ' whole columns: columns move right; a plain block moves down unless
-        ' Shift:=xlShiftToRight). In copy mode the copied rows (or cells) are inserted, as
-        ' Excel's "Insert Copied Cells"; otherwise as many empty rows as the range has.
-        Public Function Insert(Optional Shift As Object = Nothing, Optional CopyOrigin As Object = Nothing) As Object
+        ' Inserts rows above this one, the rows below moving down (the exports insert whole rows
+        ' only). In copy mode the copied rows are inserted, as Excel's "Insert Copied Cells";
+        ' otherwise as many empty rows as the range has.
+        Public Function Insert() As Object
             Dim ws As IXLWorksheet = Me.Ws
             Dim clip As Range = Sheet.App.Clipboard
             If clip IsNot Nothing Then
@@ -183,70 +182,23 @@ Namespace ExcelStandIn
                     clip = Nothing
                 End Try
             End If
-            If IsEntireRows AndAlso Not IsEntireColumns Then
-                Dim useClip As Boolean = clip IsNot Nothing AndAlso clip.IsEntireRows
-                Dim n As Integer = If(useClip, clip.R2 - clip.R1 + 1, R2 - R1 + 1)
-                ws.Row(R1).InsertRowsAbove(n)
-                If useClip Then
-                    If clip.Sheet Is Sheet AndAlso clip.R1 >= R1 Then
-                        clip = New Range(Sheet, clip.R1 + n, clip.C1, clip.R2 + n, clip.C2)
-                        Sheet.App.Clipboard = clip
-                    End If
-                    CopyBlock(clip, Sheet, R1, 1)
+            Dim useClip As Boolean = clip IsNot Nothing AndAlso clip.IsEntireRows
+            Dim n As Integer = If(useClip, clip.R2 - clip.R1 + 1, R2 - R1 + 1)
+            ws.Row(R1).InsertRowsAbove(n)
+            If useClip Then
+                If clip.Sheet Is Sheet AndAlso clip.R1 >= R1 Then
+                    clip = New Range(Sheet, clip.R1 + n, clip.C1, clip.R2 + n, clip.C2)
+                    Sheet.App.Clipboard = clip
                 End If
-            ElseIf IsEntireColumns AndAlso Not IsEntireRows Then
-                Dim useClip As Boolean = clip IsNot Nothing AndAlso clip.IsEntireColumns
-                Dim n As Integer = If(useClip, clip.C2 - clip.C1 + 1, C2 - C1 + 1)
-                ws.Column(C1).InsertColumnsBefore(n)
-                If useClip Then
-                    If clip.Sheet Is Sheet AndAlso clip.C1 >= C1 Then
-                        clip = New Range(Sheet, clip.R1, clip.C1 + n, clip.R2, clip.C2 + n)
-                        Sheet.App.Clipboard = clip
-                    End If
-                    CopyBlock(clip, Sheet, 1, C1)
-                End If
-            Else
-                Dim useClip As Boolean = clip IsNot Nothing AndAlso Not clip.IsEntireRows AndAlso Not clip.IsEntireColumns
-                Dim h As Integer = If(useClip, clip.R2 - clip.R1 + 1, R2 - R1 + 1)
-                Dim w As Integer = If(useClip, clip.C2 - clip.C1 + 1, C2 - C1 + 1)
-                Dim toRight As Boolean = Not XlHelp.IsOmitted(Shift) AndAlso Convert.ToInt32(Shift) = XlHelp.xlShiftToRight
-                If toRight Then
-                    ws.Range(R1, C1, R1 + h - 1, C1).InsertColumnsBefore(w)
-                Else
-                    ws.Range(R1, C1, R1, C1 + w - 1).InsertRowsAbove(h)
-                End If
-                If useClip Then
-                    If clip.Sheet Is Sheet Then
-                        ' Cells of the copied block that moved with the insert.
-                        Dim dr As Integer = 0, dc As Integer = 0
-                        If toRight AndAlso clip.C1 >= C1 AndAlso clip.R1 >= R1 AndAlso clip.R2 <= R1 + h - 1 Then dc = w
-                        If Not toRight AndAlso clip.R1 >= R1 AndAlso clip.C1 >= C1 AndAlso clip.C2 <= C1 + w - 1 Then dr = h
-                        If dr <> 0 OrElse dc <> 0 Then
-                            clip = New Range(Sheet, clip.R1 + dr, clip.C1 + dc, clip.R2 + dr, clip.C2 + dc)
-                            Sheet.App.Clipboard = clip
-                        End If
-                    End If
-                    CopyBlock(clip, Sheet, R1, C1)
-                End If
+                CopyBlock(clip, Sheet, R1, 1)
             End If
             Return True
         End Function
 
-        ' Deletes the cells, shifting the rest in: whole rows move up, whole columns move left,
-        ' a plain block moves up unless Shift:=xlShiftToLeft.
-        Public Function Delete(Optional Shift As Object = Nothing) As Object
-            Dim ws As IXLWorksheet = Me.Ws
+        ' Deletes the rows, the rows below moving up (the exports delete whole rows only).
+        Public Function Delete() As Object
             Sheet.App.Clipboard = Nothing
-            If IsEntireRows AndAlso IsEntireColumns Then
-                ws.Clear(XLClearOptions.All)
-            ElseIf IsEntireRows Then
-                ws.Rows(R1, R2).Delete()
-            ElseIf IsEntireColumns Then
-                ws.Columns(C1, C2).Delete()
-            Else
-                Dim toLeft As Boolean = Not XlHelp.IsOmitted(Shift) AndAlso Convert.ToInt32(Shift) = XlHelp.xlShiftToLeft
-                ws.Range(R1, C1, R2, C2).Delete(If(toLeft, XLShiftDeletedCells.ShiftCellsLeft, XLShiftDeletedCells.ShiftCellsUp))
-            End If
+            Ws.Rows(R1, R2).Delete()
             Return True
         End Function
 
