@@ -576,31 +576,19 @@ Namespace GrapeCity.Win.Editors
             Return _unit = LengthUnit.Byte AndAlso _maxLength > 0
         End Function
 
-        Friend Shared Function ByteCount(s As String) As Integer
-            Dim n As Integer = 0
-            For Each c As Char In s
-                If AscW(c) < &H80 OrElse (AscW(c) >= &HFF61 AndAlso AscW(c) <= &HFF9F) Then
-                    n += 1
-                Else
-                    n += 2
-                End If
-            Next
-            Return n
-        End Function
-
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
             If e.Handled OrElse [ReadOnly] OrElse Char.IsControl(e.KeyChar) OrElse Not LimitedByBytes() Then Return
             Dim start As Integer = SelectionStart
             Dim proposed As String = Text.Substring(0, start) & e.KeyChar & Text.Substring(start + SelectionLength)
-            If ByteCount(proposed) > _maxLength Then e.Handled = True
+            If Global.ItsAppBase.StrLenB(proposed) > _maxLength Then e.Handled = True
         End Sub
 
         Protected Overrides Sub OnTextChanged(e As EventArgs)
             ' Text typed or pasted by the user is cut to the byte limit; text set by the program is kept.
-            If Not _trimming AndAlso Focused AndAlso LimitedByBytes() AndAlso ByteCount(Text) > _maxLength Then
+            If Not _trimming AndAlso Focused AndAlso LimitedByBytes() AndAlso Global.ItsAppBase.StrLenB(Text) > _maxLength Then
                 Dim s As String = Text
-                Do While s.Length > 0 AndAlso ByteCount(s) > _maxLength
+                Do While s.Length > 0 AndAlso Global.ItsAppBase.StrLenB(s) > _maxLength
                     s = s.Substring(0, s.Length - 1)
                 Loop
                 _trimming = True
