@@ -69,6 +69,8 @@ Public Class SKYM170Tests
         Prepare(intPattern:=2)
         Using scr As New ScreenDriver("SKYM170")
             Assert.Equal(1905, SysMsg.MessageID)
+            ' The closing start goes no further: no exception box after the message.
+            Assert.Equal(1, scr.Dialogs.Count)
             Assert.True(scr.Form.IsDisposed OrElse Not scr.Form.Visible)
         End Using
     End Sub

@@ -345,6 +345,7 @@ Partial Public Class SKYM170F0
                 ' program and not by the user.
                 Me.FLG_終了確認不要 = True
                 Me.Close()
+                Return
             End If
 
 
