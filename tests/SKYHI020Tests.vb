@@ -6,7 +6,8 @@ Imports ClosedXML.Excel
 ''' </summary>
 Public Class SKYHI020Tests
 
-    ''' <summary>January 2027, plans 11 and 12; plan 12 has lunches for target 2 on 1/5, 1/6 (week 1) and 1/12 (week 2).</summary>
+    ''' <summary>January 2027, plans 11 and 12; plan 12 has lunches for target 2 on 1/5, 1/6 (week 2) and 1/12 (week 3);
+    ''' week 1 (from Monday 12/28, holding 1/1) has none.</summary>
     Private Function Open(Optional ByVal intPtn As Integer = 0) As ScreenDriver
         Database.Execute("UPDATE FDPARAF SET PARYY2 = 2027, PARMM2 = 1, PARTAISYOKBN = @p0", intPtn)
         Database.Execute("DELETE FROM 献立試案")
@@ -99,11 +100,11 @@ Public Class SKYHI020Tests
             scr.Control("gccひらがな").Checked = True
             Dim rows = Export(scr)
             Assert.Equal("作成を開始します。", scr.Dialogs(0).Split("|"c)(1))
-            Assert.Equal("2027年1月", rows(0)(4))
-            Assert.Equal({"第1週（1/5～1/6）", "日付", "1/5|火|ごはん|はっちゅうこめ|田中米穀",
+            Assert.Equal({"試案 12　対象 2", "2027年1月"}, rows(0).Skip(3))
+            Assert.Equal({"第2週（1/5～1/6）", "日付", "1/5|火|ごはん|はっちゅうこめ|田中米穀",
                           "||にくじゃが|はっちゅうぎゅうにく|山田精肉", "|||はっちゅうじゃがいも|青果市場",
                           "1/6|水|ぱん|はっちゅうしょくぱん|パン組合", "",
-                          "第2週（1/12～1/12）", "日付", "1/12|火|うどん|はっちゅうめん|製麺所"},
+                          "第3週（1/12～1/12）", "日付", "1/12|火|うどん|はっちゅうめん|製麺所"},
                          rows.Skip(1).Select(Function(r) If(r(1) = "曜日" OrElse r(0).StartsWith("第"), r(0), String.Join("|", r).TrimEnd("|"c))))
             scr.Control("gcn対象コード").Value = 1D
             scr.Answer(DialogResult.OK)

@@ -12,6 +12,8 @@ Public Class SKYHI020_EC0
 
     ''' <summary>作成年月の列（1 行目）</summary>
     Private Const CstrCell作成年月 As String = "E1"
+    ''' <summary>試案コード・対象区分の列（1 行目、作成年月の左）</summary>
+    Private Const CstrCell試案対象 As String = "D1"
     ''' <summary>原本の週見出しの行（週・列名の 2 行）</summary>
     Private Const CstrRows週見出し As String = "2:3"
     ''' <summary>原本の明細行</summary>
@@ -220,12 +222,15 @@ Public Class SKYHI020_EC0
     End Function
 
     ''' <summary>
-    '''     表題行に作成年月をセット</summary>
+    '''     表題行に試案コード・対象区分と作成年月をセット</summary>
     Private Sub Sub_Set_ヘッダー(ByVal objSheet As Object, ByVal objヘッダー As clsヘッダー)
         Dim objRange As Object = Nothing
         Try
             objRange = objSheet.Range(CstrCell作成年月)
             objRange.Value = "'" & objヘッダー.作成年.ToString & "年" & objヘッダー.作成月.ToString & "月"
+            PobjEXCEL.Fnc_Release_Object(objRange)
+            objRange = objSheet.Range(CstrCell試案対象)
+            objRange.Value = "試案 " & objヘッダー.試案コード.ToString & "　対象 " & objヘッダー.対象区分.ToString
         Finally
             Try
                 PobjEXCEL.Fnc_Release_Object(objRange)
@@ -236,11 +241,12 @@ Public Class SKYHI020_EC0
 
     ''' <summary>
     '''     献立のある日を週（月曜から）ごとにまとめ、週の見出しとその日々の明細を書く。
-    '''     週と週の間は 1 行あける。</summary>
+    '''     週は暦で数える（その月の 1 日を含む週が第1週）。書いた週と週の間は 1 行あける。</summary>
     Private Sub Sub_Set_週(ByVal objSheet As Object, ByVal objヘッダー As clsヘッダー, ByVal dttData As DataTable, ByVal dttData_詳細 As DataTable)
         Dim intRow As Integer = CintOutTopRow
-        Dim int週 As Integer = 0
+        Dim int書いた週 As Integer = 0
         Dim intIndex As Integer = 0
+        Dim dtm第1週月曜 As Date = Fnc_Get_月曜(New Date(objヘッダー.作成年, objヘッダー.作成月, 1))
 
         Do While intIndex < dttData.Rows.Count
             ' この週（月曜～日曜）の日を集める
@@ -251,8 +257,9 @@ Public Class SKYHI020_EC0
                 intIndex += 1
             Loop
 
-            int週 += 1
-            If int週 > 1 Then intRow += 1
+            int書いた週 += 1
+            If int書いた週 > 1 Then intRow += 1
+            Dim int週 As Integer = (dtm月曜 - dtm第1週月曜).Days \ 7 + 1
             Call Sub_Set_週見出し(objSheet, intRow, "第" & int週.ToString & "週（" & Fnc_Get_日付(lst日(0)) & "～" & Fnc_Get_日付(lst日(lst日.Count - 1)) & "）")
             intRow += 2
 
