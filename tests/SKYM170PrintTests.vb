@@ -97,6 +97,8 @@ Public Class SKYM170PrintTests
             Assert.Equal({"13 年 5 月 7 日", "13 年 5 月 8 日"}, pages.Select(Function(p) p(2).Substring(0, 12)))
             Assert.Contains("じゃがいも 青果 50.00g (50.00) 8.00 5.00 800 5.00 800", pages(0))
             Assert.Contains("りんご 0.25個 0.25 30.00 25.00 3,000 25.00個 3,000", pages(0))
+            ' Day 8 has no headcounts: nobody, not day 7's 100.
+            Assert.Equal("児童 人 人 計 人", pages(1)(3))
 
             Database.Execute("DELETE FROM SKYM170献立日")
             Assert.Null(Print(scr))
@@ -131,6 +133,26 @@ Public Class SKYM170PrintTests
             ' section: 800 + 3,000 + 19 × 1,000.
             Assert.Equal("計", pages(0)(47))
             Assert.Equal("計 50.25 228.00 22,800 22,800", pages(1)(47))
+        End Using
+    End Sub
+
+    ''' <summary>Pattern 1, school 100001 (groups 1-2, then 3): みかん first on the day, じゃがいも 50 g a head, りんご 0.5 for 児童.</summary>
+    <Fact>
+    Public Sub Pattern1_AGroupWithAnotherAmountGetsItsOwnLine_AndGroup3AddsNoLineOfItsOwn()
+        Prepare(1)
+        Heads(100001, 2, 20)
+        Heads(100001, 3, 30)
+        Food(0, 0, 2000002, 0, "'みかん'", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 1, SIMYOTEI = 20, TANI1 = '個'")
+        Database.Execute("UPDATE SKYM170献立明細 SET SIMKIKAK = 1, SIMKOSU = 1, SIYORYO1 = 50, TANI1 = 'g' WHERE FODNAME = 'じゃがいも'")
+        Database.Execute("UPDATE SKYM170献立明細 SET SIYORYO1 = 0.5 WHERE FODNAME = 'りんご' AND SIMTAIKB = 2")
+        Food(3, 0, 0, 31002, "''", "SIMRYORIMEI = 'カレー'")
+        Food(3, 1, 1000001, 31002, "'じゃがいも'", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 70, SIMYOTEI = 8, TANI1 = 'g'")
+        Using scr = Open(intTo:=7)
+            Dim pages = Print(scr)
+            ' 児童's 0.5 りんご gets a line of its own; カレー's じゃがいも is compared with カレー's rows alone.
+            Assert.Equal({"りんご 1.00個 1.00 20.00 個", "りんご 1.00個 0.50 20.00 20.00 400 20.00個 400", "", "カレー", "じゃがいも 1.00g 70.00 8.00 1.00g 70.00 8.00 20.00 160 20.00g 160"}, pages(0).Skip(12).Take(5))
+            ' Group 3 of a school of type 1 adds no blank line after じゃがいも.
+            Assert.Equal({"じゃがいも 青果 1.00g 50.00 8.00 30.00 240 30.00g 240", "", "りんご 1.00個 1.00 20.00 30.00 600 30.00個 600"}, pages(1).Skip(10).Take(3))
         End Using
     End Sub
 

@@ -131,6 +131,10 @@ Public Class SKYM170Tests
             Assert.Equal({"第一小（本校）", "中央給食センター", "児童", "101"}, {"S54", "S55", "M57", "Q57"}.Select(Function(a) ws.Cell(a).GetString()))
             Assert.Equal({"50.00", "g", "( 50.00 )", "8.00", "5.05", "808"}, {"M12", "N12", "O12", "P12", "Q12", "R12"}.Select(Function(a) ws.Cell(a).GetString()))
             Assert.Equal({"", "101", "2020"}, {"A101", "Q61", "R61"}.Select(Function(a) ws.Cell(a).GetString()))
+            ' A day without headcounts is counted as nobody, not with the day before's.
+            Database.Execute("DELETE FROM 学校別日別献立 WHERE SDKYMD = '2031-05-08'")
+            ws = Export(scr)
+            Assert.Equal({"101", "", ""}, {"Q7", "Q57", "R61"}.Select(Function(a) ws.Cell(a).GetString().Trim()))
         End Using
     End Sub
 
@@ -203,6 +207,44 @@ Public Class SKYM170Tests
             Assert.Equal({"2.48", "248", "51", "990"}, {"Q11", "R11", "Q13", "R13"}.Select(Function(a) ws.Cell(a).GetString()))
             Assert.Equal({"食品20", "", "食品21", "食品22", ""}, {"A49", "R50", "A62", "A64", "A102"}.Select(Function(a) ws.Cell(a).GetString()))
             Assert.Equal({"280.61", "13618"}, {"O100", "R100"}.Select(Function(a) ws.Cell(a).GetString().Trim()))
+        End Using
+    End Sub
+
+    ''' <summary>じゃがいも is in 肉じゃが at 50 and in カレー at 70; group 4 (成人) has no amount for it nor for りんご.</summary>
+    <Fact>
+    Public Sub F3_AFoodInTwoDishesTakesEachDishsAmount_AndAGroupWithoutAmountStaysOnItsOwnRow()
+        Prepare()
+        For intGroup As Integer = 1 To 4
+            Heads("2031-05-07", 500000 + intGroup, intGroup, 10)
+        Next
+        Food("2031-05-07", 1, 0, "0000000", 31001, "肉じゃが")
+        Food("2031-05-07", 1, 1, "1000001", 31001, "じゃがいも", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 50, SIMYOTEI = 8, TANI1 = 'g'")
+        Food("2031-05-07", 2, 0, "0000000", 31002, "カレー")
+        Food("2031-05-07", 2, 1, "1000001", 31002, "じゃがいも", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 1, SIYORYO1 = 70, SIMYOTEI = 12, TANI1 = 'g'")
+        Food("2031-05-07", 3, 0, "2000001", 0, "りんご", "SIMKIKAK = 1, SIMGSUU = 1, SIMKOSU = 0.25, SIYORYO1 = 0.25, SIMYOTEI = 30, TANI1 = '個'")
+        Database.Execute("UPDATE SKYM170献立明細 SET SIYORYO1 = 0 WHERE SIMTAIKB = 4 AND SIMSEQ IN (1, 3)")
+        Using scr As New ScreenDriver("SKYM170")
+            Enter(scr, 0)
+            Dim ws = Export(scr)
+            Assert.Equal({"肉じゃが", "", "8.00", "カレー", "70.00", "12.00", "りんご", "30.00"},
+                         {"A11", "AB11", "AB12", "A14", "I15", "J15", "A17", "AB17"}.Select(Function(a) ws.Cell(a).GetString().Trim()))
+        End Using
+    End Sub
+
+    ''' <summary>じゃがいも is supplied by grade (SIMGNBKB 1): the standalone りんご after it still adds to the totals.</summary>
+    <Fact>
+    Public Sub F3_TotalsGoOnAfterAFoodSuppliedByGrade()
+        Prepare()
+        For intGroup As Integer = 1 To 4
+            Heads("2031-05-07", 500000 + intGroup, intGroup, 100)
+        Next
+        Menu()
+        Database.Execute("UPDATE SKYM170献立明細 SET SIMGNBKB = 1 WHERE FODNAME = 'じゃがいも'")
+        Using scr As New ScreenDriver("SKYM170")
+            Enter(scr, 0)
+            Dim ws = Export(scr)
+            ' The day's totals (row 50) hold りんご's amount for 児童 too.
+            Assert.Equal({"0.25", "3000"}, {"O50", "R50"}.Select(Function(a) ws.Cell(a).GetString().Trim()))
         End Using
     End Sub
 

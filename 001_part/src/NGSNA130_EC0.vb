@@ -210,7 +210,7 @@ Public Class NGSNA130_EC0
                 Catch ex As Exception
                 End Try
                 Try
-                    objWorkBook.Close()
+                    objWorkBook.Close(False)
                     PobjEXCEL.Fnc_Release_Object(Of Object)(objWorkBook)
                 Catch ex As Exception
                 End Try

@@ -219,7 +219,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
                 End Try
                 Try
                     'EXCELブックを閉じる
-                    objEXCELBook.Close()
+                    objEXCELBook.Close(False)
                     PobjEXCEL.Fnc_Release_Object(objEXCELBook, Excel.ReleaseCOM.FinalReleaseComObject)
                 Catch ex As Exception
                 End Try

@@ -260,7 +260,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                 Catch ex As Exception
                 End Try
                 Try
-                    objBookCom.Close()
+                    objBookCom.Close(False)
                     PobjEXCEL.Fnc_Release_Object(objBookCom)
                 Catch ex As Exception
                 End Try
@@ -443,8 +443,8 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                     End If
                 End If
             Next
-            ' Saved after the break check, so the next row is compared with this one.
-            str前単位 = SysValope.ObjToStr(dtrDR("分類コード"))
+            ' Saved after the break check, trimmed like the value it is compared with.
+            str前単位 = SysValope.ObjToStr(dtrDR("分類コード")).TrimEnd()
             str分類名 = SysValope.ObjToStr(dtrDR("分類名"))
             int現行数 += 1
         Next

@@ -242,7 +242,7 @@ Public Class NGSNA120_EC0
                 Catch ex As Exception
                 End Try
                 Try
-                    objXLWorkBook.Close()
+                    objXLWorkBook.Close(False)
                     PobjEXCEL.Fnc_Release_Object(objXLWorkBook, Excel.ReleaseCOM.FinalRelease)
                 Catch ex As Exception
                 End Try

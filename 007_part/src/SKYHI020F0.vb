@@ -380,6 +380,13 @@ Partial Public Class SKYHI020F0
                                     ' the target data. The R_OK branch guarantees that at least
                                     ' one row exists.
                                     rtn = Fnc_DB_Get対象データ_詳細(dttSyosai, SysValope.ObjToInt(dttTaisyou.Rows(0)("SDKCODE")))
+                                    If rtn = SysConst.Returns.R_FAIL Then
+                                        SysMsg.MessageID = 2013
+                                        SysMsg.MessageItem1 = "詳細データの読込"
+                                        SysMsg.MessageItem2 = CstrTitleText
+                                        SysMsg.MessageDsp()
+                                        Exit Sub
+                                    End If
                                     Try
                                         Using objExcel As New SKYHI020_EC0
                                             Dim objHeader As New SKYHI020_EC0.clsヘッダー

@@ -162,7 +162,7 @@ Public Class SKYHI020_EC0
                 Catch ex As Exception
                 End Try
                 Try
-                    objFileEXCEL.Close()
+                    objFileEXCEL.Close(False)
                     PobjEXCEL.Fnc_Release_Object(objFileEXCEL)
                 Catch ex As Exception
                 End Try

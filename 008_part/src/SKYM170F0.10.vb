@@ -516,7 +516,7 @@ Partial Public Class SKYM170F0
         '最下項は常に空白行を挿入
         For i = j To 41
             ' Pads the last page up to row 41. Nothing is added when the last item filled row 41.
-            Sub_INSERT空白行_0(intVersion, dttPrint, drDR, intPageNO, 2, i摘要行数, i, obj明細計)
+            Sub_INSERT空白行_1(intVersion, dttPrint, drDR, intPageNO, 2, i摘要行数, i, obj明細計)
         Next
     End Sub
 

@@ -620,6 +620,12 @@ Partial Public Class SKYM170F0
                             Case Returns.正常終了
                                 '印刷データ詳細読込
                                 enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_)
+                                If enmReturns = Returns.RetFailure Then
+                                    MessageID = 2013
+                                    MessageItem1 = "印刷データの読込"
+                                    MessageDsp()
+                                    Exit Sub
+                                End If
 
                                 ' The export uses the same plan header values as printing, but
                                 ' builds its own output from the two raw tables.
@@ -655,10 +661,15 @@ Partial Public Class SKYM170F0
 
                                 End Using
 
-                            ' Unlike the print path, no message is shown here when there is no
-                            ' data.
+                            ' As on the print path, no data and a read error get their messages.
                             Case Returns.印刷データ無し
-
+                                MessageID = 1903
+                                MessageItem2 = ProgramName
+                                MessageDsp()
+                            Case Else
+                                MessageID = 2013
+                                MessageItem1 = "印刷データの読込"
+                                MessageDsp()
                         End Select
 
                     End Using
@@ -701,7 +712,12 @@ Partial Public Class SKYM170F0
                                 Case Returns.正常終了
                                     '印刷データ詳細読込
                                     enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_)
-
+                                    If enmReturns = Returns.RetFailure Then
+                                        MessageID = 2013
+                                        MessageItem1 = "印刷データの読込"
+                                        MessageDsp()
+                                        Exit Sub
+                                    End If
 
                                     ' This depends on the pattern having been limited to 0 or 1 at
                                     ' load. Any other value would leave the print table empty.

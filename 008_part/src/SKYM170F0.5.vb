@@ -29,34 +29,35 @@ Partial Public Class SKYM170F0
                 Param.Add_In("@i職員区分", ItsAppBase.SysValope.ObjToInt(m_職員量区分))
 
                 Using dtD数量 As New DataTable
+                    ' Every count is reset before the query, so a day without rows, or a failed
+                    ' read, counts nobody rather than keeping the previous call's counts.
+                    対象人数1 = 0
+                    対象人数1_牛乳除去 = 0
+                    対象人数2 = 0
+                    対象人数2_牛乳除去 = 0
+                    対象人数3 = 0
+                    対象人数3_牛乳除去 = 0
+                    対象人数4 = 0
+                    対象人数4_牛乳除去 = 0
+                    人数合計 = 0
+                    学年人数1 = 0
+                    学年人数2 = 0
+                    学年人数3 = 0
+                    学年人数4 = 0
+                    学年人数5 = 0
+                    学年人数6 = 0
+                    教員数 = 0
                     Select Case Data.SP_GetData("SKYM170S800Get数量", Param, dtD数量)
                         ' On success, the school class is the first digit of the school code, so
-                        ' 31012 gives 3. Every count is then reset before any rows are read.
+                        ' 31012 gives 3.
                         Case SysConst.Returns.OK
 
                             '学校区分の取得
                             Dim key As Integer = ItsAppBase.SysValope.ObjToInt(gcn学校コード.Value)
                             学校区分 = ItsAppBase.SysValope.ObjToInt(key.ToString.Substring(0, 1))
 
-                            対象人数1 = 0
-                            対象人数1_牛乳除去 = 0
-                            対象人数2 = 0
-                            対象人数2_牛乳除去 = 0
-                            対象人数3 = 0
-                            対象人数3_牛乳除去 = 0
-                            対象人数4 = 0
-                            対象人数4_牛乳除去 = 0
-                            人数合計 = 0
-
-                            学年人数1 = 0
-                            学年人数2 = 0
-                            学年人数3 = 0
-                            学年人数4 = 0
-                            学年人数5 = 0
-                            学年人数6 = 0
-                            教員数 = 0
                             ' Staff modes other than 0 and 1 leave every count at the zero set
-                            ' just above.
+                            ' before the query.
                             If m_職員量区分 = 0 Then
                                 '共通項目セット
                                 For Each Row As DataRow In dtD数量.Rows
@@ -123,10 +124,11 @@ Partial Public Class SKYM170F0
                             End If
                             人数合計 = 対象人数1 + 対象人数2 + 対象人数3 + 対象人数4
 
-                        ' On NG nothing is reset and no message is shown. The count properties
-                        ' keep whatever the previous call left in them.
+                        ' On NG the counts stay at zero and the failed read is shown.
                         Case SysConst.Returns.NG
-
+                            SysMsg.MessageID = 2013
+                            SysMsg.MessageItem1 = "人数の読込"
+                            SysMsg.MessageDsp()
                     End Select
                 End Using
             End Using

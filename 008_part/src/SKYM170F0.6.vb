@@ -556,11 +556,11 @@ Partial Public Class SKYM170F0
                 dttSYOK2 = dtvVIEW2.ToTable
 
                 If dttSYOK2.Rows.Count > 0 Then
+                    PblnKYOKYU = False
+                    PintKYOKYU_STT = 0
+                    PintKYOKYU_END = 0
                     ' This test reads the header row drSYOK1, not the rows found in dttSYOK2.
                     If ObjToStr(drSYOK1("FODKEY")).Trim.Substring(0, 2) <> PstrShok90 Then
-                        PblnKYOKYU = False
-                        PintKYOKYU_STT = 0
-                        PintKYOKYU_END = 0
                         If 学校区分 = 0 Then
                             ' With 学校区分 0, version 1 can match one row each for SIMTAIKB 2 and 3,
                             ' so every match is written. In the other branch only the first match
@@ -576,9 +576,8 @@ Partial Public Class SKYM170F0
 
                     ' True only when the calls above set it, since it was reset to False just
                     ' before them. In that case the next free column is the one after
-                    ' PintKYOKYU_END, not just the next column. When the header key starts with
-                    ' "90", no reset happens and the values left by the previous header are used
-                    ' here.
+                    ' PintKYOKYU_END, not just the next column. A header whose key starts with
+                    ' "90" calls nothing, so it moves on by one column.
                     If PblnKYOKYU Then
                         intCnt = PintKYOKYU_END + 1
                     Else

@@ -133,11 +133,11 @@ Partial Public Class SKYM170F0
 
                 '料理以外の食品に
                 '2020/06/04 児童用-中学生用追加 START
+                ' Cleared for every food, so a food left off the list moves on from its own row.
+                PblnKYOKYU = False
+                PintKYOKYU_STT = 0
+                PintKYOKYU_END = 0
                 If SysValope.ObjToStr(dtr("FODKEY")).Trim.Substring(0, 2) <> PstrShok90 Then
-
-                    PblnKYOKYU = False
-                    PintKYOKYU_STT = 0
-                    PintKYOKYU_END = 0
                     '2020/06/04 児童用-中学生用追加 END
 
                     For Each dtr食品 As DataRow In dtb食品.Rows
@@ -205,8 +205,8 @@ Partial Public Class SKYM170F0
             dvw食品.RowFilter = "SIMSCODE = '" & strSCODE & "' AND SIMRCODE <> 0 AND SIMTAIKB = " & intTAIKB & " And SIMRCODE = " & intRCODE
             Dim dtb仮食品 As DataTable = dvw食品.ToTable
 
-            '食品順でdtb食品から対象を絞り込む
-            For Each dtr As DataRow In dtb食品.Rows
+            '食品順でdtb仮食品から対象を絞り込む
+            For Each dtr As DataRow In dtb仮食品.Rows
 
                 If SysValope.ObjToInt(dtr("食品順")) = int食品順 Then
 
@@ -364,7 +364,7 @@ Partial Public Class SKYM170F0
                     If strSCODE = "0000000" Then
                         dvw食品.RowFilter = "SIMRCODE = " & intRCODE & " AND SIMSCODE <> '0000000' And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
                     Else
-                        dvw食品.RowFilter = "SIMSCODE = '" & strSCODE & "' AND SIMRCODE <> 0 And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
+                        dvw食品.RowFilter = "SIMSCODE = '" & strSCODE & "' AND SIMRCODE = " & intRCODE & " And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
                     End If
                     Dim dtb中学食品 As DataTable = dvw食品.ToTable
                     ' When the group 3 usage for the same 食品順 differs, a row is skipped so that

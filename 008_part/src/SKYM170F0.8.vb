@@ -238,9 +238,9 @@ Partial Public Class SKYM170F0
                 obj明細(intC2 + 5, intわからない) = decKingaku.ToString("#,##0; ; ; ")
 
                 If ObjToStr(drRow("TANI1")).Trim() <> String.Empty Then
-                    obj明細(15, int明細位置) = ObjToStr(drRow("TANI1"))     '単位
+                    obj明細(15, intわからない) = ObjToStr(drRow("TANI1"))     '単位
                 Else
-                    obj明細(15, int明細位置) = ObjToStr(drRow("TANI2"))     '単位
+                    obj明細(15, intわからない) = ObjToStr(drRow("TANI2"))     '単位
                 End If
             End If
 

@@ -235,10 +235,13 @@ Partial Public Class SKYM170F0
                     End If
                 Else
                     If intTAIKB = 1 Then
-                        dv.RowFilter = "SIMSCODE = '" & strROWS & "' AND SIMRCODE <> 0 And 食品順 = " & intSHJN & " AND SIYORYO1 <> 0" & " AND SIMTAIKB = 2"
+                        dv.RowFilter = "SIMSCODE = '" & strROWS & "' AND SIMRCODE = " & intROWC & " And 食品順 = " & intSHJN & " AND SIYORYO1 <> 0" & " AND SIMTAIKB = 2"
                     Else
                         If 学校区分 <> 1 Then
-                            dv.RowFilter = "SIMSCODE = '" & strROWS & "' AND SIMRCODE <> 0 And 食品順 = " & intSHJN & " AND SIYORYO1 <> 0" & " AND SIMTAIKB = 4"
+                            dv.RowFilter = "SIMSCODE = '" & strROWS & "' AND SIMRCODE = " & intROWC & " And 食品順 = " & intSHJN & " AND SIYORYO1 <> 0" & " AND SIMTAIKB = 4"
+                        Else
+                            ' 学校区分 1 prints no group 4, so no row is compared.
+                            dv.RowFilter = "False"
                         End If
                     End If
                 End If
@@ -498,9 +501,9 @@ Partial Public Class SKYM170F0
                 obj明細(intWKA + 5, int明細位置2) = dec調理重量.ToString("#,##0; ; ; ")   '純使用量
 
                 If ObjToStr(drRow("TANI1")).Trim <> "" Then
-                    obj明細(15, int明細位置) = ObjToStr(drRow("TANI1"))
+                    obj明細(15, int明細位置2) = ObjToStr(drRow("TANI1"))
                 Else
-                    obj明細(15, int明細位置) = ObjToStr(drRow("TANI2"))
+                    obj明細(15, int明細位置2) = ObjToStr(drRow("TANI2"))
                 End If
 
                 If intTAIKB = 1 Or intTAIKB = 3 Then '水産パターン
@@ -529,7 +532,7 @@ Partial Public Class SKYM170F0
                     ' condition.
                     If dt水産.Rows.Count > 0 Then
                         Dim dr水産 As DataRow = dt水産.Rows(0)
-                        If ObjToDec(dr水産("SIYORYO1")) = 0 And ObjToDec(dr水産("SIYORYO1")) <> dec使用量1 Then
+                        If ObjToDec(dr水産("SIYORYO1")) <> 0 And ObjToDec(dr水産("SIYORYO1")) <> dec使用量1 Then
                             int明細位置 += 1
                             ReDim Preserve obj明細(16, int明細位置)
                         End If

@@ -349,7 +349,7 @@ Public Class SKYM170_EC0
                 Catch ex As Exception
                 End Try
                 Try
-                    objFileEXCEL.Close()
+                    objFileEXCEL.Close(False)
                     PobjEXCEL.Fnc_Release_Object(objFileEXCEL, ItsEditFile.Excel.ReleaseCOM.Release)
                 Catch ex As Exception
                 End Try
@@ -638,6 +638,7 @@ Public Class SKYM170_EC0
                     Next
                     Pint明細位置_最大 = 0
                     flg学校供給あり = False
+                    PblnKYOKYU = False
                     ' Foods whose FODKEY starts with "90" get no detail, and Pbln行追加 keeps the
                     ' value the previous food left. FODKEY must have at least two characters after
                     ' trimming, or Substring throws.
@@ -711,6 +712,7 @@ Public Class SKYM170_EC0
                 Next
                 Pint明細位置_最大 = 0
                 flg学校供給あり = False
+                PblnKYOKYU = False
 
                 Dim dv = New DataView(dttData)
                 dtFOD = Nothing
@@ -846,7 +848,7 @@ Public Class SKYM170_EC0
             dr料理 = dt料理.Rows(0)
         Else
             dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE <> 0 AND SIMTAIKB = " & intTAIKB & " And SIMRCODE = " & intSIMRCODE
-            dv.ToTable()
+            dt料理 = dv.ToTable()
             For Each drTmp In dt料理.Rows
                 If ItsAppBase.SysValope.ObjToInt(drTmp("食品順")) = intFODJUN Then
                     dr料理 = drTmp
@@ -936,8 +938,8 @@ Public Class SKYM170_EC0
         If int牛乳除去 <> 0 And objヘッダー.パターン区分 = 0 Then
             Select Case intTAIKB
                 Case 1
-                    ' Once set, PblnKYOKYU stays True for the rest of this instance. From then on
-                    ' this method adds nothing to the footer totals.
+                    ' Once set, PblnKYOKYU stays True until the next food, and this method adds
+                    ' nothing of this food to the footer totals.
                     PblnKYOKYU = True   ''― 汎用　調理工程表用の給食区分確認フラグ TAIKBが１
                     Pint明細_1 = 0                  '' クリア
                     Pdec使用量_1 = 0.0             '' クリア
@@ -1055,7 +1057,7 @@ Public Class SKYM170_EC0
                 If strSIMSCODE = "0000000" Then
                     dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE <> '0000000' And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str献立区分
                 Else
-                    dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE <> 0 And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str献立区分
+                    dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = " & intSIMRCODE & " And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str献立区分
                 End If
                 ' This collects the distinct SIYORYO1 values in group order. Each value gets its
                 ' own row, the first on the current row. Example: groups 1-4 with 50, 50, 60, 50
@@ -1076,7 +1078,7 @@ Public Class SKYM170_EC0
             ''1食数(予定)
             ''同じ列にないか調べる
             For i As Integer = 0 To 3  'Pobj使用料
-                If ItsAppBase.SysValope.ObjToDec(Pobj使用料(i)) = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO1")) Then
+                If ItsAppBase.SysValope.ObjToDec(Pobj使用料(i)) = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO1")) And ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO1")) <> 0 Then
                     int明細位置 = ItsAppBase.SysValope.ObjToInt(Pobj明細位置(i))
                     int使用量の明細位置 = ItsAppBase.SysValope.ObjToInt(Pobj明細位置(i))
                     Exit For
@@ -1360,7 +1362,7 @@ Public Class SKYM170_EC0
             ''1食数(予定)
             ''同じ列にないか調べる
             For i As Integer = 0 To 3  'Pobj使用料
-                If ItsAppBase.SysValope.ObjToDec(Pobj使用料(i)) = ItsAppBase.SysValope.ObjToDec(drRow("SIYORYO1")) Then
+                If ItsAppBase.SysValope.ObjToDec(Pobj使用料(i)) = ItsAppBase.SysValope.ObjToDec(drRow("SIYORYO1")) And ItsAppBase.SysValope.ObjToDec(drRow("SIYORYO1")) <> 0 Then
                     int明細位置 = ItsAppBase.SysValope.ObjToInt(Pobj明細位置(i))
                     Exit For
                 End If
@@ -1812,17 +1814,8 @@ Public Class SKYM170_EC0
 
                 Dim dtResult As New DataTable
                 Try
-                    ' On any non-success this returns before the counts are cleared, so the
-                    ' previous day's headcounts stay in objヘッダー.
-                    Select Case obj.SP_GetData("SKYM170S800Get数量", obj検索, dtResult)
-                        Case ItsAppBase.SysConst.Returns.Success
-                        Case ItsAppBase.SysConst.Returns.Err
-                            Return
-                        Case Else
-                            Return
-                    End Select
-
-                    ' Counts are cleared first, so groups absent from the result count as zero.
+                    ' Counts are cleared first, so groups absent from the result, a day without
+                    ' rows and a failed read count as zero rather than as the previous day.
                     objヘッダー.対象人数1 = 0
                     objヘッダー.対象人数1_牛乳除去 = 0
                     objヘッダー.対象人数2 = 0
@@ -1838,6 +1831,18 @@ Public Class SKYM170_EC0
                     objヘッダー.学年人数5 = 0
                     objヘッダー.学年人数6 = 0
                     objヘッダー.教員数 = 0
+                    objヘッダー.人数合計 = 0
+                    Select Case obj.SP_GetData("SKYM170S800Get数量", obj検索, dtResult)
+                        Case ItsAppBase.SysConst.Returns.Success
+                        Case ItsAppBase.SysConst.Returns.Err
+                            ItsAppBase.SysMsg.MessageID = 2013
+                            ItsAppBase.SysMsg.MessageItem1 = "人数の読込"
+                            ItsAppBase.SysMsg.MessageDsp()
+                            Return
+                        Case Else
+                            Return
+                    End Select
+
                     ''学年順に入っている（１、２、３、４、５、６、７）
                     If objヘッダー.職員区分 = 0 Then
                         For Each dr As DataRow In dtResult.Rows
