@@ -13,8 +13,8 @@ Namespace ExcelStandIn
 
     Friend Module XlHelp
 
-        Friend Const MaxRows As Integer = 1048576
-        Friend Const MaxColumns As Integer = 16384
+        Friend Const MaxRows As Integer = XLHelper.MaxRowNumber
+        Friend Const MaxColumns As Integer = XLHelper.MaxColumnNumber
 
         ' Excel constants used by the stand-in.
         Friend Const xlContinuous As Integer = 1

@@ -191,7 +191,7 @@ Namespace GrapeCity.Win.Editors
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
             ' Single-line editors: Enter (handled by the forms' KeyDown) must not insert or beep.
-            If e.KeyChar = ChrW(13) OrElse e.KeyChar = ChrW(10) Then e.Handled = True
+            If e.KeyChar = ControlChars.Cr OrElse e.KeyChar = ControlChars.Lf Then e.Handled = True
         End Sub
     End Class
 
