@@ -21,7 +21,7 @@ Public Class NGSNA130_EC0
     '***************************************************************************************************************
     Private Const CintMeisaiTopRow As Integer = 6               '帳票出力の上部幅    [原本行番号]
     ''' <summary>
-    ''' The template row is copied for every detail row. lngRowCnt starts at this value, so inserts
+    ''' The template row is copied for every detail row. intCurRow starts at this value, so inserts
     ''' begin one row below it.
     ''' </summary>
     Private Const Cint原本行 As Integer = 6                     '明細開始行   [原本行番号]
@@ -99,11 +99,11 @@ Public Class NGSNA130_EC0
     End Class
 
     Public Function Export(ByVal objヘッダー As clsヘッダー, ByVal dttData As DataTable) As Returns
-        Dim strOutFilePath As String
+        Dim strOrgExcelName As String
         Dim strExcelName As String
         Try
 
-            strOutFilePath = IO.Path.Combine(FilePath, v8ExcelOrgName)
+            strOrgExcelName = IO.Path.Combine(FilePath, v8ExcelOrgName)
             strExcelName = IO.Path.Combine(KONPath, v8ExcelName)
 
             Dim strClassName As String = "Excel.Application"
@@ -120,15 +120,15 @@ Public Class NGSNA130_EC0
             ' strExt must include the leading dot, as GetExtension returns it, because it is
             ' appended directly. Any other extension is replaced; e.g. "report.xls" becomes
             ' "report.xlsm" with ".xlsm".
-            If Not System.IO.Path.GetExtension(strOutFilePath).ToLower = strExt Then
-                strOutFilePath = Path.GetDirectoryName(strOutFilePath) & "\" & Path.GetFileNameWithoutExtension(strOutFilePath) & strExt
+            If Not System.IO.Path.GetExtension(strOrgExcelName).ToLower = strExt Then
+                strOrgExcelName = Path.GetDirectoryName(strOrgExcelName) & "\" & Path.GetFileNameWithoutExtension(strOrgExcelName) & strExt
             End If
             If Not System.IO.Path.GetExtension(strExcelName).ToLower = strExt Then
                 strExcelName = Path.GetDirectoryName(strExcelName) & "\" & Path.GetFileNameWithoutExtension(strExcelName) & strExt
             End If
 
             'マスタ-となる帳票の存在確認
-            If Fnc_CHK_ExcelFile(clsType, strOutFilePath, strExcelName) Then Return Returns.cERROR
+            If Fnc_CHK_ExcelFile(clsType, strOrgExcelName, strExcelName) Then Return Returns.cERROR
 
             'フォルダに出力先となるファイルがあれば削除し、マスタ-をコピー
             If Not System.IO.Directory.Exists(Path.GetDirectoryName(strExcelName)) Then
@@ -137,10 +137,10 @@ Public Class NGSNA130_EC0
 
             ' The file checks run before this delete, so a missing template or locked output
             ' leaves the existing output untouched. File.Delete does not throw for a missing file.
-            ' The copy goes from strOutFilePath (template) to strExcelName, which is then opened,
+            ' The copy goes from strOrgExcelName (template) to strExcelName, which is then opened,
             ' filled and saved.
             System.IO.File.Delete(strExcelName)
-            System.IO.File.Copy(strOutFilePath, strExcelName, True)
+            System.IO.File.Copy(strOrgExcelName, strExcelName, True)
 
             Dim objWorkBooks As Object = Nothing
             Dim objWorkBook As Object = Nothing
@@ -306,8 +306,8 @@ Per_End:
         Dim strGengou As String = String.Empty
         Dim strGengouA As String = String.Empty
         Dim intYear As Integer = 0
-        Dim strEra As String = String.Empty
-        ItsCustom.Calendar.Get和暦情報(objヘッダー.摘要年月, strGengou, strGengouA, intYear, strEra)
+        Dim str干支 As String = String.Empty
+        ItsCustom.Calendar.Get和暦情報(objヘッダー.摘要年月, strGengou, strGengouA, intYear, str干支)
 
         Try
             ' Fixed template cells: era name D2, era year E2, month G2, center name O2.
@@ -348,7 +348,7 @@ Per_End:
             Dim List明細 As New List(Of Object())
 
             Dim lngOutputRowCnt As Integer = 0
-            Dim lngRowCnt As Integer = 6
+            Dim intCurRow As Integer = 6
 
             Dim objMeisaiRow As DataRow = Nothing
 
@@ -373,7 +373,7 @@ Per_End:
 
             Dim dec行高さ As Decimal = 0
 
-            Dim intブロック開始行 As Integer = lngRowCnt + 1
+            Dim intブロック開始行 As Integer = intCurRow + 1
 
             Dim intブロック出力行Cnt As Integer = 0
 
@@ -413,15 +413,15 @@ Per_End:
                         If intCnt <> 0 Then
 
                             lngOutputRowCnt += 1
-                            lngRowCnt += 1
+                            intCurRow += 1
 
                             '栄養テーブル反映、改行処理
                             Sub_Set_配列データ(List明細, dec行高さ, dtm前日付, str料理名, List材料1, List材料2, List材料3, List材料4)
                             ' Row numbers here are those before the template row is deleted.
                             ' Template row 6 stays above every inserted row, so the first detail
                             ' row goes in at 7 and the first block starts there.
-                            Sub_ACT_行コピー挿入(objSheet, Cint原本行, lngRowCnt)
-                            Sub_ACT_行高さ変更(objSheet, lngRowCnt, dec行高さ)
+                            Sub_ACT_行コピー挿入(objSheet, Cint原本行, intCurRow)
+                            Sub_ACT_行高さ変更(objSheet, intCurRow, dec行高さ)
 
                             ' A block needs at least two rows, because Sub_Set_ブロック毎 writes the
                             ' day and energy on its first row and the weekday and protein on the
@@ -429,31 +429,31 @@ Per_End:
                             ' arrays have 16 elements, enough for the 15 columns read later.
                             If intブロック出力行Cnt <= 1 Then
                                 lngOutputRowCnt += 1
-                                lngRowCnt += 1
+                                intCurRow += 1
                                 intブロック出力行Cnt += 1
-                                Sub_ACT_行コピー挿入(objSheet, Cint原本行, lngRowCnt)
+                                Sub_ACT_行コピー挿入(objSheet, Cint原本行, intCurRow)
                                 Dim objEmptyRow(15) As Object
                                 List明細.Add(objEmptyRow)
 
                             End If
-                            ' lngRowCnt is now the last row of the ending block, where the bottom
+                            ' intCurRow is now the last row of the ending block, where the bottom
                             ' border goes. Energy and protein are those of the last source row
                             ' read, not sums.
-                            Sub_Set_ブロック毎(objSheet, lngRowCnt, intブロック開始行, dec栄養素_ｴﾈﾙｷﾞｰ, dec栄養素_蛋白質, dtm前日付)
+                            Sub_Set_ブロック毎(objSheet, intCurRow, intブロック開始行, dec栄養素_ｴﾈﾙｷﾞｰ, dec栄養素_蛋白質, dtm前日付)
                             intブロック出力行Cnt = 0
-                            intブロック開始行 = lngRowCnt + 1
+                            intブロック開始行 = intCurRow + 1
                         End If
 
                     Else
                         If intCnt <> 0 Then
 
                             lngOutputRowCnt += 1
-                            lngRowCnt += 1
+                            intCurRow += 1
 
                             '栄養テーブル反映、改行処理
                             Sub_Set_配列データ(List明細, dec行高さ, dtm前日付, str料理名, List材料1, List材料2, List材料3, List材料4)
-                            Sub_ACT_行コピー挿入(objSheet, Cint原本行, lngRowCnt)
-                            Sub_ACT_行高さ変更(objSheet, lngRowCnt, dec行高さ)
+                            Sub_ACT_行コピー挿入(objSheet, Cint原本行, intCurRow)
+                            Sub_ACT_行高さ変更(objSheet, intCurRow, dec行高さ)
                         End If
 
                     End If
@@ -469,33 +469,33 @@ Per_End:
                 End If
 
                 '栄養素区分毎に分ける
-                Dim strCol As String = ObjToStr(objMeisaiRow("食品名"))
-                If strCol.Trim = String.Empty Then
-                    strCol = ObjToStr(objMeisaiRow("食品名"))
+                Dim str食品名 As String = ObjToStr(objMeisaiRow("食品名"))
+                If str食品名.Trim = String.Empty Then
+                    str食品名 = ObjToStr(objMeisaiRow("食品名"))
                 End If
                 ' Codes that match no Case add no food to any column.
                 Select Case ObjToInt(objMeisaiRow("栄養素区分"))
                     Case 栄養素区分.赤の食品1, 栄養素区分.赤の食品2
                         ' A food name appears once per dish and group. The match is on the
                         ' untrimmed name, while trimming happens only when the text is built.
-                        If Not List材料1.Contains(strCol) Then
-                            List材料1.Add(strCol)
+                        If Not List材料1.Contains(str食品名) Then
+                            List材料1.Add(str食品名)
                         End If
 
 
                     Case 栄養素区分.緑の食品1, 栄養素区分.緑の食品2
-                        If Not List材料2.Contains(strCol) Then
-                            List材料2.Add(strCol)
+                        If Not List材料2.Contains(str食品名) Then
+                            List材料2.Add(str食品名)
                         End If
 
                     Case 栄養素区分.黄の食品1, 栄養素区分.黄の食品2
-                        If Not List材料3.Contains(strCol) Then
-                            List材料3.Add(strCol)
+                        If Not List材料3.Contains(str食品名) Then
+                            List材料3.Add(str食品名)
                         End If
 
                     Case 栄養素区分.調味料
-                        If Not List材料4.Contains(strCol) Then
-                            List材料4.Add(strCol)
+                        If Not List材料4.Contains(str食品名) Then
+                            List材料4.Add(str食品名)
                         End If
                 End Select
 
@@ -515,23 +515,23 @@ Per_End:
             If dttData.Rows.Count > 0 Then
 
                 lngOutputRowCnt += 1
-                lngRowCnt += 1
+                intCurRow += 1
 
                 Sub_Set_配列データ(List明細, dec行高さ, dtm前日付, str料理名, List材料1, List材料2, List材料3, List材料4)
 
-                Sub_ACT_行コピー挿入(objSheet, Cint原本行, lngRowCnt)
+                Sub_ACT_行コピー挿入(objSheet, Cint原本行, intCurRow)
 
-                Sub_ACT_行高さ変更(objSheet, lngRowCnt, dec行高さ)
+                Sub_ACT_行高さ変更(objSheet, intCurRow, dec行高さ)
                 If intブロック出力行Cnt <= 1 Then
                     lngOutputRowCnt += 1
-                    lngRowCnt += 1
+                    intCurRow += 1
                     intブロック出力行Cnt += 1
-                    Sub_ACT_行コピー挿入(objSheet, Cint原本行, lngRowCnt)
+                    Sub_ACT_行コピー挿入(objSheet, Cint原本行, intCurRow)
                     Dim objEmptyRow(15) As Object
                     List明細.Add(objEmptyRow)
 
                 End If
-                Sub_Set_ブロック毎(objSheet, lngRowCnt, intブロック開始行, dec栄養素_ｴﾈﾙｷﾞｰ, dec栄養素_蛋白質, dtm前日付)
+                Sub_Set_ブロック毎(objSheet, intCurRow, intブロック開始行, dec栄養素_ｴﾈﾙｷﾞｰ, dec栄養素_蛋白質, dtm前日付)
             End If
 
 
@@ -584,32 +584,32 @@ Per_End:
         Try
 
             Dim myDayW As DayOfWeek = dtm予定日.DayOfWeek
-            Dim strView As String
+            Dim str曜日 As String
             Select Case myDayW
 
                 Case DayOfWeek.Sunday
-                    strView = "(日)"
+                    str曜日 = "(日)"
                 Case DayOfWeek.Monday
-                    strView = "(月)"
+                    str曜日 = "(月)"
                 Case DayOfWeek.Tuesday
-                    strView = "(火)"
+                    str曜日 = "(火)"
                 Case DayOfWeek.Wednesday
-                    strView = "(水)"
+                    str曜日 = "(水)"
                 Case DayOfWeek.Thursday
-                    strView = "(木)"
+                    str曜日 = "(木)"
                 Case DayOfWeek.Friday
-                    strView = "(金)"
+                    str曜日 = "(金)"
                 Case DayOfWeek.Saturday
-                    strView = "(土)"
+                    str曜日 = "(土)"
                 Case Else
-                    strView = String.Empty
+                    str曜日 = String.Empty
             End Select
 
 
             objWork = objSheet.Range("A" & CStr(intブロック開始行))
             objWork.Value = dtm予定日.Day
             objWork = objSheet.Range("A" & CStr(intブロック開始行 + 1))
-            objWork.Value = strView
+            objWork.Value = str曜日
             objWork = objSheet.Range("S" & CStr(intブロック開始行))
             objWork.Value = decエネルギー
             objWork = objSheet.Range("S" & CStr(intブロック開始行 + 1))
@@ -689,41 +689,41 @@ Per_End:
     ''' <param name="int行数"></param>
     ''' <returns></returns>
     Private Function Fnc_Get_献立材料文字列(List材料 As List(Of String), intMaxByte As Integer, ByRef int行数 As Integer) As String
-        Dim str材料1 As String = String.Empty
-        Dim str材料2 As String = String.Empty
-        For Each str栄養素 As String In List材料
-            Dim str材料 As String = str栄養素.Trim
+        Dim str材料文字列 As String = String.Empty
+        Dim str行文字列 As String = String.Empty
+        For Each str材料名 As String In List材料
+            Dim str材料 As String = str材料名.Trim
 
             ' Greedy wrap: a name joins the current line while line, separator and name together
             ' fit intMaxByte as measured by StrLenB. Otherwise the line is closed with CrLf and
             ' the name starts the next one. The separator is counted even for the first name on a
             ' line. intMaxByte 0 means no limit. Names are never cut.
-            If StrLenB(str材料2 & Cstr結合文字 & str材料) <= intMaxByte _
+            If StrLenB(str行文字列 & Cstr結合文字 & str材料) <= intMaxByte _
                 Or intMaxByte = 0 Then
-                If str材料2 <> String.Empty Then
-                    str材料2 += Cstr結合文字
+                If str行文字列 <> String.Empty Then
+                    str行文字列 += Cstr結合文字
                 End If
-                str材料2 += str材料
+                str行文字列 += str材料
             Else
-                If str材料1 <> String.Empty Then
-                    str材料1 += Chars.CrLf
+                If str材料文字列 <> String.Empty Then
+                    str材料文字列 += Chars.CrLf
                     ' Each line break adds one to the caller's counter, which starts at 1.
                     int行数 += 1
                 End If
-                str材料1 += str材料2
-                str材料2 = str材料
+                str材料文字列 += str行文字列
+                str行文字列 = str材料
             End If
         Next
 
-        If str材料2 <> String.Empty Then
-            If str材料1 <> String.Empty Then
-                str材料1 += Chars.CrLf
+        If str行文字列 <> String.Empty Then
+            If str材料文字列 <> String.Empty Then
+                str材料文字列 += Chars.CrLf
                 int行数 += 1
             End If
-            str材料1 += str材料2
+            str材料文字列 += str行文字列
         End If
 
-        Return str材料1
+        Return str材料文字列
     End Function
 
 
