@@ -143,17 +143,17 @@ Public Class NGSNA120_EC0
 
             ' Both paths are forced to the extension that the installed Excel uses, so the
             ' template and the output match what Excel will open and save.
-            Dim cExtention As String = PobjEXCEL.ExcelFileExtension
-            If System.IO.Path.GetExtension(strOrgExcelName).ToLower() <> cExtention Then
+            Dim strExtension As String = PobjEXCEL.ExcelFileExtension
+            If System.IO.Path.GetExtension(strOrgExcelName).ToLower() <> strExtension Then
                 strOrgExcelName = System.IO.Path.GetDirectoryName(strOrgExcelName) & "\" &
                                   System.IO.Path.GetFileNameWithoutExtension(strOrgExcelName) &
-                                  cExtention
+                                  strExtension
             End If
 
-            If System.IO.Path.GetExtension(strExcelName).ToLower() <> cExtention Then
+            If System.IO.Path.GetExtension(strExcelName).ToLower() <> strExtension Then
                 strExcelName = System.IO.Path.GetDirectoryName(strExcelName) & "\" &
                                System.IO.Path.GetFileNameWithoutExtension(strExcelName) &
-                               cExtention
+                               strExtension
             End If
 
             If Fnc_CHK_ExcelFile(typClassType, strOrgExcelName, strExcelName) <> SysConst.Returns.RTN_NORMAL Then
@@ -342,17 +342,17 @@ Public Class NGSNA120_EC0
         Dim iColIndex As Integer
         Dim iPage As Integer
         Dim iLen As Integer
-        Dim dteToday As Date = Date.MinValue     '日付（日毎）
+        Dim dteBreakYMD As Date = Date.MinValue     '日付（日毎）
         Dim iBreakSYOKB As Integer    'セットする時間帯
         Dim iBreakKONKB As Integer    '仮にコース（制御キー）とする
         Dim aobjWork(0 To CintMeisaiRowNum - 1, 0 To CintSplitColNum - 1) As Object
-        Dim dtdfMsg As Date
+        Dim dteYMD As Date
 
         For Each dtrDR As DataRow In dttData.Rows
-            If SysValope.ObjTryToDate(dtrDR(DT列名.SDMYMD), dtdfMsg) <> SysConst.Returns.RTN_NORMAL Then
+            If SysValope.ObjTryToDate(dtrDR(DT列名.SDMYMD), dteYMD) <> SysConst.Returns.RTN_NORMAL Then
                 ' Rows whose date cannot be parsed all fall back to CdtmErr_日付, so they group onto
                 ' the same sheets.
-                dtdfMsg = CdtmErr_日付
+                dteYMD = CdtmErr_日付
             End If
 
             '時間帯と番号（区分）の順でｼｰﾄ分け
@@ -364,7 +364,7 @@ Public Class NGSNA120_EC0
             ' reappears later builds the same sheet name again, and Excel rejects a duplicate
             ' sheet name. The starting values (Date.MinValue and 0) make the first row open a
             ' sheet unless it matches all three.
-            If dteToday <> dtdfMsg Or
+            If dteBreakYMD <> dteYMD Or
                 iBreakSYOKB <> iSYOKB Or
                 iBreakKONKB <> iKONKB Then
                 'シートが変わったら
@@ -393,7 +393,7 @@ Public Class NGSNA120_EC0
                 ' Sheet name is the date as yyyyMMdd, the meal name and a 3-digit KONKB. For
                 ' example, SYOKB 2 and KONKB 5 give "<yyyyMMdd>_昼_005". An SYOKB other than 1 to 3
                 ' leaves the middle part empty, and KONKB values above 999 add digits.
-                strSheetName = dtdfMsg.ToString("yyyyMMdd") & "_" & strSYOKBName & "_" & iKONKB.ToString("000")
+                strSheetName = dteYMD.ToString("yyyyMMdd") & "_" & strSYOKBName & "_" & iKONKB.ToString("000")
 
                 '新しいページの作成 //IN:シート名
                 Call Sub_Set_NewSheet(objSheets, strSheetName)
@@ -441,7 +441,7 @@ Public Class NGSNA120_EC0
             iLen = iLen + 1
 
 
-            dteToday = dtdfMsg
+            dteBreakYMD = dteYMD
             iBreakSYOKB = SysValope.ObjToInt(dtrDR(DT列名.SDMSYOKB))
             iBreakKONKB = SysValope.ObjToInt(dtrDR(DT列名.SDMKONKB))
 
@@ -503,8 +503,8 @@ Public Class NGSNA120_EC0
     ''' <param name="intRow">書き込み行</param>
     Private Sub Sub_Set_NewPage(ByVal objSheets As Object, ByVal strSheetName As String, ByVal intRow As Integer)
         Dim objXLSheet As Object
+        Dim objPageRows As Object
         Dim objPageSheet As Object
-        Dim objSheetRows As Object
         Dim objXLRows As Object
         Dim objPageBreaks As Object
 
@@ -514,11 +514,11 @@ Public Class NGSNA120_EC0
             ' Rows 1 to 41 of the template are copied to give the new page the same borders and
             ' layout. The page break is then added above the destination row so each page prints
             ' separately.
-            objPageSheet = objXLSheet.Rows("1:" & CintPageRowNum.ToString)
-            objSheetRows = objSheets.Item(strSheetName)
-            objXLRows = objSheetRows.Rows(intRow.ToString & ":" & intRow.ToString)
-            objPageSheet.Copy(objXLRows)
-            objPageBreaks = objSheetRows.HPageBreaks
+            objPageRows = objXLSheet.Rows("1:" & CintPageRowNum.ToString)
+            objPageSheet = objSheets.Item(strSheetName)
+            objXLRows = objPageSheet.Rows(intRow.ToString & ":" & intRow.ToString)
+            objPageRows.Copy(objXLRows)
+            objPageBreaks = objPageSheet.HPageBreaks
             objPageBreaks.Add(objXLRows)
         Finally
             Try
@@ -530,11 +530,11 @@ Public Class NGSNA120_EC0
             Catch ex As Exception
             End Try
             Try
-                PobjEXCEL.Fnc_Release_Object(objSheetRows, Excel.ReleaseCOM.FinalRelease)
+                PobjEXCEL.Fnc_Release_Object(objPageSheet, Excel.ReleaseCOM.FinalRelease)
             Catch ex As Exception
             End Try
             Try
-                PobjEXCEL.Fnc_Release_Object(objPageSheet, Excel.ReleaseCOM.FinalRelease)
+                PobjEXCEL.Fnc_Release_Object(objPageRows, Excel.ReleaseCOM.FinalRelease)
             Catch ex As Exception
             End Try
             Try
@@ -579,7 +579,7 @@ Public Class NGSNA120_EC0
             Dim strGengo As String = String.Empty
             Dim strGengoN As String = String.Empty
             Dim intGengoN As Integer = 0
-            Dim strSeireki As String = String.Empty
+            Dim str干支 As String = String.Empty
 
             Dim wkDate As Date
             If SysValope.ObjTryToDate(dtrDR(DT列名.SDMYMD), wkDate) <> SysConst.Returns.RTN_NORMAL Then
@@ -589,7 +589,7 @@ Public Class NGSNA120_EC0
             Try
                 objRange = objSheet.Range("B" & (intCurRow + 1).ToString)
 
-                Calendar.Get和暦情報(wkDate, strGengo, strGengoN, intGengoN, strSeireki)
+                Calendar.Get和暦情報(wkDate, strGengo, strGengoN, intGengoN, str干支)
 
                 ' The era year is written without padding ("#0" turns 6 into "6"). The weekday
                 ' from "ddd" follows the current thread culture.
