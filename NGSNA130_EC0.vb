@@ -583,9 +583,8 @@ Per_End:
         Dim objBorders As Object = Nothing
         Try
 
-            Dim myDayW As DayOfWeek = dtm予定日.DayOfWeek
             Dim str曜日 As String
-            Select Case myDayW
+            Select Case dtm予定日.DayOfWeek
 
                 Case DayOfWeek.Sunday
                     str曜日 = "(日)"
@@ -791,10 +790,10 @@ Per_End:
         Dim objWorkInsertPos As Object = Nothing
         Try
 
-            objWorkCopyRow = objSheet.Rows(CStr(intCopyRow.ToString() & ":" & intCopyRow.ToString()))
+            objWorkCopyRow = objSheet.Rows(intCopyRow.ToString() & ":" & intCopyRow.ToString())
             objWorkCopyRow.Copy()
 
-            objWorkInsertPos = objSheet.Rows(CStr(intRow.ToString() & ":" & intRow.ToString()))
+            objWorkInsertPos = objSheet.Rows(intRow.ToString() & ":" & intRow.ToString())
             objWorkInsertPos.Select()
             objWorkInsertPos.Insert()
 
@@ -824,7 +823,7 @@ Per_End:
         Dim objWorkDelRow As Object = Nothing
         Try
 
-            objWorkDelRow = objSheet.Rows(CStr(intRow.ToString() & ":" & (intRow + intDelCnt - 1).ToString()))
+            objWorkDelRow = objSheet.Rows(intRow.ToString() & ":" & (intRow + intDelCnt - 1).ToString())
             objWorkDelRow.Delete()
 
             Return
@@ -851,7 +850,7 @@ Per_End:
 
         Try
 
-            objWorkRow = objSheet.Rows(CStr(intRow.ToString() & ":" & intRow.ToString()))
+            objWorkRow = objSheet.Rows(intRow.ToString() & ":" & intRow.ToString())
             objWorkRow.RowHeight = decHeight
 
             Return
