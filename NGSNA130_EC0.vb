@@ -348,7 +348,7 @@ Per_End:
             Dim List明細 As New List(Of Object())
 
             Dim lngOutputRowCnt As Integer = 0
-            Dim intCurRow As Integer = 6
+            Dim intCurRow As Integer = Cint原本行
 
             Dim objMeisaiRow As DataRow = Nothing
 
@@ -737,15 +737,15 @@ Per_End:
         Dim objWorkRange As Object = Nothing
         Try
 
-            Dim intBeginColIndex As Integer = 4
-            Dim intBeginRowIndex As Integer = 6
+            Dim intBeginColIndex As Integer = CintMeisaiLeftCol
+            Dim intBeginRowIndex As Integer = CintMeisaiTopRow
 
             objWorkCells = objSheet.Cells
 
             objWorkBegin = objWorkCells(intBeginRowIndex, intBeginColIndex)
 
             ' Example: 10 rows of 15 columns give D6:R15. intBeginColIndex and intBeginRowIndex
-            ' must stay equal to CintMeisaiLeftCol and CintMeisaiTopRow.
+            ' are CintMeisaiLeftCol and CintMeisaiTopRow.
             objWorkFinal = objWorkCells(intBeginRowIndex + intRowCnt - 1, intBeginColIndex + objSet明細DT.GetLength(1) - 1)
             objWorkRange = objSheet.Range(objWorkBegin, objWorkFinal)
             objWorkRange.Value = objSet明細DT
