@@ -339,7 +339,6 @@ Public Class NGSNA120_EC0
     Private Sub Sub_Set_ExcelData(ByVal objSheets As Object, ByVal dttData As DataTable)
         Dim strSheetName As String = String.Empty
         Dim iRow As Integer
-        Dim iColIndex As Integer
         Dim iPage As Integer
         Dim iLen As Integer
         Dim dteBreakYMD As Date = Date.MinValue     '日付（日毎）
@@ -399,7 +398,6 @@ Public Class NGSNA120_EC0
                 Call Sub_Set_NewSheet(objSheets, strSheetName)
 
                 iRow = 1
-                iColIndex = 1
                 iPage = 1
 
                 'ヘッダーの作成 //IN:シート名，セルの位置，データテーブルの行オブジェクト
@@ -424,7 +422,6 @@ Public Class NGSNA120_EC0
                 Call Sub_Set_NewPage(objSheets, strSheetName, ((iPage - 1) * CintPageRowNum) + 1)
 
                 iRow = ((iPage - 1) * CintPageRowNum) + 1
-                iColIndex = 1
                 iLen = 0
 
                 'ヘッダーの作成 //IN:シート名，セルの位置，データテーブルの行オブジェクト
@@ -437,7 +434,6 @@ Public Class NGSNA120_EC0
             Call Sub_Set_明細行(aobjWork, iLen, dtrDR)
 
             iRow = iRow + 1
-            iColIndex = iColIndex + 1
             iLen = iLen + 1
 
 

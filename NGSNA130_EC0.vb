@@ -342,7 +342,6 @@ Per_End:
         '　備考：
         '***************************************************************************************************************
         Dim objWorkRows As Object = Nothing
-        Dim objWorkRange As Object = Nothing
         Dim dtm日付 As DateTime
         Try
             Dim List明細 As New List(Of Object())
@@ -560,10 +559,6 @@ Per_End:
         Finally
             Try
                 PobjEXCEL.Fnc_Release_Object(Of Object)(objWorkRows)
-            Catch ex As Exception
-            End Try
-            Try
-                PobjEXCEL.Fnc_Release_Object(Of Object)(objWorkRange)
             Catch ex As Exception
             End Try
         End Try
