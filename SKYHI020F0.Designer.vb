@@ -38,7 +38,7 @@ Partial Class SKYHI020F0
         Me.gcc購入先 = New GrapeCity.Win.Buttons.GcLabel()
         Me.gcc対象 = New GrapeCity.Win.Buttons.GcLabel()
         Me.gcc献立試案コード = New GrapeCity.Win.Buttons.GcLabel()
-        Me.cnt料理名 = New System.Windows.Forms.Panel()
+        Me.cnt購入先 = New System.Windows.Forms.Panel()
         Me.gcc印字する = New GrapeCity.Win.Buttons.GcRadioButton()
         Me.gcc印字しない = New GrapeCity.Win.Buttons.GcRadioButton()
         Me.cnt文字 = New System.Windows.Forms.Panel()
@@ -66,7 +66,7 @@ Partial Class SKYHI020F0
         CType(Me.gcn作成日年, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.cntBody.SuspendLayout()
         Me.cnt食品名表示.SuspendLayout()
-        Me.cnt料理名.SuspendLayout()
+        Me.cnt購入先.SuspendLayout()
         Me.cnt文字.SuspendLayout()
         CType(Me.gcnスケジュールNo, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.gcn対象コード, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -197,7 +197,7 @@ Partial Class SKYHI020F0
         Me.cntBody.Controls.Add(Me.gcc購入先)
         Me.cntBody.Controls.Add(Me.gcc対象)
         Me.cntBody.Controls.Add(Me.gcc献立試案コード)
-        Me.cntBody.Controls.Add(Me.cnt料理名)
+        Me.cntBody.Controls.Add(Me.cnt購入先)
         Me.cntBody.Controls.Add(Me.cnt文字)
         Me.cntBody.Controls.Add(Me.gcn作成日月)
         Me.cntBody.Controls.Add(Me.gcn作成日年)
@@ -313,14 +313,14 @@ Partial Class SKYHI020F0
         Me.gcc献立試案コード.TextHAlign = GrapeCity.Win.Common.TextHAlign.Left
         Me.gcc献立試案コード.TextVAlign = GrapeCity.Win.Common.TextVAlign.Center
         '
-        'cnt料理名
+        'cnt購入先
         '
-        Me.cnt料理名.Controls.Add(Me.gcc印字する)
-        Me.cnt料理名.Controls.Add(Me.gcc印字しない)
-        Me.cnt料理名.Location = New System.Drawing.Point(213, 105)
-        Me.cnt料理名.Name = "cnt料理名"
-        Me.cnt料理名.Size = New System.Drawing.Size(272, 25)
-        Me.cnt料理名.TabIndex = 11
+        Me.cnt購入先.Controls.Add(Me.gcc印字する)
+        Me.cnt購入先.Controls.Add(Me.gcc印字しない)
+        Me.cnt購入先.Location = New System.Drawing.Point(213, 105)
+        Me.cnt購入先.Name = "cnt購入先"
+        Me.cnt購入先.Size = New System.Drawing.Size(272, 25)
+        Me.cnt購入先.TabIndex = 11
         '
         'gcc印字する
         '
@@ -662,8 +662,8 @@ Partial Class SKYHI020F0
         Me.cntBody.ResumeLayout(False)
         Me.cnt食品名表示.ResumeLayout(False)
         Me.cnt食品名表示.PerformLayout()
-        Me.cnt料理名.ResumeLayout(False)
-        Me.cnt料理名.PerformLayout()
+        Me.cnt購入先.ResumeLayout(False)
+        Me.cnt購入先.PerformLayout()
         Me.cnt文字.ResumeLayout(False)
         Me.cnt文字.PerformLayout()
         CType(Me.gcnスケジュールNo, System.ComponentModel.ISupportInitialize).EndInit()
@@ -699,7 +699,7 @@ Partial Class SKYHI020F0
     Friend WithEvents gcnスケジュールNo As GrapeCity.Win.Editors.GcNumber
     Friend WithEvents gcc印字しない As GrapeCity.Win.Buttons.GcRadioButton
     Friend WithEvents gcc印字する As GrapeCity.Win.Buttons.GcRadioButton
-    Friend WithEvents cnt料理名 As System.Windows.Forms.Panel
+    Friend WithEvents cnt購入先 As System.Windows.Forms.Panel
     Friend WithEvents cnt文字 As System.Windows.Forms.Panel
     Friend WithEvents gcc対象 As GrapeCity.Win.Buttons.GcLabel
     Friend WithEvents gcc献立試案コード As GrapeCity.Win.Buttons.GcLabel

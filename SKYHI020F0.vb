@@ -252,12 +252,12 @@ Partial Public Class SKYHI020F0
                 Try
 
                     If sender Is gcn作成日年 Then
-                        If Fnc_CHK_印刷日年() <> SysConst.Returns.R_OK Then Exit Sub
+                        If Fnc_CHK_作成日年() <> SysConst.Returns.R_OK Then Exit Sub
                         gcn作成日月.Focus()
                     End If
 
                     If sender Is gcn作成日月 Then
-                        If Fnc_CHK_印刷日月() <> SysConst.Returns.R_OK Then Exit Sub
+                        If Fnc_CHK_作成日月() <> SysConst.Returns.R_OK Then Exit Sub
                         gcnスケジュールNo.Focus()
                     End If
 
@@ -453,9 +453,9 @@ Partial Public Class SKYHI020F0
 
 #Region " CHECK "
     Private Function Fnc_CHK_Body() As SysConst.Returns
-        If Fnc_CHK_印刷日年() <> SysConst.Returns.R_OK Then
+        If Fnc_CHK_作成日年() <> SysConst.Returns.R_OK Then
             Return SysConst.Returns.R_FAIL
-        ElseIf Fnc_CHK_印刷日月() <> SysConst.Returns.R_OK Then
+        ElseIf Fnc_CHK_作成日月() <> SysConst.Returns.R_OK Then
             Return SysConst.Returns.R_FAIL
         ElseIf Fnc_CHK_スケジュールNO() <> SysConst.Returns.R_OK Then
             Return SysConst.Returns.R_FAIL
@@ -469,7 +469,7 @@ Partial Public Class SKYHI020F0
     ''' <summary>
     ''' A year of 0 counts as not entered. Focus goes back to the field and no message is shown.
     ''' </summary>
-    Private Function Fnc_CHK_印刷日年() As SysConst.Returns
+    Private Function Fnc_CHK_作成日年() As SysConst.Returns
         Dim int年 As Integer = SysValope.ObjToInt(gcn作成日年.Value)
         If int年 = 0 Then
             gcn作成日年.Focus()
@@ -479,7 +479,7 @@ Partial Public Class SKYHI020F0
         End If
     End Function
 
-    Private Function Fnc_CHK_印刷日月() As SysConst.Returns
+    Private Function Fnc_CHK_作成日月() As SysConst.Returns
         Dim int月 As Integer = SysValope.ObjToInt(gcn作成日月.Value)
         If int月 = 0 Then
             gcn作成日月.Focus()
@@ -636,11 +636,11 @@ Partial Public Class SKYHI020F0
         Return SysConst.Returns.R_OK
     End Function
 
-    Private Function Fnc_DB_Get対象データ_詳細(ByRef dttData As DataTable, ByVal int学校コード As Integer) As SysConst.Returns
+    Private Function Fnc_DB_Get対象データ_詳細(ByRef dttData As DataTable, ByVal int試案コード As Integer) As SysConst.Returns
         Using objDB As New DataAccess(DataAccess.DBConnection.SQLServer)
             Using objParam As New DataParam_SQLServer
                 Call Sub_DB_SetParam(objParam)
-                objParam.Add_In("@i学校コード", SysValope.ObjToInt(int学校コード))
+                objParam.Add_In("@i学校コード", SysValope.ObjToInt(int試案コード))
                 Select Case objDB.SP_GetData("SKYHI020S300Get対象データ_詳細", objParam, dttData)
                     Case SysConst.Returns.R_OK
                     Case SysConst.Returns.R_NOTFOUND
@@ -735,7 +735,7 @@ Partial Public Class SKYHI020F0
                 gcnスケジュールNo.Enabled = True
                 gcn対象コード.Enabled = True
                 cnt文字.Enabled = True
-                cnt料理名.Enabled = True
+                cnt購入先.Enabled = True
                 cnt食品名表示.Enabled = True
                 gcbEXCEL表.Enabled = True
                 gcb終了.Enabled = True
@@ -750,7 +750,7 @@ Partial Public Class SKYHI020F0
                 gcnスケジュールNo.Enabled = False
                 gcn対象コード.Enabled = False
                 cnt文字.Enabled = False
-                cnt料理名.Enabled = False
+                cnt購入先.Enabled = False
                 cnt食品名表示.Enabled = False
                 gcbEXCEL表.Enabled = False
                 gcb終了.Enabled = False
