@@ -640,7 +640,7 @@ Partial Public Class SKYHI020F0
         Using objDB As New DataAccess(DataAccess.DBConnection.SQLServer)
             Using objParam As New DataParam_SQLServer
                 Call Sub_DB_SetParam(objParam)
-                objParam.Add_In("@i学校コード", SysValope.ObjToInt(int試案コード))
+                objParam.Add_In("@i学校コード", int試案コード)
                 Select Case objDB.SP_GetData("SKYHI020S300Get対象データ_詳細", objParam, dttData)
                     Case SysConst.Returns.R_OK
                     Case SysConst.Returns.R_NOTFOUND
@@ -704,7 +704,7 @@ Partial Public Class SKYHI020F0
                     m_month1 = objFDPARAF.PARMM1
                     m_year2 = objFDPARAF.PARYY2
                     m_month2 = objFDPARAF.PARMM2
-                    m_PtnKbn = SysValope.ObjToInt(objFDPARAF.PARTAISYOKBN)
+                    m_PtnKbn = objFDPARAF.PARTAISYOKBN
                     m_TAINM1 = objFDPARAF.PARTAISYORYAK1
                     m_TAINM2 = objFDPARAF.PARTAISYORYAK2
                     m_TAINM3 = objFDPARAF.PARTAISYORYAK3
