@@ -128,12 +128,12 @@ Partial Public Class SKYHI020F0
     End Sub
 
     ''' <summary>
-    ''' Runs for each key message passed up from child controls. A WM_SYSKEYDOWN whose WParam is 121
-    ''' (Keys.F10) closes the form through the same path as the end button.
+    ''' Runs for each key message passed up from child controls. A WM_SYSKEYDOWN whose WParam is
+    ''' Keys.F10 closes the form through the same path as the end button.
     ''' </summary>
     Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
         Const WM_SYSKEYDOWN = &H104
-        If m.WParam = CType(121, IntPtr) Then
+        If m.WParam = CType(Keys.F10, IntPtr) Then
             If Not isF10_Processed Then
                 If m.Msg = WM_SYSKEYDOWN Then
                     Call Sub_ACT_終了()
