@@ -478,16 +478,16 @@ Public Class NGSNA010F0
     '-------------------------------------------------------------------------------
     Private Sub Sub_ACT_検索()
         Dim _
-            hint1 As Returns_Search = Returns_Search.Err
+            enmRet As Returns_Search = Returns_Search.Err
 
         ' The list to open is chosen by ActiveControl, not by which control raised the event.
         If gcn学校コード Is ActiveControl Then
             Using objFDSCHOOLHD As ItsEntity.FDSCHOOLHD = New ItsEntity.FDSCHOOLHD
                 Using objSearch As Search = New Search()
-                    hint1 = objSearch.search学校一覧(objFDSCHOOLHD)
+                    enmRet = objSearch.search学校一覧(objFDSCHOOLHD)
                 End Using
 
-                If hint1 = Returns_Search.Success Then
+                If enmRet = Returns_Search.Success Then
                     ' The chosen code is checked again so that the name label is filled and focus
                     ' moves on only for a valid code.
                     gcn学校コード.Value = objFDSCHOOLHD.SCHCODE
@@ -501,10 +501,10 @@ Public Class NGSNA010F0
         ElseIf gcnグループコード Is ActiveControl Then
             Using objFDHOUKOK As ItsEntity.FDHOUKOK = New ItsEntity.FDHOUKOK
                 Using objSearch As Search = New Search()
-                    hint1 = objSearch.search報告書区分一覧(Cint報告書区分_グループ, objFDHOUKOK)
+                    enmRet = objSearch.search報告書区分一覧(Cint報告書区分_グループ, objFDHOUKOK)
                 End Using
 
-                If hint1 = Returns_Search.Success Then
+                If enmRet = Returns_Search.Success Then
                     gcnグループコード.Value = objFDHOUKOK.HOUCODE
                     If Fnc_CHK_グループコード(True) = Returns.Success Then
                         gcbExcel.Focus()
@@ -528,28 +528,28 @@ Public Class NGSNA010F0
             gcbExcel.Focus()
 
             Dim _
-                hint1 As Returns,
-                hint2 As Returns
+                blnRet注文書 As Returns,
+                blnRet根菜 As Returns
 
             ' The tables are disposed when these blocks end, so the export must finish with them
             ' inside.
             Using dttData As New DataTable
-                hint1 = Fnc_DB_Get給食会物資注文書(dttData)
+                blnRet注文書 = Fnc_DB_Get給食会物資注文書(dttData)
 
                 Using dttData2 As New DataTable
-                    hint2 = Fnc_DB_Get給食会物資注文書_根菜(dttData2)
+                    blnRet根菜 = Fnc_DB_Get給食会物資注文書_根菜(dttData2)
                     ' Both tables have already been filled, since both queries ran above. The "no
                     ' data" message appears only when both report NotFound. If either returns
                     ' Success, the export runs with both tables, even if one is empty or its read
                     ' failed. Any other combination, such as NotFound with Err, shows the
                     ' read-failure message.
-                    If hint1 = Returns.NotFound And hint2 = Returns.NotFound Then
+                    If blnRet注文書 = Returns.NotFound And blnRet根菜 = Returns.NotFound Then
                         'データが存在しない
                         MessageID = 1903
                         MessageItem2 = Me.Text
                         MessageDsp()
 
-                    ElseIf hint1 = Returns.Success Or hint2 = Returns.Success Then
+                    ElseIf blnRet注文書 = Returns.Success Or blnRet根菜 = Returns.Success Then
 
                         'データが存在する
                         Using objEXCEL As New NGSNA010_EC0
@@ -611,11 +611,11 @@ Public Class NGSNA010F0
 
     Private Function Fnc_CHK_学校コード() As Returns
         Dim _
-            hargint As Integer
+            int学校コード As Integer
 
-        hargint = ObjToInt(gcn学校コード.Value)
+        int学校コード = ObjToInt(gcn学校コード.Value)
 
-        If hargint = 0 Then
+        If int学校コード = 0 Then
             gcn学校コード.Focus()
             MessageID = 1902
             MessageItem1 = ("学校コード")
@@ -627,7 +627,7 @@ Public Class NGSNA010F0
         'コード存在チェック
         Using objFDSCHOOLHD As New ItsEntity.FDSCHOOLHD
             Using objCustom As New ItsCustom.Master
-                If objCustom.GetFDSCHOOLHD(hargint, objFDSCHOOLHD) <> Returns.Success Then
+                If objCustom.GetFDSCHOOLHD(int学校コード, objFDSCHOOLHD) <> Returns.Success Then
                     gcn学校コード.Focus()
                     MessageID = 1912
                     MessageItem1 = ("学校コード")
@@ -648,11 +648,11 @@ Public Class NGSNA010F0
     ''' </summary>
     Private Function Fnc_CHK_グループコード(ByVal blnMessage As Boolean) As Returns
         Dim _
-            hline As Integer
+            intグループコード As Integer
 
-        hline = ObjToInt(gcnグループコード.Value)
+        intグループコード = ObjToInt(gcnグループコード.Value)
 
-        If hline = 0 Then
+        If intグループコード = 0 Then
             gcnグループコード.Focus()
             If blnMessage Then
                 MessageID = 1902
@@ -668,7 +668,7 @@ Public Class NGSNA010F0
             Using objCustom As New ItsCustom.Master
                 ' Groups are looked up under 報告書区分 42, the same constant the search list uses, so
                 ' a searched code always passes this check.
-                If objCustom.GetFDHOUKOK(Cint報告書区分_グループ, hline, objFDHOUKOK) <> Returns.Success Then
+                If objCustom.GetFDHOUKOK(Cint報告書区分_グループ, intグループコード, objFDHOUKOK) <> Returns.Success Then
                     gcnグループコード.Focus()
                     If blnMessage Then
                         MessageID = 1912
@@ -702,8 +702,8 @@ Public Class NGSNA010F0
                 Call Sub_DB_SetParam(objParam)
 
                 Dim _
-                    strProgramID As String = "NGSNA010S000Get給食会物資注文書",
-                    blnRet As Returns = objDBAccess.SP_GetData(strProgramID, objParam, dttData)
+                    strProcName As String = "NGSNA010S000Get給食会物資注文書",
+                    blnRet As Returns = objDBAccess.SP_GetData(strProcName, objParam, dttData)
 
                 Return blnRet
             End Using
@@ -720,8 +720,8 @@ Public Class NGSNA010F0
             Sub_DB_SetParam(objParam)
 
             Dim _
-                strProgramID As String = "NGSNA010S100Get給食会物資注文書_根菜",
-                blnRet As Returns = objDBAccess.SP_GetData(strProgramID, objParam, dttData)
+                strProcName As String = "NGSNA010S100Get給食会物資注文書_根菜",
+                blnRet As Returns = objDBAccess.SP_GetData(strProcName, objParam, dttData)
             Return blnRet
         End Using
     End Function
@@ -734,7 +734,7 @@ Public Class NGSNA010F0
             int_コード As Integer = 0
 
         Dim _
-            dtm As Date
+            dtm対象年月 As Date
 
         ' The code sent is the school code for 区分 1, or the group code for 区分 2 with group input.
         ' Every other case, including 区分 3 and any unexpected value, sends 0.
@@ -754,15 +754,15 @@ Public Class NGSNA010F0
         ' The target month is sent as day 1 of the shown year and month, e.g. year field 2030 with
         ' month 4 gives the 1st of April 2030. If they cannot form a date, CdtmErr_日付 is sent
         ' instead of raising an error.
-        If V8IntTryToDate(ObjToInt(gcr対象年.Value), ObjToInt(gcr対象月.Value), 1, dtm) <> Returns.Success Then
-            dtm = CdtmErr_日付
+        If V8IntTryToDate(ObjToInt(gcr対象年.Value), ObjToInt(gcr対象月.Value), 1, dtm対象年月) <> Returns.Success Then
+            dtm対象年月 = CdtmErr_日付
         End If
 
         With objParam
             ' Clearing first keeps the parameter list to exactly these three inputs, even if the
             ' object was filled before.
             .Item.Clear()
-            .Add_In("@i対象年月", dtm)
+            .Add_In("@i対象年月", dtm対象年月)
             .Add_In("@i給食会コード", PobjWKFDPARAF.県給食会コード)
             .Add_In("@iコード", int_コード)
         End With
