@@ -186,7 +186,7 @@ Public Class NGSNA010F0
         ' events. isF10_Processed is cleared again after every previewed message.
         If m.WParam = CType(Keys.F10, System.IntPtr) _
         AndAlso isF10_Processed = False _
-        AndAlso m.Msg = CType(260, Integer) Then ' WM_SYSKEYDOWN
+        AndAlso m.Msg = 260 Then ' WM_SYSKEYDOWN
             Sub_ACT_終了()
         End If
         isF10_Processed = False
@@ -249,7 +249,7 @@ Public Class NGSNA010F0
                 Case 1
                     PobjTopControl = gcn学校コード
                 Case 2
-                    If PobjWKFDPARAF.グループ献立区分 = 1.ToString Then
+                    If PobjWKFDPARAF.グループ献立区分 = "1" Then
                         PobjTopControl = gcnグループコード
                     Else
                         PobjTopControl = gcbExcel
@@ -618,7 +618,7 @@ Public Class NGSNA010F0
         If int学校コード = 0 Then
             gcn学校コード.Focus()
             MessageID = 1902
-            MessageItem1 = ("学校コード")
+            MessageItem1 = "学校コード"
             MessageItem2 = Me.Text
             MessageDsp()
             Return Returns.Err
@@ -630,7 +630,7 @@ Public Class NGSNA010F0
                 If objCustom.GetFDSCHOOLHD(int学校コード, objFDSCHOOLHD) <> Returns.Success Then
                     gcn学校コード.Focus()
                     MessageID = 1912
-                    MessageItem1 = ("学校コード")
+                    MessageItem1 = "学校コード"
                     MessageItem2 = Me.Text
                     MessageDsp()
                     Return Returns.Err
@@ -656,7 +656,7 @@ Public Class NGSNA010F0
             gcnグループコード.Focus()
             If blnMessage Then
                 MessageID = 1902
-                MessageItem1 = ("グループコード")
+                MessageItem1 = "グループコード"
                 MessageItem2 = Me.Text
                 MessageDsp()
             End If
@@ -672,7 +672,7 @@ Public Class NGSNA010F0
                     gcnグループコード.Focus()
                     If blnMessage Then
                         MessageID = 1912
-                        MessageItem1 = ("グループコード")
+                        MessageItem1 = "グループコード"
                         MessageItem2 = Me.Text
                         MessageDsp()
                     End If
@@ -745,7 +745,7 @@ Public Class NGSNA010F0
                 ' グループ献立区分 is a string, so it is compared with "1". This test must match the ones
                 ' in Form_Load and Sub_SET_BVisible, or the code sent would come from a hidden
                 ' field.
-                If PobjWKFDPARAF.グループ献立区分 = 1.ToString Then
+                If PobjWKFDPARAF.グループ献立区分 = "1" Then
                     int_コード = ObjToInt(gcnグループコード.Value)
                 Else
                     int_コード = 0
@@ -827,7 +827,7 @@ Public Class NGSNA010F0
                 Return
 
             Case 2
-                If PobjWKFDPARAF.グループ献立区分 = 1.ToString Then
+                If PobjWKFDPARAF.グループ献立区分 = "1" Then
                     gcc発注区分リテラル.Visible = True
                     gcf対象区分見出し.Text = "ｸﾞﾙｰﾌﾟ"
                     gcf対象区分見出し.Visible = True
