@@ -556,7 +556,7 @@ Public Class NGSNA010F0
                             Dim _
                                 objヘッダー As New NGSNA010_EC0.clsヘッダー
 
-                            Dim hint As Returns = objEXCEL.Export(objヘッダー, dttData, dttData2)
+                            objEXCEL.Export(objヘッダー, dttData, dttData2)
                         End Using
 
                     Else
