@@ -545,7 +545,7 @@ Public Class NGSNA010F0
                     ' read-failure message.
                     If blnRet注文書 = Returns.NotFound And blnRet根菜 = Returns.NotFound Then
                         'データが存在しない
-                        MessageID = 1903
+                        MessageID = ID.I_1903
                         MessageItem2 = Me.Text
                         MessageDsp()
 
@@ -617,7 +617,7 @@ Public Class NGSNA010F0
 
         If int学校コード = 0 Then
             gcn学校コード.Focus()
-            MessageID = 1902
+            MessageID = ID.I_1902
             MessageItem1 = "学校コード"
             MessageItem2 = Me.Text
             MessageDsp()
@@ -655,7 +655,7 @@ Public Class NGSNA010F0
         If intグループコード = 0 Then
             gcnグループコード.Focus()
             If blnMessage Then
-                MessageID = 1902
+                MessageID = ID.I_1902
                 MessageItem1 = "グループコード"
                 MessageItem2 = Me.Text
                 MessageDsp()
