@@ -121,7 +121,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
         Dim objSheetCom1 As Object       'シート
         Dim objSheetCom2 As Object       'シート
         Dim objSheetCom3 As Object       'シート
-        Dim objSomeRangeObject3 As Object 'セルレンジ
+        Dim objRangeA1 As Object 'セルレンジ
 
         ' The result stays RetBatError until the very end. Every early Return below reports a
         ' failure, and only a run that reaches the last line reports RetNormal.
@@ -220,13 +220,13 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                     ' Leaves the first sheet and A1 selected, so the saved book opens there.
                     objSheetCom3 = objSheetsCom.Item(1)
                     objSheetCom3.Select()
-                    objSomeRangeObject3 = objSheetCom3.Range("A1")
-                    objSomeRangeObject3.Select()
+                    objRangeA1 = objSheetCom3.Range("A1")
+                    objRangeA1.Select()
                 Finally
                     '参照解放（エラーが起きても無視して終了）
                     Try
                         ' Each release has its own Try, so one failure does not skip the rest.
-                        PobjEXCEL.Fnc_Release_Object(objSomeRangeObject3)
+                        PobjEXCEL.Fnc_Release_Object(objRangeA1)
                     Catch ex As Exception
                     End Try
                     Try
@@ -414,16 +414,16 @@ Public Class NGSNA010_EC0 : Implements IDisposable
         Dim int出力ページ As Integer = 0
         '明細表示行
         Dim int現行数 As Integer = 0
-        '前データの単位項目内容保存
-        Dim str前単位 As String = "ERROR"
+        '前データの分類コード項目内容保存
+        Dim str前分類コード As String = "ERROR"
         '学校名共同調理場名
         Dim str分類名 As String = String.Empty
 
         For Each dtrDR As DataRow In dttData.Rows
 
             '明細の最大行数を超えていた場合
-            '前データの単位項目内容が"ERROR"または、現データの単位項目内容が前データの単位項目内容と一致しない場合に改ページ
-            If int現行数 = CintMeisaiRowNum Or (SysValope.ObjToStr(dtrDR("分類コード")).TrimEnd() <> str前単位 And str前単位 <> "ERROR") Then
+            '前データの分類コード項目内容が"ERROR"または、現データの分類コード項目内容が前データの分類コード項目内容と一致しない場合に改ページ
+            If int現行数 = CintMeisaiRowNum Or (SysValope.ObjToStr(dtrDR("分類コード")).TrimEnd() <> str前分類コード And str前分類コード <> "ERROR") Then
                 'ページの頭項目をセット
                 Call Sub_Set_ページ(objSheet, int出力ページ, str分類名, dttData.Rows(0))
                 'データ行をセット
@@ -444,7 +444,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                 End If
             Next
             ' Saved after the break check, trimmed like the value it is compared with.
-            str前単位 = SysValope.ObjToStr(dtrDR("分類コード")).TrimEnd()
+            str前分類コード = SysValope.ObjToStr(dtrDR("分類コード")).TrimEnd()
             str分類名 = SysValope.ObjToStr(dtrDR("分類名"))
             int現行数 += 1
         Next
@@ -479,8 +479,8 @@ Public Class NGSNA010_EC0 : Implements IDisposable
         Dim int出力ページ As Integer = 0
         '明細表示行
         Dim int現行数 As Integer = 0
-        '前データの単位項目内容保存
-        Dim str前単位 As String = "ERROR"
+        '前データの分類コード項目内容保存
+        Dim str前分類コード As String = "ERROR"
         '前データの物資コード項目内容保存
         Dim str前物資コード As String = "ERROR"
         '学校名共同調理場名
@@ -489,9 +489,9 @@ Public Class NGSNA010_EC0 : Implements IDisposable
         For Each dtrDR As DataRow In dttData.Rows
 
             '明細の最大行数を超えていた場合
-            '前データの単位項目内容が"ERROR"または、現データの単位項目内容が前データの単位項目内容と一致しない場合に改ページ
+            '前データの分類コード項目内容が"ERROR"または、現データの分類コード項目内容が前データの分類コード項目内容と一致しない場合に改ページ
             If int現行数 = CintMeisaiRowNum _
-                Or (SysValope.ObjToStr(dtrDR("分類コード")) <> str前単位 And str前単位 <> "ERROR") _
+                Or (SysValope.ObjToStr(dtrDR("分類コード")) <> str前分類コード And str前分類コード <> "ERROR") _
                 Or (SysValope.ObjToStr(dtrDR("物資コード")) <> str前物資コード And str前物資コード <> "ERROR") Then
 
                 'ページの頭項目をセット
@@ -513,7 +513,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                     End If
                 End If
             Next
-            str前単位 = SysValope.ObjToStr(dtrDR("分類コード"))
+            str前分類コード = SysValope.ObjToStr(dtrDR("分類コード"))
             str分類名 = SysValope.ObjToStr(dtrDR("分類名"))
             ' Saved after the break check, like the other two values.
             str前物資コード = SysValope.ObjToStr(dtrDR("物資コード"))
@@ -545,7 +545,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                               ByVal dtrDR As DataRow)
 
         Dim objRange As Object
-        Dim objSomeRangeObject As Object 'レンジの取得とデータ設定の為
+        Dim objRange2 As Object 'レンジの取得とデータ設定の為
         Dim intLine As Integer           'ライン数
         Dim intLineE As Integer          '終了ライン数
         Dim strGengo As String = String.Empty
@@ -567,15 +567,15 @@ Public Class NGSNA010_EC0 : Implements IDisposable
             intLine = CintPageRowNum * intPage + 1
             Try
                 objRange = objSheet.Rows("1:" & CintPageRowNum.ToString)
-                objSomeRangeObject = objSheet.Rows(intLine.ToString & ":" & intLine.ToString)
+                objRange2 = objSheet.Rows(intLine.ToString & ":" & intLine.ToString)
                 ' Copies the whole 25-row block of the first page, including formats, labels and
                 ' the J1 creation date. The destination is given as one row, and Excel expands it
                 ' to the size of the source.
-                objRange.Copy(objSomeRangeObject)
+                objRange.Copy(objRange2)
             Finally
                 '参照解放
                 Try
-                    PobjEXCEL.Fnc_Release_Object(objSomeRangeObject)
+                    PobjEXCEL.Fnc_Release_Object(objRange2)
                 Catch ex As Exception
                 End Try
                 Try
@@ -663,7 +663,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
                                   ByVal objSet明細DT As Object(,))
 
         Dim objRangeCells As Object
-        Dim objSomeRangeObject As Object 'レンジの取得とデータ設定の為
+        Dim objRangePut As Object 'レンジの取得とデータ設定の為
         Dim objStartCell As Object   'レンジの始点
         Dim objEndCell As Object     'レンジの終点
         Dim intCell As Integer       '列数
@@ -681,14 +681,14 @@ Public Class NGSNA010_EC0 : Implements IDisposable
             ' The range must match the array exactly: 18 rows by GetLength(1) columns. Page 1
             ' gives B33:M50.
             objEndCell = objRangeCells((intLine + CintMeisaiRowNum) - 1, (intCell + objSet明細DT.GetLength(1)) - 1)
-            objSomeRangeObject = objSheet.Range(objStartCell, objEndCell)
+            objRangePut = objSheet.Range(objStartCell, objEndCell)
             '範囲にコピー
-            objSomeRangeObject.Value = objSet明細DT
+            objRangePut.Value = objSet明細DT
             'コピーが完了すれば後処理
         Finally
             '参照解放（エラーが起きても無視して終了）
             Try
-                PobjEXCEL.Fnc_Release_Object(objSomeRangeObject)
+                PobjEXCEL.Fnc_Release_Object(objRangePut)
             Catch ex As Exception
             End Try
             Try
