@@ -586,7 +586,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
         End If
         '１ページ目以降は集計月と最初のヘッダーをコピーする そのうえでクリアされてしまった項目をセットする
         'ヘッダーをクリア
-        intLine = CintPageRowNum * intPage + 8
+        intLine = CintPageRowNum * intPage + CintMeisaiTopRow
         ' Clears the detail rows 25n+8 to 25n+25 (rows 33 to 50 for page 1). This removes the
         ' first page's details brought by the copy, and any template contents on the first page.
         intLineE = CintPageRowNum * intPage + CintPageRowNum
