@@ -136,8 +136,7 @@ Public Class NGSNA010_EC0 : Implements IDisposable
             objAppType = CreateObject("Excel.Application").GetType()
             'Excel開始処理
             If PobjEXCEL.StartUp() <> Returns.RetNormal Then
-                ' GetTypeFromProgID returns Nothing when Excel is not registered. That case is not
-                ' rejected here; Fnc_CHK_ExcelFile rejects it below.
+                ' CreateObject above throws when Excel is not registered; the outer Catch handles it.
                 Return Returns.RetBatError
             End If
             'EXCELファイル拡張子
