@@ -115,7 +115,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
         Dim objEXCELBook As Object = Nothing
         Dim objEXCELSheet As Object = Nothing
         Dim objEXCELSheets As Object = Nothing
-        Dim objEXCELSheets1 As Object = Nothing
+        Dim objEXCELSheet1 As Object = Nothing
         Dim objRange1 As Object = Nothing
         Dim strOrgExcelPath As String
         Dim strExcelPath As String
@@ -184,9 +184,9 @@ Public Class NGSNA110_EC0 : Implements IDisposable
 
                 Try
                     'EXCELを閉じる前に、先頭シートを選択し、セルポインタを先頭にする
-                    objEXCELSheets1 = objEXCELSheets.Item(1)
-                    objEXCELSheets1.Select()
-                    objRange1 = objEXCELSheets1.Range("A1")
+                    objEXCELSheet1 = objEXCELSheets.Item(1)
+                    objEXCELSheet1.Select()
+                    objRange1 = objEXCELSheet1.Range("A1")
                     objRange1.Select()
                 Finally
                     Try
@@ -194,7 +194,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
                     Catch ex As Exception
                     End Try
                     Try
-                        PobjEXCEL.Fnc_Release_Object(objEXCELSheets1, Excel.ReleaseCOM.FinalReleaseComObject)
+                        PobjEXCEL.Fnc_Release_Object(objEXCELSheet1, Excel.ReleaseCOM.FinalReleaseComObject)
                     Catch ex As Exception
                     End Try
                 End Try
@@ -301,9 +301,9 @@ Public Class NGSNA110_EC0 : Implements IDisposable
         ' column N blank in the detail rows.
         Dim strHead() As String = {"使用日付_月", "使用日付_日", "使用日付_曜日", "品名", "規格名", "小学校数量_整数部", "小学校数量_小数部", "中学校数量_整数部", "中学校数量_小数部", "合計数量_整数部", "合計数量_小数部", "単位", ""}
         Dim objSet明細DT(CintMeisaiRowNum - 1, strHead.Length - 1) As Object
-        Dim intLoop As Integer = 0 ' ループカウンター
+        Dim int出力ページ As Integer = 0 ' 出力ページ（シート上のブロック）
         Dim intMeisaiCnt As Integer = 0 ' 明細行カウンター
-        Dim intPage As Integer = 0 ' PAGEカウンター
+        Dim intPage業者毎 As Integer = 0 ' 業者毎PAGEカウンター
         Dim int業者 As Integer = -9
         Dim str業者名 As String = String.Empty
 
@@ -312,18 +312,18 @@ Public Class NGSNA110_EC0 : Implements IDisposable
             ' filled or when the supplier code differs from the previous row's. The -9 start value
             ' means no row has been seen yet, so the first row never causes a flush.
             If intMeisaiCnt = CintMeisaiRowNum Or (SysValope.ObjToInt(dtrDR("業者コード")) <> int業者 And int業者 <> -9) Then
-                intPage += 1              ' PAGEカウンターをプラス
-                ' intLoop is the physical 33-row block on the sheet, and intPage is the page
+                intPage業者毎 += 1              ' PAGEカウンターをプラス
+                ' int出力ページ is the physical 33-row block on the sheet, and intPage業者毎 is the page
                 ' number within the current supplier. The supplier name passed here is still the
                 ' previous row's, because it is only updated further down.
-                Sub_Set_ページ(objSheet, intLoop, intPage, str業者名, dttData.Rows(0))                  'ページ内容の作成部
-                Sub_Set_明細データ(objSheet, intLoop, objSet明細DT)                     '形成された明細表を描く
+                Sub_Set_ページ(objSheet, int出力ページ, intPage業者毎, str業者名, dttData.Rows(0))                  'ページ内容の作成部
+                Sub_Set_明細データ(objSheet, int出力ページ, objSet明細DT)                     '形成された明細表を描く
                 ReDim objSet明細DT(CintMeisaiRowNum - 1, strHead.Length - 1)      '初期化
-                intLoop += 1              ' ループのカウンターをプラス
+                int出力ページ += 1              ' 出力ページをプラス
                 intMeisaiCnt = 0
                 ' A new supplier restarts its own page numbering, so its first page is numbered 1.
                 If SysValope.ObjToInt(dtrDR("業者コード")) <> int業者 And int業者 <> -9 Then
-                    intPage = 0
+                    intPage業者毎 = 0
                 End If
             End If
 
@@ -349,10 +349,10 @@ Public Class NGSNA110_EC0 : Implements IDisposable
         ' value. An empty table writes nothing and leaves the template as it is. Rows(0) is then
         ' never read.
         If objSet明細DT(0, 0) Is Nothing = False Then
-            intPage += 1              ' PAGEカウンターをプラス
+            intPage業者毎 += 1              ' PAGEカウンターをプラス
             ' The month, center and school on every page always come from the first data row.
-            Sub_Set_ページ(objSheet, intLoop, intPage, str業者名, dttData.Rows(0))                  'ページ内容の作成部
-            Sub_Set_明細データ(objSheet, intLoop, objSet明細DT)                     '形成された明細表を描く
+            Sub_Set_ページ(objSheet, int出力ページ, intPage業者毎, str業者名, dttData.Rows(0))                  'ページ内容の作成部
+            Sub_Set_明細データ(objSheet, int出力ページ, objSet明細DT)                     '形成された明細表を描く
         End If
     End Sub
 
@@ -368,18 +368,18 @@ Public Class NGSNA110_EC0 : Implements IDisposable
     Private Sub Sub_Set_ページ(ByVal objSheet As Object, ByVal intPage As Integer, ByVal intPage業者毎 As Integer, ByVal str業者名 As String, ByVal dtrDR As DataRow)
         Dim int行 As Integer, int行END As Integer
         Dim objRange As Object = Nothing, objRange2 As Object = Nothing
-        Dim dt作成日付 As DateTime
+        Dim dt対象年月度 As DateTime
         Dim strGengoKJ As String = String.Empty  '元号(漢字)
         Dim strGengoN As String = String.Empty   '元号(英)
         Dim intYear As Integer = 0               '和暦:年
         Dim strGengoKN As String = String.Empty  '元号:カナ
 
         ' An unreadable month falls back to the fixed error date instead of stopping the output.
-        If SysValope.ObjTryToDate(dtrDR("対象年月度"), dt作成日付) <> Returns.Success Then
-            dt作成日付 = CdtmErr_日付
+        If SysValope.ObjTryToDate(dtrDR("対象年月度"), dt対象年月度) <> Returns.Success Then
+            dt対象年月度 = CdtmErr_日付
         End If
 
-        ItsCustom.Calendar.Get和暦情報(dt作成日付, strGengoKJ, strGengoN, intYear, strGengoKN)
+        ItsCustom.Calendar.Get和暦情報(dt対象年月度, strGengoKJ, strGengoN, intYear, strGengoKN)
 
         If intPage > 0 Then
             ' Every page after the first gets a copy of rows 1 to 33 of the template block. For
@@ -439,13 +439,13 @@ Public Class NGSNA110_EC0 : Implements IDisposable
             End Try
         End Try
 
-        '作成日付欄
+        '対象年月度欄
         int行 = CintPageRowNum * intPage + 2
         Try
             objRange = objSheet.Range("G" & int行.ToString)
             ' The leading apostrophe makes Excel store the era text as a string instead of trying
             ' to read it as a date.
-            objRange.Value = "'" & strGengoKJ & intYear.ToString("0") & "年" & dt作成日付.Month.ToString("0") & "月分"
+            objRange.Value = "'" & strGengoKJ & intYear.ToString("0") & "年" & dt対象年月度.Month.ToString("0") & "月分"
         Finally
             Try
                 PobjEXCEL.Fnc_Release_Object(objRange, Excel.ReleaseCOM.FinalReleaseComObject)
