@@ -64,7 +64,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
         Initialize()
     End Sub
 
-    'IDisposableInterFaceを适応してdisposeの配置ミス
+    'IDisposableInterFaceを適応してdisposeの配置ミス
     'を回避します。
     Private disposedValue As Boolean = False
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
@@ -348,7 +348,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
         ' After the loop, a partly filled page is written only if its first line holds a month
         ' value. An empty table writes nothing and leaves the template as it is. Rows(0) is then
         ' never read.
-        If objSet明細DT(0, 0) Is Nothing = False Then
+        If objSet明細DT(0, 0) IsNot Nothing Then
             intPage業者毎 += 1              ' PAGEカウンターをプラス
             ' The month, center and school on every page always come from the first data row.
             Sub_Set_ページ(objSheet, int出力ページ, intPage業者毎, str業者名, dttData.Rows(0))                  'ページ内容の作成部
@@ -499,7 +499,7 @@ Public Class NGSNA110_EC0 : Implements IDisposable
         Dim intCol As Integer
         Dim int行 As Integer
         Try
-            intCol = 2
+            intCol = CintMeisaiLeftCol
             ' The whole 26 by 13 array is written with one Range.Value assignment. For page index
             ' 1 that range is B41:N66. Unfilled array slots are Nothing and leave empty cells.
             int行 = (intPage * CintPageRowNum) + CintMeisaiTopRow
