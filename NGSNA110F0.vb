@@ -633,8 +633,8 @@ Public Class NGSNA110F0
                     Case SysConst.Returns.Success
 
                         Using MsClsObj As New NGSNA110_EC0
-                            Dim clsヘッダー As New NGSNA110_EC0.clsヘッダー
-                            Dim rtn2 As SysConst.Returns = MsClsObj.Export(clsヘッダー, MstblData)
+                            Dim objヘッダー As New NGSNA110_EC0.clsヘッダー
+                            Dim rtn2 As SysConst.Returns = MsClsObj.Export(objヘッダー, MstblData)
                             If rtn2 <> SysConst.Returns.Success Then
                             End If
                         End Using
