@@ -356,7 +356,6 @@ Public Class NGSNA110F0
         '   機能：パネルのフォーカス取得イベント
         '------------------------------------------------------------------------------ 
 
-        Dim frmObj As System.Windows.Forms.Form
         Dim frmCtrlObj As System.Windows.Forms.Control
 
         Try
@@ -364,8 +363,7 @@ Public Class NGSNA110F0
             If sender Is cntBody Then
                 ' IME errors are ignored here so the button state below is still set.
                 Try
-                    frmObj = Me
-                    frmCtrlObj = frmObj.ActiveControl
+                    frmCtrlObj = Me.ActiveControl
                     If frmCtrlObj IsNot Nothing Then
                         If GetType(EditBase).IsAssignableFrom(frmCtrlObj.GetType) Then
                             If frmCtrlObj.ImeMode <> ImeMode.Disable Then
@@ -748,8 +746,6 @@ Public Class NGSNA110F0
     End Function
 
     Private Function Fnc_CHK_グループコード(blnMessage As Boolean) As SysConst.Returns
-        ' Same report class as the group search list, so lookup and search see the same codes.
-        Dim shrInt報告書区分 As Integer = Cint報告書区分_グループ
         Dim shrIntGROSCHCODE As Integer = SysValope.ObjToInt(Me.gcnグループコード.Value)
 
         Me.gcrグループ名.Text = String.Empty
@@ -769,7 +765,8 @@ Public Class NGSNA110F0
 
         Using MsTblFDHOUKOK As New ItsEntity.FDHOUKOK,
               SlcObj As New ItsCustom.Master
-            If SlcObj.GetFDHOUKOK(shrInt報告書区分, shrIntGROSCHCODE, MsTblFDHOUKOK) Then
+            ' Same report class as the group search list, so lookup and search see the same codes.
+            If SlcObj.GetFDHOUKOK(Cint報告書区分_グループ, shrIntGROSCHCODE, MsTblFDHOUKOK) Then
                 If blnMessage Then
                     Me.gcnグループコード.Focus()
                     SysMsg.MessageID = 1912
@@ -971,7 +968,6 @@ Public Class NGSNA110F0
     ''' </summary>
     Private Sub Sub_DB_SetParam(ByRef objParam As DataParam_SQLServer)
         Dim intCode As Integer = 0
-        Dim intRowCode As Integer = 0
         Dim dtm対象年月 As Date
         Dim dtm作成日FR As Date
         Dim dtm作成日TO As Date
