@@ -102,8 +102,8 @@ Public Class NGSNA110F0
             SlcObj As New ItsCustom.Master
             ' True here means the parameter record could not be read; Form_Load then closes the
             ' form.
-            If SlcObj.GetFDPARAF(0, MsTblFDPARAF) Then
-                Return -1
+            If SlcObj.GetFDPARAF(Master.パラメータ取得区分.通常, MsTblFDPARAF) Then
+                Return SysConst.Returns.Err
             Else
                 PobjWKFDPARAF.発注対象区分 = MsTblFDPARAF.PARHACPTN
                 PobjWKFDPARAF.グループ献立区分 = MsTblFDPARAF.PARCTL
@@ -215,14 +215,14 @@ Public Class NGSNA110F0
 
     ''' <summary>
     ''' F10 is a system key, so Windows delivers it as WM_SYSKEYDOWN (&amp;H104) with virtual-key
-    ''' code 121 (VK_F10) rather than as a normal key-down. This override catches it on every key
+    ''' code Keys.F10 (121) rather than as a normal key-down. This override catches it on every key
     ''' message, not only while KeyPreview is on.
     ''' </summary>
     Protected Overrides Function ProcessKeyPreview(ByRef m As System.Windows.Forms.Message) As Boolean
         '------------------------------------------------------------------------------ 
         '   機能：F10 押下時の終了処理
         '------------------------------------------------------------------------------ 
-        If m.WParam = 121 _
+        If m.WParam = CType(Keys.F10, System.IntPtr) _
             AndAlso isF10_Processed = False _
             AndAlso m.Msg = &H104 Then
             Sub_ACT_終了()
@@ -240,7 +240,7 @@ Public Class NGSNA110F0
 
         Try
 
-            ' A non-zero result, such as the -1 from a failed parameter read, means startup
+            ' A non-zero result, such as Returns.Err from a failed parameter read, means startup
             ' failed. The flag is set before Close so FormClosing skips the confirmation.
             If Fnc_INI_Program() Then
                 FLG_終了確認不要 = True
@@ -640,7 +640,7 @@ Public Class NGSNA110F0
                         gcbExcel.Focus()
 
                     Case SysConst.Returns.DataEOF '発注対象0件時
-                        SysMsg.MessageID = 1903
+                        SysMsg.MessageID = SysMsg.ID.I_1903
                         SysMsg.MessageItem2 = Common.ProgramName
                         SysMsg.MessageDsp()
 
@@ -717,7 +717,7 @@ Public Class NGSNA110F0
 
         If shrIntSCHCODE = 0 Then '必須入力チェック
             Me.gcn学校コード.Focus()
-            SysMsg.MessageID = 1902
+            SysMsg.MessageID = SysMsg.ID.I_1902
             SysMsg.MessageItem1 = "学校コード"
             SysMsg.MessageItem2 = Common.ProgramName
             SysMsg.MessageDsp()
@@ -755,7 +755,7 @@ Public Class NGSNA110F0
             ' fill the default group's name without messages.
             If blnMessage Then
                 Me.gcnグループコード.Focus()
-                SysMsg.MessageID = 1902
+                SysMsg.MessageID = SysMsg.ID.I_1902
                 SysMsg.MessageItem1 = "グループコード"
                 SysMsg.MessageItem2 = Common.ProgramName
                 SysMsg.MessageDsp()
@@ -849,7 +849,7 @@ Public Class NGSNA110F0
             'FROM TO の大小チェック（True:チェックする　False:チェックしない）
             'TOの場合はTotalCHK = False
             Me.gcn対象業者コードTO.Focus()
-            SysMsg.MessageID = 1913
+            SysMsg.MessageID = SysMsg.ID.MSG_DATA_NOT_ACCORD_WITH_CONDITION
             SysMsg.MessageItem2 = Common.ProgramName
             SysMsg.MessageDsp()
             Return SysConst.Returns.TermCheck_NG
@@ -874,7 +874,7 @@ Public Class NGSNA110F0
         If shrInt作成日FR日 = 0 Then
             '未入力チェック
             Me.gcn作成日FR.Focus()
-            SysMsg.MessageID = 1902
+            SysMsg.MessageID = SysMsg.ID.I_1902
             SysMsg.MessageItem1 = "作成日"
             SysMsg.MessageItem2 = Common.ProgramName
             SysMsg.MessageDsp()
@@ -909,7 +909,7 @@ Public Class NGSNA110F0
         If shrInt作成日TO日 = 0 Then
             '未入力チェック
             Me.gcn作成日TO.Focus()
-            SysMsg.MessageID = 1902
+            SysMsg.MessageID = SysMsg.ID.I_1902
             SysMsg.MessageItem1 = "作成日"
             SysMsg.MessageItem2 = Common.ProgramName
             SysMsg.MessageDsp()
@@ -925,7 +925,7 @@ Public Class NGSNA110F0
             'FROM TO の大小チェック（True:チェックする　False:チェックしない）
             'TOの場合はTotalCHK = False
             Me.gcn作成日FR.Focus()
-            SysMsg.MessageID = 1913
+            SysMsg.MessageID = SysMsg.ID.MSG_DATA_NOT_ACCORD_WITH_CONDITION
             SysMsg.MessageItem2 = Common.ProgramName
             SysMsg.MessageDsp()
             Return SysConst.Returns.TermCheck_NG
@@ -1011,9 +1011,9 @@ Public Class NGSNA110F0
         End If
 
         '食品名表示
-        int食品名表示 = 0
+        int食品名表示 = 食品名表示.正式名
         If grb略名.Checked Then
-            int食品名表示 = 1
+            int食品名表示 = 食品名表示.略名
         End If
 
         ' Cleared first so only the seven parameters below are sent.
