@@ -279,7 +279,7 @@ Public Class NGSNA110F0
                     PobjTopControl = Me.gcn学校コード
                 Case 2
                     ' グループ献立区分 is a String, so it is compared with the text "1".
-                    If PobjWKFDPARAF.グループ献立区分 = 1.ToString Then
+                    If PobjWKFDPARAF.グループ献立区分 = "1" Then
                         PobjTopControl = Me.gcnグループコード
                     End If
             End Select
@@ -983,7 +983,7 @@ Public Class NGSNA110F0
             Case 1  '学校
                 intCode = SysValope.ObjToInt(Me.gcn学校コード.Value)
             Case 2
-                If PobjWKFDPARAF.グループ献立区分 = 1.ToString Then
+                If PobjWKFDPARAF.グループ献立区分 = "1" Then
                     intCode = SysValope.ObjToInt(Me.gcnグループコード.Value)
                 End If
         End Select
@@ -1093,7 +1093,7 @@ Public Class NGSNA110F0
                 Me.gcn学校コード.Enabled = True
 
             Case 2
-                If PobjWKFDPARAF.グループ献立区分 = 1.ToString Then
+                If PobjWKFDPARAF.グループ献立区分 = "1" Then
                     Me.gcc発注区分リテラル.Visible = True
                     Me.gcf対象区分見出し.Text = "ｸﾞﾙｰﾌﾟ"
                     Me.gcf対象区分見出し.Visible = True
