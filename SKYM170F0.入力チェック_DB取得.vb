@@ -200,17 +200,17 @@ Partial Public Class SKYM170F0
     ''' <returns>Returns値</returns>
     Private Function Fnc_CHK_学校コード() As Returns
 
-        Dim strタイプ As Integer = ObjToInt(gcn学校コード.Value)
+        Dim int学校コード As Integer = ObjToInt(gcn学校コード.Value)
 
         ' The center, elementary and junior-high total codes only set a fixed label. They skip the
         ' existence check, the pattern check and the name lookup.
-        If strタイプ = CInt(学校コード.センター) Then
+        If int学校コード = CInt(学校コード.センター) Then
             gct印刷学校名.Text = "センター合計"
 
-        ElseIf strタイプ = CInt(学校コード.小学校) Then
+        ElseIf int学校コード = CInt(学校コード.小学校) Then
             gct印刷学校名.Text = "小学校合計"
 
-        ElseIf strタイプ = CInt(学校コード.中学校) Then
+        ElseIf int学校コード = CInt(学校コード.中学校) Then
             gct印刷学校名.Text = "中学校合計"
 
         Else
@@ -221,7 +221,7 @@ Partial Public Class SKYM170F0
             End If
             ' 選択されたパターンが「中学校コード」の場合、小中学校以外の学校コードをはじく
             If m_ptn_KBN = "1" Then
-                Select Case ObjToInt(strタイプ.ToString.Substring(0, 1))
+                Select Case ObjToInt(int学校コード.ToString.Substring(0, 1))
                     Case CInt(学校タイプ.小学校), CInt(学校タイプ.中学校), CInt(学校タイプ.給食センター)
                     Case Else
                         gcn学校コード.Focus()
@@ -229,7 +229,7 @@ Partial Public Class SKYM170F0
                         Return Returns.RetFailure
                 End Select
             End If
-            gct印刷学校名.Text = Fnc_Get_学校名(strタイプ)
+            gct印刷学校名.Text = Fnc_Get_学校名(int学校コード)
         End If
 
         ' The center name is set only when every earlier check has passed.

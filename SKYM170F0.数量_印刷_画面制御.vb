@@ -53,8 +53,8 @@ Partial Public Class SKYM170F0
                         Case SysConst.Returns.OK
 
                             '学校区分の取得
-                            Dim key As Integer = ItsAppBase.SysValope.ObjToInt(gcn学校コード.Value)
-                            学校区分 = ItsAppBase.SysValope.ObjToInt(key.ToString.Substring(0, 1))
+                            Dim int学校コード As Integer = ItsAppBase.SysValope.ObjToInt(gcn学校コード.Value)
+                            学校区分 = ItsAppBase.SysValope.ObjToInt(int学校コード.ToString.Substring(0, 1))
 
                             ' Staff modes other than 0 and 1 leave every count at the zero set
                             ' before the query.
@@ -89,13 +89,13 @@ Partial Public Class SKYM170F0
                                 ' In staff mode 1, staff counts (NINZU7) build up over the rows in
                                 ' the order they arrive, and are only added to target 4. Rows that
                                 ' come after the target 4 row are left out of that sum.
-                                Dim i教員数 As Integer = 0
+                                Dim int教員数計 As Integer = 0
                                 For Each Row As DataRow In dtD数量.Rows
                                     Select Case ItsAppBase.SysValope.ObjToInt(Row.Item("SDKTAIKB"))
                                         Case 1
                                             対象人数1 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU"))
                                             対象人数1_牛乳除去 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU_JO"))
-                                            i教員数 = i教員数 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
+                                            int教員数計 = int教員数計 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
                                         Case 2
                                             対象人数2 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU"))
                                             対象人数2_牛乳除去 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU_JO"))
@@ -106,19 +106,19 @@ Partial Public Class SKYM170F0
                                             学年人数5 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU5"))
                                             学年人数6 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU6"))
                                             教員数 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
-                                            i教員数 = i教員数 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
+                                            int教員数計 = int教員数計 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
                                         Case 3
                                             対象人数3 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU"))
                                             対象人数3_牛乳除去 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU_JO"))
-                                            i教員数 = i教員数 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
+                                            int教員数計 = int教員数計 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
                                         Case 4
                                             ' The target 4 row's own staff count is added before
                                             ' the assignment, so it is included. For example,
                                             ' NINZU7 of 2, 3, 1 and 4 for targets 1 to 4 gives 10.
                                             ' A target 4 NINZU of 50 then becomes 60.
-                                            i教員数 = i教員数 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
-                                            対象人数4 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU")) + i教員数
-                                            対象人数4_牛乳除去 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU_JO")) + i教員数
+                                            int教員数計 = int教員数計 + ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU7"))
+                                            対象人数4 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU")) + int教員数計
+                                            対象人数4_牛乳除去 = ItsAppBase.SysValope.ObjToInt(Row.Item("NINZU_JO")) + int教員数計
                                     End Select
                                 Next
                             End If
@@ -223,8 +223,8 @@ Partial Public Class SKYM170F0
         Me.gct印刷ｾﾝﾀｰ名.Text = String.Empty
     End Sub
     Private Sub Sub_CLR_Body_INIT()
-        Dim SCHNO As Integer
-        Dim StrTmp As String
+        Dim int試案コード As Integer
+        Dim str年月 As String
 
         'パラメータマスタから年月、センター名等をセットする
         Using objMaster As New ItsCustom.Master
@@ -250,15 +250,15 @@ Partial Public Class SKYM170F0
         End Using
 
         'スケジュールNo取得
-        StrTmp = String.Empty
+        str年月 = String.Empty
         ' The key is the latest year followed by a two-digit month. Month 4 adds "04", while the
         ' year is not padded.
-        StrTmp = m_year2 & m_month2.ToString("00")
-        Sub_Get試案コード(StrTmp, 1, SCHNO)
+        str年月 = m_year2 & m_month2.ToString("00")
+        Sub_Get試案コード(str年月, 1, int試案コード)
 
-        ' The displayed schedule number is whatever SCHNO holds after the lookup. It is 0 if the
+        ' The displayed schedule number is whatever int試案コード holds after the lookup. It is 0 if the
         ' lookup leaves it unchanged.
-        gcnスケジュールNo.Value = SCHNO
+        gcnスケジュールNo.Value = int試案コード
 
     End Sub
     ''' <summary>

@@ -558,17 +558,17 @@ Partial Public Class SKYM170F0
     '-------------------------------------------------------------------------------   
     Private Sub Sub_ACT_検索()
         Dim enmRet As Returns_Search = Returns_Search.データ無し
-        Dim intNo As Integer
-        Dim strBui As String
-        Dim intCod As String
+        Dim int試案コード As Integer
+        Dim str試案名 As String
+        Dim str年月 As String
         ' The field to search is chosen by the focused control, not by the sender of the
         ' double-click.
         If Me.ActiveControl Is Me.gcnスケジュールNo Then
             Using objSearch As New Search
-                enmRet = objSearch.search献立試案一覧(0, 0, intNo, strBui, intCod)
+                enmRet = objSearch.search献立試案一覧(0, 0, int試案コード, str試案名, str年月)
             End Using
             If enmRet = Returns_Search.正常終了 Then
-                Me.gcnスケジュールNo.Value = intNo
+                Me.gcnスケジュールNo.Value = int試案コード
                 ' The check is run for its side effect of filling the dates from the chosen plan.
                 ' Its result is not used.
                 Call Fnc_CHK_スケジュールNO(True)
@@ -609,7 +609,7 @@ Partial Public Class SKYM170F0
                 Call Sub_Enabled_Control(実行モード.印刷)
 
                 Using dtb対象データ As New DataTable
-                    Using dtb対象データ_ As New DataTable
+                    Using dtb対象データ_詳細 As New DataTable
 
                         Dim intRet_1 As Returns
 
@@ -619,7 +619,7 @@ Partial Public Class SKYM170F0
                         Select Case enmReturns
                             Case Returns.正常終了
                                 '印刷データ詳細読込
-                                enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_)
+                                enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_詳細)
                                 If enmReturns = Returns.RetFailure Then
                                     MessageID = 2013
                                     MessageItem1 = "印刷データの読込"
@@ -652,7 +652,7 @@ Partial Public Class SKYM170F0
 
                                         .職員区分 = ObjToInt(Me.m_職員量区分)
 
-                                        intRet_1 = obj帳票.Export(obj帳票クラス, dtb対象データ, dtb対象データ_)
+                                        intRet_1 = obj帳票.Export(obj帳票クラス, dtb対象データ, dtb対象データ_詳細)
 
                                         If intRet_1 <> Returns.正常終了 Then
                                             '印刷に失敗した時の処理
@@ -698,7 +698,7 @@ Partial Public Class SKYM170F0
             Try
 
                 Using dtb対象データ As New DataTable
-                    Using dtb対象データ_ As New DataTable
+                    Using dtb対象データ_詳細 As New DataTable
 
                         ' The print table is filled by one of the pattern builders below, from the
                         ' summary table and the detail table.
@@ -711,7 +711,7 @@ Partial Public Class SKYM170F0
                             Select Case enmReturns
                                 Case Returns.正常終了
                                     '印刷データ詳細読込
-                                    enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_)
+                                    enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_詳細)
                                     If enmReturns = Returns.RetFailure Then
                                         MessageID = 2013
                                         MessageItem1 = "印刷データの読込"
@@ -723,9 +723,9 @@ Partial Public Class SKYM170F0
                                     ' load. Any other value would leave the print table empty.
                                     Select Case ObjToInt(Me.m_ptn_KBN)
                                         Case 0
-                                            Call Sub_Creat_帳票データ_0(dtb対象データ, dtb対象データ_, dtb印刷)
+                                            Call Sub_Creat_帳票データ_0(dtb対象データ, dtb対象データ_詳細, dtb印刷)
                                         Case 1
-                                            Call Sub_Creat_帳票データ_1(dtb対象データ, dtb対象データ_, dtb印刷)
+                                            Call Sub_Creat_帳票データ_1(dtb対象データ, dtb対象データ_詳細, dtb印刷)
                                     End Select
 
                                     ' Exit Sub still runs the Finally (unlock and focus) but skips
