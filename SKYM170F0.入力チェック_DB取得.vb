@@ -71,8 +71,6 @@ Partial Public Class SKYM170F0
 
         Using dbAcc As New DataAccess
             Using prmData As DataParam_SQLServer = New DataParam_SQLServer
-                Dim str対象タイプ As String = String.Empty
-                Dim str対象コード As String = String.Empty
 
                 ' パラメータ設定
                 Dim strFR As String() = New String(4) {}
@@ -455,8 +453,6 @@ Partial Public Class SKYM170F0
 
 #Region "<< Update関連関数 >>"
     Private Sub Sub_DB_SetParam(ByRef objParam As DataParam_SQLServer)
-        Dim strDateTo As String = String.Empty
-        Dim strDateFr As String = String.Empty
         Dim strFR As String() = New String(4) {}
         Dim dtmFr As Date
         Dim strTO As String() = New String(4) {}

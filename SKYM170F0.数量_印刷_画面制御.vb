@@ -250,7 +250,6 @@ Partial Public Class SKYM170F0
         End Using
 
         'スケジュールNo取得
-        str年月 = String.Empty
         ' The key is the latest year followed by a two-digit month. Month 4 adds "04", while the
         ' year is not padded.
         str年月 = m_year2 & m_month2.ToString("00")
