@@ -26,7 +26,7 @@ Partial Public Class SKYM170F0
                 ' The pattern class is kept as a string from the parameter master and is converted
                 ' to a number only here.
                 Param.Add_In("@iパターン区分", ItsAppBase.SysValope.ObjToInt(m_ptn_KBN))
-                Param.Add_In("@i職員区分", ItsAppBase.SysValope.ObjToInt(m_職員量区分))
+                Param.Add_In("@i職員区分", m_職員量区分)
 
                 Using dtD数量 As New DataTable
                     ' Every count is reset before the query, so a day without rows, or a failed
@@ -238,7 +238,7 @@ Partial Public Class SKYM170F0
                     m_year2 = objFDPARAF.PARYY2
                     m_month2 = objFDPARAF.PARMM2
                     m_centerName = objFDPARAF.PARCNAME
-                    m_職員量区分 = ItsAppBase.SysValope.ObjToInt(objFDPARAF.PARCKUBUN)
+                    m_職員量区分 = objFDPARAF.PARCKUBUN
                     m_ptn_KBN = objFDPARAF.PARTAISYOKBN
                     m_税率 = objFDPARAF.PARSZEIRITU
                     対象名1 = objFDPARAF.PARTAISYORYAK1

@@ -650,7 +650,7 @@ Partial Public Class SKYM170F0
                                         ' 0.
                                         .学校区分 = ObjToInt(ObjToInt(gcn学校コード.Value).ToString.Substring(0, 1))
 
-                                        .職員区分 = ObjToInt(Me.m_職員量区分)
+                                        .職員区分 = Me.m_職員量区分
 
                                         intRet_1 = obj帳票.Export(obj帳票クラス, dtb対象データ, dtb対象データ_詳細)
 
