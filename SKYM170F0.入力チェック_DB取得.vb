@@ -83,7 +83,7 @@ Partial Public Class SKYM170F0
                 strFR(3) = "/"
                 strFR(4) = gcn印刷範囲日FR.Value
                 If SysValope.ObjTryToDate(String.Concat(strFR), dtmFrom) <> Returns.RetSuccess Then
-                    dtmFrom = #1/1/1900#
+                    dtmFrom = CdtmErr_日付
                 End If
 
                 Dim strTO As String() = New String(4) {}
@@ -93,7 +93,7 @@ Partial Public Class SKYM170F0
                 strTO(3) = "/"
                 strTO(4) = gcn印刷範囲日TO.Value
                 If SysValope.ObjTryToDate(String.Concat(strTO), dtmTo) <> Returns.RetSuccess Then
-                    dtmTo = #1/1/1900#
+                    dtmTo = CdtmErr_日付
                 End If
 
                 prmData.Add_In("@i試案コード", ObjToInt(gcnスケジュールNo.Value))
@@ -466,7 +466,7 @@ Partial Public Class SKYM170F0
         strFR(3) = "/"
         strFR(4) = gcn印刷範囲日FR.Value
         If SysValope.ObjTryToDate(String.Concat(strFR), dtmFr) <> Returns.RetSuccess Then
-            dtmFr = #1/1/1900#
+            dtmFr = CdtmErr_日付
         End If
 
         strTO(0) = gcn摘要日年.Value
@@ -476,7 +476,7 @@ Partial Public Class SKYM170F0
         strTO(4) = gcn印刷範囲日TO.Value
 
         If SysValope.ObjTryToDate(String.Concat(strTO), dtmTO) <> Returns.RetSuccess Then
-            dtmTO = #1/1/1900#
+            dtmTO = CdtmErr_日付
         End If
 
         ' Clearing first keeps the parameters from being added twice if the same object is filled

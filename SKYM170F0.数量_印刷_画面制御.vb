@@ -12,7 +12,7 @@ Partial Public Class SKYM170F0
         Dim dtmSIMYMD As Date
         ' An unreadable SIMYMD does not stop the query. It runs with 1900-01-01 as the date
         ' instead.
-        If ItsAppBase.SysValope.ObjTryToDate(objRow.Item("SIMYMD"), dtmSIMYMD) <> SysConst.Returns.OK Then dtmSIMYMD = #1/1/1900#
+        If ItsAppBase.SysValope.ObjTryToDate(objRow.Item("SIMYMD"), dtmSIMYMD) <> SysConst.Returns.OK Then dtmSIMYMD = CdtmErr_日付
 
         Using Data As New DataAccess
             Using Param As New DataParam_SQLServer

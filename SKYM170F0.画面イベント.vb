@@ -290,8 +290,8 @@ Partial Public Class SKYM170F0
     '-------------------------------------------------------------------------------
     Protected Overrides Function ProcessKeyPreview(ByRef m As System.Windows.Forms.Message) As Boolean
         'F10キー押下（終了処理）
-        If m.WParam = CType(121, System.IntPtr) Then
-            ' WParam 121 is the virtual-key code of F10. It is checked here because Windows sends
+        If m.WParam = CType(Keys.F10, System.IntPtr) Then
+            ' WParam is compared with F10's virtual-key code. It is checked here because Windows sends
             ' F10 as a system key, which the shortcut component alone does not cover.
             If Not isF10_Processed Then
                 ' 260 is WM_SYSKEYDOWN, so closing fires once, on the key-down, and not again on
@@ -663,7 +663,7 @@ Partial Public Class SKYM170F0
 
                             ' As on the print path, no data and a read error get their messages.
                             Case Returns.印刷データ無し
-                                MessageID = 1903
+                                MessageID = ID.I_1903
                                 MessageItem2 = ProgramName
                                 MessageDsp()
                             Case Else
@@ -736,7 +736,7 @@ Partial Public Class SKYM170F0
                                 ' The no-data case and a read error get different messages. Only
                                 ' 正常終了 reaches printing.
                                 Case Returns.印刷データ無し
-                                    MessageID = 1903
+                                    MessageID = ID.I_1903
                                     MessageItem2 = ProgramName
                                     MessageDsp()
                                 Case Else
@@ -879,7 +879,7 @@ Partial Public Class SKYM170F0
                                 ' An unreadable date falls back to the fixed default date, so the
                                 ' year, month and day fields are filled from it instead of being
                                 ' left blank.
-                                Dat = #1/1/1900#
+                                Dat = CdtmErr_日付
                             End If
 
                             Me.gcn摘要日年.Value = Dat.Year
@@ -887,7 +887,7 @@ Partial Public Class SKYM170F0
                             Me.gcn印刷範囲日FR.Value = Dat.Day
 
                             If ObjTryToDate(dr2("SIAYMD"), Dat) <> Returns.正常終了 Then
-                                Dat = #1/1/1900#
+                                Dat = CdtmErr_日付
                             End If
                             Me.gcn印刷範囲日TO.Value = Dat.Day
                         End If
@@ -942,7 +942,7 @@ Partial Public Class SKYM170F0
 
                                 Dim Dat As Date
                                 If ObjTryToDate(dr1("SIAYMD"), Dat) <> Returns.正常終了 Then
-                                    Dat = #1/1/1900#
+                                    Dat = CdtmErr_日付
                                 End If
 
                                 Me.gcn摘要日年.Value = Dat.Year
@@ -950,7 +950,7 @@ Partial Public Class SKYM170F0
                                 Me.gcn印刷範囲日FR.Value = Dat.Day
 
                                 If ObjTryToDate(dr2("SIAYMD"), Dat) <> Returns.正常終了 Then
-                                    Dat = #1/1/1900#
+                                    Dat = CdtmErr_日付
                                 End If
                                 Me.gcn印刷範囲日TO.Value = Dat.Day
 
