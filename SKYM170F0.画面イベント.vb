@@ -301,8 +301,7 @@ Partial Public Class SKYM170F0
                 End If
             End If
         End If
-        ' Nothing assigned to a Boolean is False, so the flag is cleared after every message.
-        isF10_Processed = Nothing
+        isF10_Processed = False
         Return MyBase.ProcessKeyPreview(m)
     End Function
 
