@@ -27,8 +27,8 @@ Partial Public Class SKYM170F0
     Public Property 対象人数3 As Integer
     Public Property 対象人数4 As Integer
     ''' <summary>
-    ''' Milk-free headcounts exist only for groups 1 and 2. Groups 3 and 4 have no matching
-    ''' property, so there is nowhere to record a milk-free count for them.
+    ''' Milk-free headcounts for groups 1 and 2. Those for groups 3 and 4 are declared in
+    ''' SKYM170F0.画面イベント.vb, with their fields in SKYM170F0.vb.
     ''' </summary>
     Public Property 対象人数1_牛乳除去 As Integer
     Public Property 対象人数2_牛乳除去 As Integer

@@ -28,7 +28,6 @@ Partial Public Class SKYM170F0
     '抽出条件キー項目
 
     '対象人数３．牛乳除去
-    '対象人数３．牛乳除去
     Public Property 対象人数3_牛乳除去() As Integer
         Get
             Return _対象人数3_牛乳除去
@@ -37,7 +36,6 @@ Partial Public Class SKYM170F0
             _対象人数3_牛乳除去 = Value
         End Set
     End Property
-    '対象人数４．牛乳除去
     '対象人数４．牛乳除去
     Public Property 対象人数4_牛乳除去() As Integer
         Get
@@ -48,7 +46,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '人数合計
-    '人数合計
     Public Property 人数合計() As Decimal
         Get
             Return _人数合計
@@ -57,7 +54,6 @@ Partial Public Class SKYM170F0
             _人数合計 = Value
         End Set
     End Property
-    '学年人数１
     '学年人数１
     Public Property 学年人数1() As Integer
         Get
@@ -68,7 +64,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '学年人数２
-    '学年人数２
     Public Property 学年人数2() As Integer
         Get
             Return _学年人数2
@@ -77,7 +72,6 @@ Partial Public Class SKYM170F0
             _学年人数2 = Value
         End Set
     End Property
-    '学年人数３
     '学年人数３
     Public Property 学年人数3() As Integer
         Get
@@ -88,7 +82,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '学年人数４
-    '学年人数４
     Public Property 学年人数4() As Integer
         Get
             Return _学年人数4
@@ -98,7 +91,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '学年人数５
-    '学年人数５
     Public Property 学年人数5() As Integer
         Get
             Return _学年人数5
@@ -107,7 +99,6 @@ Partial Public Class SKYM170F0
             _学年人数5 = Value
         End Set
     End Property
-    '学年人数６
     '学年人数６
     Public Property 学年人数6() As Integer
         Get
@@ -119,7 +110,6 @@ Partial Public Class SKYM170F0
     End Property
 
     '教員数
-    '教員数
     Public Property 教員数() As Integer
         Get
             Return _教員数
@@ -129,7 +119,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
 
-    '学校区分
     '学校区分
     Public Property 学校区分() As Integer
         Get
