@@ -71,8 +71,6 @@ Partial Public Class SKYM170F0
 
         Using dbAcc As New DataAccess
             Using prmData As DataParam_SQLServer = New DataParam_SQLServer
-                Dim str対象タイプ As String = String.Empty
-                Dim str対象コード As String = String.Empty
 
                 ' パラメータ設定
                 Dim strFR As String() = New String(4) {}
@@ -85,7 +83,7 @@ Partial Public Class SKYM170F0
                 strFR(3) = "/"
                 strFR(4) = gcn印刷範囲日FR.Value
                 If SysValope.ObjTryToDate(String.Concat(strFR), dtmFrom) <> Returns.RetSuccess Then
-                    dtmFrom = #1/1/1900#
+                    dtmFrom = CdtmErr_日付
                 End If
 
                 Dim strTO As String() = New String(4) {}
@@ -95,7 +93,7 @@ Partial Public Class SKYM170F0
                 strTO(3) = "/"
                 strTO(4) = gcn印刷範囲日TO.Value
                 If SysValope.ObjTryToDate(String.Concat(strTO), dtmTo) <> Returns.RetSuccess Then
-                    dtmTo = #1/1/1900#
+                    dtmTo = CdtmErr_日付
                 End If
 
                 prmData.Add_In("@i試案コード", ObjToInt(gcnスケジュールNo.Value))
@@ -200,17 +198,17 @@ Partial Public Class SKYM170F0
     ''' <returns>Returns値</returns>
     Private Function Fnc_CHK_学校コード() As Returns
 
-        Dim strタイプ As Integer = ObjToInt(gcn学校コード.Value)
+        Dim int学校コード As Integer = ObjToInt(gcn学校コード.Value)
 
         ' The center, elementary and junior-high total codes only set a fixed label. They skip the
         ' existence check, the pattern check and the name lookup.
-        If strタイプ = CInt(学校コード.センター) Then
+        If int学校コード = CInt(学校コード.センター) Then
             gct印刷学校名.Text = "センター合計"
 
-        ElseIf strタイプ = CInt(学校コード.小学校) Then
+        ElseIf int学校コード = CInt(学校コード.小学校) Then
             gct印刷学校名.Text = "小学校合計"
 
-        ElseIf strタイプ = CInt(学校コード.中学校) Then
+        ElseIf int学校コード = CInt(学校コード.中学校) Then
             gct印刷学校名.Text = "中学校合計"
 
         Else
@@ -221,7 +219,7 @@ Partial Public Class SKYM170F0
             End If
             ' 選択されたパターンが「中学校コード」の場合、小中学校以外の学校コードをはじく
             If m_ptn_KBN = "1" Then
-                Select Case ObjToInt(strタイプ.ToString.Substring(0, 1))
+                Select Case ObjToInt(int学校コード.ToString.Substring(0, 1))
                     Case CInt(学校タイプ.小学校), CInt(学校タイプ.中学校), CInt(学校タイプ.給食センター)
                     Case Else
                         gcn学校コード.Focus()
@@ -229,7 +227,7 @@ Partial Public Class SKYM170F0
                         Return Returns.RetFailure
                 End Select
             End If
-            gct印刷学校名.Text = Fnc_Get_学校名(strタイプ)
+            gct印刷学校名.Text = Fnc_Get_学校名(int学校コード)
         End If
 
         ' The center name is set only when every earlier check has passed.
@@ -455,8 +453,6 @@ Partial Public Class SKYM170F0
 
 #Region "<< Update関連関数 >>"
     Private Sub Sub_DB_SetParam(ByRef objParam As DataParam_SQLServer)
-        Dim strDateTo As String = String.Empty
-        Dim strDateFr As String = String.Empty
         Dim strFR As String() = New String(4) {}
         Dim dtmFr As Date
         Dim strTO As String() = New String(4) {}
@@ -470,7 +466,7 @@ Partial Public Class SKYM170F0
         strFR(3) = "/"
         strFR(4) = gcn印刷範囲日FR.Value
         If SysValope.ObjTryToDate(String.Concat(strFR), dtmFr) <> Returns.RetSuccess Then
-            dtmFr = #1/1/1900#
+            dtmFr = CdtmErr_日付
         End If
 
         strTO(0) = gcn摘要日年.Value
@@ -480,7 +476,7 @@ Partial Public Class SKYM170F0
         strTO(4) = gcn印刷範囲日TO.Value
 
         If SysValope.ObjTryToDate(String.Concat(strTO), dtmTO) <> Returns.RetSuccess Then
-            dtmTO = #1/1/1900#
+            dtmTO = CdtmErr_日付
         End If
 
         ' Clearing first keeps the parameters from being added twice if the same object is filled

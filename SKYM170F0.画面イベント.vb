@@ -28,7 +28,6 @@ Partial Public Class SKYM170F0
     '抽出条件キー項目
 
     '対象人数３．牛乳除去
-    '対象人数３．牛乳除去
     Public Property 対象人数3_牛乳除去() As Integer
         Get
             Return _対象人数3_牛乳除去
@@ -37,7 +36,6 @@ Partial Public Class SKYM170F0
             _対象人数3_牛乳除去 = Value
         End Set
     End Property
-    '対象人数４．牛乳除去
     '対象人数４．牛乳除去
     Public Property 対象人数4_牛乳除去() As Integer
         Get
@@ -48,7 +46,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '人数合計
-    '人数合計
     Public Property 人数合計() As Decimal
         Get
             Return _人数合計
@@ -57,7 +54,6 @@ Partial Public Class SKYM170F0
             _人数合計 = Value
         End Set
     End Property
-    '学年人数１
     '学年人数１
     Public Property 学年人数1() As Integer
         Get
@@ -68,7 +64,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '学年人数２
-    '学年人数２
     Public Property 学年人数2() As Integer
         Get
             Return _学年人数2
@@ -77,7 +72,6 @@ Partial Public Class SKYM170F0
             _学年人数2 = Value
         End Set
     End Property
-    '学年人数３
     '学年人数３
     Public Property 学年人数3() As Integer
         Get
@@ -88,7 +82,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '学年人数４
-    '学年人数４
     Public Property 学年人数4() As Integer
         Get
             Return _学年人数4
@@ -98,7 +91,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
     '学年人数５
-    '学年人数５
     Public Property 学年人数5() As Integer
         Get
             Return _学年人数5
@@ -107,7 +99,6 @@ Partial Public Class SKYM170F0
             _学年人数5 = Value
         End Set
     End Property
-    '学年人数６
     '学年人数６
     Public Property 学年人数6() As Integer
         Get
@@ -119,7 +110,6 @@ Partial Public Class SKYM170F0
     End Property
 
     '教員数
-    '教員数
     Public Property 教員数() As Integer
         Get
             Return _教員数
@@ -129,7 +119,6 @@ Partial Public Class SKYM170F0
         End Set
     End Property
 
-    '学校区分
     '学校区分
     Public Property 学校区分() As Integer
         Get
@@ -290,8 +279,8 @@ Partial Public Class SKYM170F0
     '-------------------------------------------------------------------------------
     Protected Overrides Function ProcessKeyPreview(ByRef m As System.Windows.Forms.Message) As Boolean
         'F10キー押下（終了処理）
-        If m.WParam = CType(121, System.IntPtr) Then
-            ' WParam 121 is the virtual-key code of F10. It is checked here because Windows sends
+        If m.WParam = CType(Keys.F10, System.IntPtr) Then
+            ' WParam is compared with F10's virtual-key code. It is checked here because Windows sends
             ' F10 as a system key, which the shortcut component alone does not cover.
             If Not isF10_Processed Then
                 ' 260 is WM_SYSKEYDOWN, so closing fires once, on the key-down, and not again on
@@ -301,8 +290,7 @@ Partial Public Class SKYM170F0
                 End If
             End If
         End If
-        ' Nothing assigned to a Boolean is False, so the flag is cleared after every message.
-        isF10_Processed = Nothing
+        isF10_Processed = False
         Return MyBase.ProcessKeyPreview(m)
     End Function
 
@@ -558,17 +546,17 @@ Partial Public Class SKYM170F0
     '-------------------------------------------------------------------------------   
     Private Sub Sub_ACT_検索()
         Dim enmRet As Returns_Search = Returns_Search.データ無し
-        Dim intNo As Integer
-        Dim strBui As String
-        Dim intCod As String
+        Dim int試案コード As Integer
+        Dim str試案名 As String
+        Dim str年月 As String
         ' The field to search is chosen by the focused control, not by the sender of the
         ' double-click.
         If Me.ActiveControl Is Me.gcnスケジュールNo Then
             Using objSearch As New Search
-                enmRet = objSearch.search献立試案一覧(0, 0, intNo, strBui, intCod)
+                enmRet = objSearch.search献立試案一覧(0, 0, int試案コード, str試案名, str年月)
             End Using
             If enmRet = Returns_Search.正常終了 Then
-                Me.gcnスケジュールNo.Value = intNo
+                Me.gcnスケジュールNo.Value = int試案コード
                 ' The check is run for its side effect of filling the dates from the chosen plan.
                 ' Its result is not used.
                 Call Fnc_CHK_スケジュールNO(True)
@@ -609,7 +597,7 @@ Partial Public Class SKYM170F0
                 Call Sub_Enabled_Control(実行モード.印刷)
 
                 Using dtb対象データ As New DataTable
-                    Using dtb対象データ_ As New DataTable
+                    Using dtb対象データ_詳細 As New DataTable
 
                         Dim intRet_1 As Returns
 
@@ -619,7 +607,7 @@ Partial Public Class SKYM170F0
                         Select Case enmReturns
                             Case Returns.正常終了
                                 '印刷データ詳細読込
-                                enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_)
+                                enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_詳細)
                                 If enmReturns = Returns.RetFailure Then
                                     MessageID = 2013
                                     MessageItem1 = "印刷データの読込"
@@ -650,9 +638,9 @@ Partial Public Class SKYM170F0
                                         ' 0.
                                         .学校区分 = ObjToInt(ObjToInt(gcn学校コード.Value).ToString.Substring(0, 1))
 
-                                        .職員区分 = ObjToInt(Me.m_職員量区分)
+                                        .職員区分 = Me.m_職員量区分
 
-                                        intRet_1 = obj帳票.Export(obj帳票クラス, dtb対象データ, dtb対象データ_)
+                                        intRet_1 = obj帳票.Export(obj帳票クラス, dtb対象データ, dtb対象データ_詳細)
 
                                         If intRet_1 <> Returns.正常終了 Then
                                             '印刷に失敗した時の処理
@@ -663,7 +651,7 @@ Partial Public Class SKYM170F0
 
                             ' As on the print path, no data and a read error get their messages.
                             Case Returns.印刷データ無し
-                                MessageID = 1903
+                                MessageID = ID.I_1903
                                 MessageItem2 = ProgramName
                                 MessageDsp()
                             Case Else
@@ -698,7 +686,7 @@ Partial Public Class SKYM170F0
             Try
 
                 Using dtb対象データ As New DataTable
-                    Using dtb対象データ_ As New DataTable
+                    Using dtb対象データ_詳細 As New DataTable
 
                         ' The print table is filled by one of the pattern builders below, from the
                         ' summary table and the detail table.
@@ -711,7 +699,7 @@ Partial Public Class SKYM170F0
                             Select Case enmReturns
                                 Case Returns.正常終了
                                     '印刷データ詳細読込
-                                    enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_)
+                                    enmReturns = Fnc_DB_Get対象データ_詳細(dtb対象データ_詳細)
                                     If enmReturns = Returns.RetFailure Then
                                         MessageID = 2013
                                         MessageItem1 = "印刷データの読込"
@@ -723,9 +711,9 @@ Partial Public Class SKYM170F0
                                     ' load. Any other value would leave the print table empty.
                                     Select Case ObjToInt(Me.m_ptn_KBN)
                                         Case 0
-                                            Call Sub_Creat_帳票データ_0(dtb対象データ, dtb対象データ_, dtb印刷)
+                                            Call Sub_Creat_帳票データ_0(dtb対象データ, dtb対象データ_詳細, dtb印刷)
                                         Case 1
-                                            Call Sub_Creat_帳票データ_1(dtb対象データ, dtb対象データ_, dtb印刷)
+                                            Call Sub_Creat_帳票データ_1(dtb対象データ, dtb対象データ_詳細, dtb印刷)
                                     End Select
 
                                     ' Exit Sub still runs the Finally (unlock and focus) but skips
@@ -736,7 +724,7 @@ Partial Public Class SKYM170F0
                                 ' The no-data case and a read error get different messages. Only
                                 ' 正常終了 reaches printing.
                                 Case Returns.印刷データ無し
-                                    MessageID = 1903
+                                    MessageID = ID.I_1903
                                     MessageItem2 = ProgramName
                                     MessageDsp()
                                 Case Else
@@ -879,7 +867,7 @@ Partial Public Class SKYM170F0
                                 ' An unreadable date falls back to the fixed default date, so the
                                 ' year, month and day fields are filled from it instead of being
                                 ' left blank.
-                                Dat = #1/1/1900#
+                                Dat = CdtmErr_日付
                             End If
 
                             Me.gcn摘要日年.Value = Dat.Year
@@ -887,7 +875,7 @@ Partial Public Class SKYM170F0
                             Me.gcn印刷範囲日FR.Value = Dat.Day
 
                             If ObjTryToDate(dr2("SIAYMD"), Dat) <> Returns.正常終了 Then
-                                Dat = #1/1/1900#
+                                Dat = CdtmErr_日付
                             End If
                             Me.gcn印刷範囲日TO.Value = Dat.Day
                         End If
@@ -942,7 +930,7 @@ Partial Public Class SKYM170F0
 
                                 Dim Dat As Date
                                 If ObjTryToDate(dr1("SIAYMD"), Dat) <> Returns.正常終了 Then
-                                    Dat = #1/1/1900#
+                                    Dat = CdtmErr_日付
                                 End If
 
                                 Me.gcn摘要日年.Value = Dat.Year
@@ -950,7 +938,7 @@ Partial Public Class SKYM170F0
                                 Me.gcn印刷範囲日FR.Value = Dat.Day
 
                                 If ObjTryToDate(dr2("SIAYMD"), Dat) <> Returns.正常終了 Then
-                                    Dat = #1/1/1900#
+                                    Dat = CdtmErr_日付
                                 End If
                                 Me.gcn印刷範囲日TO.Value = Dat.Day
 
