@@ -119,15 +119,15 @@ Partial Public Class SKYM170F0
         ' intPageCount restarts at 1 on every call, while intPageNO is ByRef and keeps counting
         ' across calls. PAGE and PAGENO receive these two values.
         Dim intPageCount As Integer = 1
-        Dim bFLG As Boolean = False
+        Dim bln合計非表示 As Boolean = False
 
         'ページの最初には空白を一行挿入する
         Sub_INSERT空白行_0(intVersion, dttPrint, drDR, intPageNO, 1, i摘要行数, 1, obj明細計)
-        ' bFLG is set only when the items overflow the first page, that is 41 or more printed
+        ' bln合計非表示 is set only when the items overflow the first page, that is 41 or more printed
         ' entries, since 40 fit in rows 2 to 41. The totals columns are then blank on the first
         ' page and filled from the second page on, once the break clears the flag.
         If (i摘要行数 - 1) >= CintPageRowNum Then
-            bFLG = True
+            bln合計非表示 = True
         End If
 
         ' 開始。タイトル摘要分ループ
@@ -144,7 +144,7 @@ Partial Public Class SKYM170F0
 
                 j = 2
                 intPageCount = intPageCount + 1
-                bFLG = False
+                bln合計非表示 = False
             End If
 
             drPrint = dttPrint.NewRow
@@ -279,9 +279,9 @@ Partial Public Class SKYM170F0
             ' "#,##0" rounds to a whole number with group separators, e.g. 1234.6 prints "1,235".
             drPrint("GOKEIKINGK") = (ItsAppBase.SysValope.ObjToDec(obj明細(7, i)) _
                                 + ItsAppBase.SysValope.ObjToDec(obj明細(13, i))).ToString("#,##0; ; ; ")
-            ' These blanks apply only while bFLG is set, which is the first page of a list that
+            ' These blanks apply only while bln合計非表示 is set, which is the first page of a list that
             ' overflows it.
-            If bFLG = True Then
+            If bln合計非表示 = True Then
                 drPrint("SIYOKEI_1") = String.Empty
                 drPrint("TANKAKEI_1") = String.Empty
                 drPrint("SOKINGK1_1") = String.Empty
@@ -355,14 +355,14 @@ Partial Public Class SKYM170F0
         Dim j As Integer = 2
         ' PAGE restarts at 1 per call, while PAGENO continues through the ByRef intPageNO.
         Dim intPageCount As Integer = 1
-        Dim bFLG As Boolean = False
+        Dim bln合計非表示 As Boolean = False
 
         'ページの最初には空白を一行挿入する
         Sub_INSERT空白行_1(intVersion, dttPrint, drDR, intPageNO, 1, i摘要行数, 1, obj明細計)
         ' Set only when the items overflow the first page. The totals then stay blank until the
         ' first page break clears the flag.
         If (i摘要行数 - 1) >= CintPageRowNum Then
-            bFLG = True
+            bln合計非表示 = True
         End If
 
         ' 開始。タイトル摘要分ループ
@@ -379,7 +379,7 @@ Partial Public Class SKYM170F0
 
                 j = 2
                 intPageCount = intPageCount + 1
-                bFLG = False
+                bln合計非表示 = False
             End If
 
             drPrint = dttPrint.NewRow
@@ -488,7 +488,7 @@ Partial Public Class SKYM170F0
             drPrint("GOKEIKINGK") = (ItsAppBase.SysValope.ObjToDec(obj明細(7, i)) _
                                 + ItsAppBase.SysValope.ObjToDec(obj明細(13, i))).ToString("#,##0; ; ; ")
             ' Blanks the totals only on the first page of an overflowing list.
-            If bFLG = True Then
+            If bln合計非表示 = True Then
                 drPrint("SIYOKEI_1") = String.Empty
                 drPrint("TANKAKEI_1") = String.Empty
                 drPrint("SOKINGK1_1") = String.Empty

@@ -443,7 +443,7 @@ Partial Public Class SKYM170F0
                             ByVal drRow As DataRow)
 
         '食品配列
-        Dim arySYOK_CODE(16, 0) As Object
+        Dim obj明細(16, 0) As Object
         Dim obj明細計(6) As Object '項目別合計値
 
         Dim dtvVIEW As DataView = New DataView(dttData)
@@ -454,7 +454,7 @@ Partial Public Class SKYM170F0
 
         dttSYOK1 = dtvVIEW.ToTable()
         Dim intCnt As Integer = 0
-        Dim intLang As Integer = 0
+        Dim int見出し行番号 As Integer = 0
         For Each drSYOK1 As DataRow In dttSYOK1.Rows
             Dim intRcode As Integer = 0
             Dim strScode As String = String.Empty
@@ -465,10 +465,10 @@ Partial Public Class SKYM170F0
 
                 ' Field 0 of the current column holds the dish name. intCnt then moves on so that
                 ' the dish's items start in the next column.
-                arySYOK_CODE(0, intCnt) = drSYOK1("SIMRYORIMEI")
+                obj明細(0, intCnt) = drSYOK1("SIMRYORIMEI")
 
                 intCnt = intCnt + 1
-                ReDim Preserve arySYOK_CODE(16, intCnt)
+                ReDim Preserve obj明細(16, intCnt)
                 Dim dtvVIEW2 As DataView = Nothing
                 dtvVIEW2 = New DataView(dttData)
                 Dim dttSYOK2 As DataTable = Nothing
@@ -492,25 +492,25 @@ Partial Public Class SKYM170F0
                         If 学校区分 = 0 Then
                             Select Case intVersion
                                 Case 0
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 1, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 1, obj明細, intCnt, obj明細計)
                                 Case 1
                                     ' Both groups are written with the same intCnt, so they share
                                     ' one column.
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 2, arySYOK_CODE, intCnt, obj明細計)
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 3, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 2, obj明細, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 3, obj明細, intCnt, obj明細計)
                                 Case 2
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 4, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 4, obj明細, intCnt, obj明細計)
                             End Select
                         Else
                             Select Case 学校区分
                                 Case 1
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 2, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 2, obj明細, intCnt, obj明細計)
                                 Case 2
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 3, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 3, obj明細, intCnt, obj明細計)
                                 Case 3, 6
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 4, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 4, obj明細, intCnt, obj明細計)
                                 Case 5
-                                    Sub_Set_食品情報_0(dttData, drSYOK2, 1, arySYOK_CODE, intCnt, obj明細計)
+                                    Sub_Set_食品情報_0(dttData, drSYOK2, 1, obj明細, intCnt, obj明細計)
                             End Select
                         End If
                     End If
@@ -518,7 +518,7 @@ Partial Public Class SKYM170F0
                     ' The column advances for every child row, including rows skipped by the "90"
                     ' test. A skipped item therefore leaves its column empty.
                     intCnt = intCnt + 1
-                    ReDim Preserve arySYOK_CODE(16, intCnt)
+                    ReDim Preserve obj明細(16, intCnt)
                 Next
 
             Else
@@ -566,11 +566,11 @@ Partial Public Class SKYM170F0
                             ' so every match is written. In the other branch only the first match
                             ' is used.
                             For Each drSYO As DataRow In dttSYOK2.Rows
-                                Sub_Set_食品情報_料理_0(dttData, drSYO, ObjToInt(drSYO("SIMTAIKB")), arySYOK_CODE, intCnt, obj明細計)
+                                Sub_Set_食品情報_料理_0(dttData, drSYO, ObjToInt(drSYO("SIMTAIKB")), obj明細, intCnt, obj明細計)
                             Next
                         Else
                             Dim drSYO As DataRow = dttSYOK2.Rows(0)
-                            Sub_Set_食品情報_料理_0(dttData, drSYO, ObjToInt(drSYO("SIMTAIKB")), arySYOK_CODE, intCnt, obj明細計)
+                            Sub_Set_食品情報_料理_0(dttData, drSYO, ObjToInt(drSYO("SIMTAIKB")), obj明細, intCnt, obj明細計)
                         End If
                     End If
 
@@ -584,22 +584,22 @@ Partial Public Class SKYM170F0
                         intCnt = intCnt + 1 '次の小分類があった時の為
                     End If
 
-                    ReDim Preserve arySYOK_CODE(16, intCnt)
+                    ReDim Preserve obj明細(16, intCnt)
 
                 End If
             End If
 
             ' Adds one empty column between dishes but not after the last header row. With 3
-            ' header rows, intLang goes 0 then 1 and two separator columns are added.
-            If intLang <> (dttSYOK1.Rows.Count - 1) Then
+            ' header rows, int見出し行番号 goes 0 then 1 and two separator columns are added.
+            If int見出し行番号 <> (dttSYOK1.Rows.Count - 1) Then
                 intCnt = intCnt + 1
-                ReDim Preserve arySYOK_CODE(16, intCnt)
-                intLang = intLang + 1
+                ReDim Preserve obj明細(16, intCnt)
+                int見出し行番号 = int見出し行番号 + 1
             End If
         Next
 
         '帳票印刷データに書き込む
-        Sub_INSERT_帳票データ_0(intVersion, dttPrint, drRow, arySYOK_CODE, intPage, obj明細計)
+        Sub_INSERT_帳票データ_0(intVersion, dttPrint, drRow, obj明細, intPage, obj明細計)
 
         ' Each call produces one page number. intPage starts at 0 in each report build and counts
         ' sections across all dates.

@@ -224,12 +224,12 @@ Partial Public Class SKYM170F0
         Dim decFODSEIBN23 As Decimal = SysValope.ObjToDec(dtr食品("FODSEIBN23"))
         Dim decSIMYOTEI As Decimal = SysValope.ObjToDec(dtr食品("SIMYOTEI"))
         Dim intSIMKIKAK = SysValope.ObjToInt(dtr食品("SIMKIKAK"))
-        Dim intKYOKETAI = SysValope.ObjToInt(dtr食品("KYOKEITAI"))
+        Dim intKYOKEITAI = SysValope.ObjToInt(dtr食品("KYOKEITAI"))
         Dim intSIMGNBKB = SysValope.ObjToInt(dtr食品("SIMGNBKB"))
         Dim strSIMCYORI = SysValope.ObjToStr(dtr食品("SIMCYORI"))
 
         '2020/01/07 都固定献立時用学年別 START
-        Dim strFODKIHON As String = String.Empty
+        Dim strTANI As String = String.Empty
         '2020/01/07 都固定献立時用学年別 END
         '2020/06/04 児童用-中学生用追加 START
         Dim decSIMSIYORYO1 As Decimal = 0   '使用量
@@ -238,14 +238,14 @@ Partial Public Class SKYM170F0
         Dim decSUUGEN_GOKEI As Decimal = 0  '数限総量
         Dim decYOTGEN As Decimal = 0        '予定数限合計
         Dim decSAISEIGEN As Decimal = 0     '再生用
-        Dim intSIKUGN_Index As Integer = 0
+        Dim int供給行数 As Integer = 0
         ' Number of grade-wise block rows searched below: 6 for KYOKEITAI 1, 3 for 2, none
         ' otherwise.
-        Select Case intKYOKETAI
+        Select Case intKYOKEITAI
             Case 1
-                intSIKUGN_Index = 6
+                int供給行数 = 6
             Case 2
-                intSIKUGN_Index = 3
+                int供給行数 = 3
             Case 3
             Case Else
         End Select
@@ -334,13 +334,13 @@ Partial Public Class SKYM170F0
                         PintKYOKYU_STT = int明細位置
                         PblnKYOKYU = True
                         '２０１９年度対応　添え物項目追加及び総数用追加↓ 
-                        Sub_Set_食品詳細_学年別供給(intTAISYO, int明細位置, dtr食品, obj明細, intKYOKETAI, obj明細計)
+                        Sub_Set_食品詳細_学年別供給(intTAISYO, int明細位置, dtr食品, obj明細, intKYOKEITAI, obj明細計)
                         '２０１９年度対応　添え物項目追加及び総数用追加↑ 
                     End If
                     '2020/01/07 都固定献立時用学年別 END
                 Else
                     '２０１９年度対応　総数用追加↓ 
-                    strFODKIHON = SysValope.ObjToStr(dtr食品("TANI1"))
+                    strTANI = SysValope.ObjToStr(dtr食品("TANI1"))
                     decSKIHON1 = SysValope.ObjToDec(dtr食品("SIYORYO1"))
                     ' Rounds count × head count up to a whole number: 0.25 × 30 = 7.5 gives 8, and
                     ' an exact 7 stays 7. A fraction of 0.01 or less is dropped, so 7.005 gives 7.
@@ -352,7 +352,7 @@ Partial Public Class SKYM170F0
                     If decSIMGSUU <> 0 Then
                         ' The format leaves zero and negative values blank.
                         obj明細(intSTA, int明細位置) = decSIMKOSU.ToString("##0.00; ; ; ")         '個数
-                        obj明細(intSTA + 1, int明細位置) = strFODKIHON              '単位
+                        obj明細(intSTA + 1, int明細位置) = strTANI              '単位
                     End If
                     obj明細(intSTA + 2, int明細位置) = decSKIHON1.ToString("##0.00; ; ; ")         '使用量
                     obj明細(intSTA + 3, int明細位置) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定数限
@@ -376,7 +376,7 @@ Partial Public Class SKYM170F0
                     '２０１９年度対応　総数用追加↑ 
                 End If
             Else
-                Dim int汁 As Integer = int明細位置
+                Dim int明細位置2 As Integer = int明細位置
 
                 ' Without a count the usage is 0, which also decides which block row is matched.
                 If decSIMKOSU <> 0 Then
@@ -390,54 +390,54 @@ Partial Public Class SKYM170F0
                 '行無かったら作るように修正
                 If PblnKYOKYU = True Then
                     ' Looks for a row of the grade-wise block whose column 4 already holds this
-                    ' usage. There is no Exit For, so the last match wins. When intSIKUGN_Index is
+                    ' usage. There is no Exit For, so the last match wins. When int供給行数 is
                     ' 0 the loop runs no times, so a new row is always added.
-                    For i As Integer = PintKYOKYU_STT To PintKYOKYU_STT + intSIKUGN_Index - 1
+                    For i As Integer = PintKYOKYU_STT To PintKYOKYU_STT + int供給行数 - 1
                         If SysValope.ObjToDec(obj明細(4, i)) = decSKIHON1 Then
-                            int汁 = i
+                            int明細位置2 = i
                             blnNEKYOK = True
                         End If
                     Next
                     If Not blnNEKYOK Then
                         int明細位置 = int明細位置 + 1
                         ReDim Preserve obj明細(16, int明細位置)
-                        int汁 = int明細位置
+                        int明細位置2 = int明細位置
                         If intRCODE <> 0 Then
-                            obj明細(0, int汁) = "　　" & strFODNAME
+                            obj明細(0, int明細位置2) = "　　" & strFODNAME
                         Else
-                            obj明細(0, int汁) = strFODNAME
+                            obj明細(0, int明細位置2) = strFODNAME
                         End If
                         obj明細(1, int明細位置) = strSIRRYAKUNM
                     End If
                 End If
 
 
-                strFODKIHON = SysValope.ObjToStr(dtr食品("TANI1"))
+                strTANI = SysValope.ObjToStr(dtr食品("TANI1"))
 
                 decSUUGEN = SysValope.ObjToDec(Math.Truncate(decSIMKOSU * intTAISYO + 0.99))
                 decSUUGEN_GOKEI = Math.Round(decSIMYOTEI * intTAISYO, MidpointRounding.AwayFromZero)
 
                 ' The name is always indented here, even for a food outside a dish.
-                obj明細(0, int汁) = "　　" & strFODNAME
+                obj明細(0, int明細位置2) = "　　" & strFODNAME
                 If decSIMGSUU <> 0 Then
-                    obj明細(intSTA, int汁) = decSIMKOSU.ToString("##0.00; ; ; ")         '個数
-                    obj明細(intSTA + 1, int汁) = strFODKIHON              '単位
+                    obj明細(intSTA, int明細位置2) = decSIMKOSU.ToString("##0.00; ; ; ")         '個数
+                    obj明細(intSTA + 1, int明細位置2) = strTANI              '単位
                 End If
-                obj明細(intSTA + 2, int汁) = decSKIHON1.ToString("##0.00; ; ; ")         '使用量
-                obj明細(intSTA + 3, int汁) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定数限
-                obj明細(intSTA + 4, int汁) = decSUUGEN.ToString("##0.00; ; ; ")    '計
-                obj明細(intSTA + 5, int汁) = decSUUGEN_GOKEI.ToString("#,##0; ; ; ") '合計
+                obj明細(intSTA + 2, int明細位置2) = decSKIHON1.ToString("##0.00; ; ; ")         '使用量
+                obj明細(intSTA + 3, int明細位置2) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定数限
+                obj明細(intSTA + 4, int明細位置2) = decSUUGEN.ToString("##0.00; ; ; ")    '計
+                obj明細(intSTA + 5, int明細位置2) = decSUUGEN_GOKEI.ToString("#,##0; ; ; ") '合計
                 '２０１９年度対応　食品区分関連修正及び総数用追加↓ 
                 If SysValope.ObjToStr(dtr食品("TANI1")).Trim <> "" Then
-                    obj明細(15, int汁) = SysValope.ObjToStr(dtr食品("TANI1"))
+                    obj明細(15, int明細位置2) = SysValope.ObjToStr(dtr食品("TANI1"))
                 Else
-                    obj明細(15, int汁) = SysValope.ObjToStr(dtr食品("TANI2"))
+                    obj明細(15, int明細位置2) = SysValope.ObjToStr(dtr食品("TANI2"))
                 End If
             End If
             '２０１９年度対応　総数用追加↑ 
         Else
             '２０１９年度対応　食品区分関連修正及び総数用追加↓ 
-            strFODKIHON = SysValope.ObjToStr(dtr食品("HOUNAME"))
+            strTANI = SysValope.ObjToStr(dtr食品("HOUNAME"))
             '２０１８年度第５四半期改修に伴う修正↓ 
             decSKIHON1 = SysValope.ObjToDec(dtr食品("SIYORYO2"))
             ' Usage × head count scaled by 0.001, so 40 × 250 gives 10.
@@ -447,7 +447,7 @@ Partial Public Class SKYM170F0
 
             If decSIMGSUU <> 0 Then
                 obj明細(intSTA, int明細位置) = decSIMGSUU.ToString("##0.00; ; ; ")             '個数
-                obj明細(intSTA + 1, int明細位置) = strFODKIHON              '単位
+                obj明細(intSTA + 1, int明細位置) = strTANI              '単位
             End If
             ' Usage of an item without a spec is printed in brackets.
             obj明細(intSTA + 2, int明細位置) = decSKIHON1.ToString("(##0.00); ; ; ")             '使用量

@@ -187,14 +187,14 @@ Partial Public Class SKYM170F0
                     '「料理順」「食品順」から抽出した行の項目（c）「使用量（1ヶ月）」の値と一致した行の合算とする。
                     Dim dv As DataView = Nothing
                     Dim dt As DataTable
-                    Dim shokuhin As Integer = ObjToInt(drRow("食品順"))
+                    Dim int食品順 As Integer = ObjToInt(drRow("食品順"))
                     dv = New DataView(dttData)
                     ' Code 0000000 marks a dish row, which is matched by dish code. A food row is
                     ' matched by food code with SIMRCODE 0.
                     If strSIMSCODE = "0000000" Then
-                        dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE = '0000000' And 食品順 = " & shokuhin & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
+                        dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE = '0000000' And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
                     Else
-                        dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = 0 And 食品順 = " & shokuhin & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
+                        dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = 0 And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
                     End If
                     dt = dv.ToTable
                     ' When the group-3 row for the same dish or food and 食品順 has a different
@@ -210,7 +210,7 @@ Partial Public Class SKYM170F0
             Else
                 ' Defaults to the current row. It changes only when a grade split has left
                 ' matching rows.
-                Dim intわからない As Integer = int明細位置
+                Dim int明細位置2 As Integer = int明細位置
                 If decSIMKOSU <> 0 Then
                     decSIYORYO1 = ObjToDec(drRow("SIYORYO1"))
                 Else
@@ -224,23 +224,23 @@ Partial Public Class SKYM170F0
                     ' When KYOKEITAI is 3, intTANKSU stays 0 and the line keeps its own row.
                     For intRow As Integer = PintKYOKYU_STT To PintKYOKYU_STT + intTANKSU - 1
                         If ObjToDec(obj明細(4, intRow)) = decSIYORYO1 Then
-                            intわからない = intRow
+                            int明細位置2 = intRow
                         End If
                     Next
                 End If
                 If decSIMGSUU <> 0 Then
-                    obj明細(intC2, intわからない) = decSIMKOSU.ToString("##0.00; ; ; ")   '数量
-                    obj明細(intC2 + 1, intわからない) = strTNI1            '単位
+                    obj明細(intC2, int明細位置2) = decSIMKOSU.ToString("##0.00; ; ; ")   '数量
+                    obj明細(intC2 + 1, int明細位置2) = strTNI1            '単位
                 End If
-                obj明細(intC2 + 2, intわからない) = decSIYORYO1.ToString("##0.00; ; ; ")    '使用量１
-                obj明細(intC2 + 3, intわからない) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定単価
-                obj明細(intC2 + 4, intわからない) = decKOSU.ToString("##0.00; ; ; ")
-                obj明細(intC2 + 5, intわからない) = decKingaku.ToString("#,##0; ; ; ")
+                obj明細(intC2 + 2, int明細位置2) = decSIYORYO1.ToString("##0.00; ; ; ")    '使用量１
+                obj明細(intC2 + 3, int明細位置2) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定単価
+                obj明細(intC2 + 4, int明細位置2) = decKOSU.ToString("##0.00; ; ; ")
+                obj明細(intC2 + 5, int明細位置2) = decKingaku.ToString("#,##0; ; ; ")
 
                 If ObjToStr(drRow("TANI1")).Trim() <> String.Empty Then
-                    obj明細(15, intわからない) = ObjToStr(drRow("TANI1"))     '単位
+                    obj明細(15, int明細位置2) = ObjToStr(drRow("TANI1"))     '単位
                 Else
-                    obj明細(15, intわからない) = ObjToStr(drRow("TANI2"))     '単位
+                    obj明細(15, int明細位置2) = ObjToStr(drRow("TANI2"))     '単位
                 End If
             End If
 
@@ -356,7 +356,7 @@ Partial Public Class SKYM170F0
             Dim decKingaku As Decimal           '金額
             Dim strTani As String = String.Empty       '単位
             Dim decSoyo As Decimal              '数量
-            Dim dnPeso As Decimal               'Peso使用量
+            Dim dec単価 As Decimal               '単価
             decSIMGSUU = ObjToDec(drFOD("SIMGSUU"))
             intSIMNETKB = ObjToInt(drFOD("SIMNETKB"))         '0:純、1:量
             decFODSEIBN23 = ObjToDec(drFOD("FODSEIBN23"))     '確認
@@ -370,7 +370,7 @@ Partial Public Class SKYM170F0
             '人数
             decNINZU = ObjToDec(objNENJYO(X))
 
-            dnPeso = Fnc_Get_単価_学年別供給内訳(intNINZU, intKEITAI, X, drFOD, decSIMGSUU)
+            dec単価 = Fnc_Get_単価_学年別供給内訳(intNINZU, intKEITAI, X, drFOD, decSIMGSUU)
 
             strTani = ObjToStr(drFOD("HOUNAME" & CStr((X + 1) * intKEITAI - (intKEITAI - 1))))   '単位
 
@@ -392,7 +392,7 @@ Partial Public Class SKYM170F0
                 decKOSU = Math.Truncate(ObjToDec((decHIJU * decNINZU) + 0.99))
             End If
 
-            decKingaku = Math.Round(dnPeso * decNINZU, MidpointRounding.AwayFromZero)
+            decKingaku = Math.Round(dec単価 * decNINZU, MidpointRounding.AwayFromZero)
             obj明細(C1, int明細位置) = "　　" & strFODNAME   '食品名称
             obj明細(C1 + 1, int明細位置) = strSIRRYAKUNM   '食品名称
             If decSIMGSUU <> 0 Then
@@ -401,7 +401,7 @@ Partial Public Class SKYM170F0
             End If
 
             obj明細(C2 + 2, int明細位置) = decSoyo.ToString("##0.00; ; ; ")    '使用量
-            obj明細(C2 + 3, int明細位置) = dnPeso.ToString("#,0.00; ; ; ")    '単価
+            obj明細(C2 + 3, int明細位置) = dec単価.ToString("#,0.00; ; ; ")    '単価
             obj明細(C2 + 4, int明細位置) = decKOSU.ToString("##0.00; ; ; ")
             obj明細(C2 + 5, int明細位置) = decKingaku.ToString("#,##0; ; ; ")
 
