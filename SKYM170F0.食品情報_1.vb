@@ -431,7 +431,7 @@ Partial Public Class SKYM170F0
                     If (dec個数 = ObjToDec(drRow("KYOKOSUU3"))) And (dec重量 = ObjToDec(drRow("KYOKOSUU3")) * ObjToDec(drRow("KYOKIKSU3"))) Then
                         ' The start row is saved before the supply rows are written and restored
                         ' after. Later writes for this food then start again at the block's first
-                        ' row. PblnKYOKYU is set here but never cleared in this class.
+                        ' row. PblnKYOKYU stays set until the caller clears it for the next food.
                         PintKYOKYU_STT = int明細位置                                    '明細行開始位置保持
                         PblnKYOKYU = True
                         Sub_Set_食品詳細_学年別供給(dec食数, int明細位置, drRow, obj明細, intKYOKEITAI, obj明細計)
