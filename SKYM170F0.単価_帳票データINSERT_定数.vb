@@ -51,7 +51,7 @@ Partial Public Class SKYM170F0
 
                 ' With a nonzero tax flag no tax is added, and the unit price is scaled by
                 ' KYOKOSUU instead.
-                Fnc_Get_単価_学年別供給内訳 = ItsAppBase.SysValope.ObjToDec(decKIKTANKA * decKYOKOSUU)
+                Fnc_Get_単価_学年別供給内訳 = decKIKTANKA * decKYOKOSUU
 
             End If
 
@@ -162,8 +162,8 @@ Partial Public Class SKYM170F0
 
             drPrint("SCHNM") = gct印刷学校名.Text.Trim
             drPrint("CENNM") = gct印刷ｾﾝﾀｰ名.Text.Trim
-            drPrint("PAGENO") = ItsAppBase.SysValope.ObjToInt(intPageNO)
-            drPrint("PAGE") = ItsAppBase.SysValope.ObjToInt(intPageCount)
+            drPrint("PAGENO") = intPageNO
+            drPrint("PAGE") = intPageCount
 
             ' A 学校区分 value not listed here, such as 4, leaves PTNNM1, NINZU1, PTNNM2, NINZU2 and
             ' NINZUKEI unassigned in the row. So does an intVersion outside 0 to 2 under 学校区分 0.
@@ -177,80 +177,80 @@ Partial Public Class SKYM170F0
                             drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名1)
                             ' "####" turns a zero head count into an empty string, so a target
                             ' with 0 people shows no number.
-                            drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数1).ToString("####")
+                            drPrint("NINZU1") = 対象人数1.ToString("####")
 
-                            drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                            drPrint("NINZU2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                            drPrint("PTNNM2") = String.Empty
+                            drPrint("NINZU2") = String.Empty
 
-                            drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数1).ToString("####")
+                            drPrint("NINZUKEI") = 対象人数1.ToString("####")
 
                         Case 1
 
                             drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名2)
-                            drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数2).ToString("####")
+                            drPrint("NINZU1") = 対象人数2.ToString("####")
 
                             drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(対象名3)
-                            drPrint("NINZU2") = ItsAppBase.SysValope.ObjToInt(対象人数3).ToString("####")
+                            drPrint("NINZU2") = 対象人数3.ToString("####")
 
                             ' Both head counts are summed before formatting, e.g. 120 + 95 prints
                             ' "215".
-                            drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数2 + 対象人数3).ToString("####")
+                            drPrint("NINZUKEI") = (対象人数2 + 対象人数3).ToString("####")
 
                         Case 2
 
                             drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名4)
-                            drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                            drPrint("NINZU1") = 対象人数4.ToString("####")
 
-                            drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                            drPrint("NINZU2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                            drPrint("PTNNM2") = String.Empty
+                            drPrint("NINZU2") = String.Empty
 
-                            drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                            drPrint("NINZUKEI") = 対象人数4.ToString("####")
 
                     End Select
 
                 Case 1
 
                     drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名2)
-                    drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数2).ToString("####")
+                    drPrint("NINZU1") = 対象人数2.ToString("####")
 
-                    drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                    drPrint("NINZU2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                    drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数2).ToString("####")
+                    drPrint("PTNNM2") = String.Empty
+                    drPrint("NINZU2") = String.Empty
+                    drPrint("NINZUKEI") = 対象人数2.ToString("####")
 
                 Case 2
 
-                    drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                    drPrint("NINZU1") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                    drPrint("PTNNM1") = String.Empty
+                    drPrint("NINZU1") = String.Empty
 
                     drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(対象名3)
-                    drPrint("NINZU2") = ItsAppBase.SysValope.ObjToInt(対象人数3).ToString("####")
+                    drPrint("NINZU2") = 対象人数3.ToString("####")
 
-                    drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数3).ToString("####")
+                    drPrint("NINZUKEI") = 対象人数3.ToString("####")
 
                 Case 3, 6
 
                     drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名4)
-                    drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                    drPrint("NINZU1") = 対象人数4.ToString("####")
 
-                    drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                    drPrint("NINZU2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                    drPrint("PTNNM2") = String.Empty
+                    drPrint("NINZU2") = String.Empty
 
-                    drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                    drPrint("NINZUKEI") = 対象人数4.ToString("####")
 
                 Case 5
 
                     drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名1)
-                    drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数1).ToString("####")
+                    drPrint("NINZU1") = 対象人数1.ToString("####")
 
-                    drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                    drPrint("NINZU2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                    drPrint("PTNNM2") = String.Empty
+                    drPrint("NINZU2") = String.Empty
 
-                    drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数1).ToString("####")
+                    drPrint("NINZUKEI") = 対象人数1.ToString("####")
             End Select
             ' NO is the row's position on the page (2 to 41), and LASTNO is always the last
             ' position, 41.
-            drPrint("NO") = ItsAppBase.SysValope.ObjToInt(j)
-            drPrint("LASTNO") = ItsAppBase.SysValope.ObjToInt(CintPageRowNum)
+            drPrint("NO") = j
+            drPrint("LASTNO") = CintPageRowNum
             ' obj明細 is read by first index. 0 and 1 feed FODNM and SIRNM, 2 to 7 the _1 columns, 8
             ' to 13 the _2 columns, and 15 GOKEITANI.
             drPrint("FODNM") = ItsAppBase.SysValope.ObjToStr(obj明細(0, i))
@@ -395,8 +395,8 @@ Partial Public Class SKYM170F0
 
             drPrint("SCHNM") = gct印刷学校名.Text.Trim
             drPrint("CENNM") = gct印刷ｾﾝﾀｰ名.Text.Trim
-            drPrint("PAGENO") = ItsAppBase.SysValope.ObjToInt(intPageNO)
-            drPrint("PAGE") = ItsAppBase.SysValope.ObjToInt(intPageCount)
+            drPrint("PAGENO") = intPageNO
+            drPrint("PAGE") = intPageCount
 
             ' A 学校区分 other than 0, 1 or 2, or an intVersion other than 0 or 1, leaves the target
             ' name and head count columns unassigned.
@@ -406,22 +406,22 @@ Partial Public Class SKYM170F0
 
                     Case 0
                         drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名1)
-                        drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数1).ToString("####")
+                        drPrint("NINZU1") = 対象人数1.ToString("####")
                         drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(対象名2)
-                        drPrint("NINZU2") = ItsAppBase.SysValope.ObjToInt(対象人数2).ToString("####")
+                        drPrint("NINZU2") = 対象人数2.ToString("####")
 
                         ' Head counts are summed before formatting, and a zero total prints as an
                         ' empty string under "####".
-                        drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数1 + 対象人数2).ToString("####")
+                        drPrint("NINZUKEI") = (対象人数1 + 対象人数2).ToString("####")
 
                     Case 1
 
                         drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名3)
-                        drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数3).ToString("####")
+                        drPrint("NINZU1") = 対象人数3.ToString("####")
                         drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(対象名4)
-                        drPrint("NINZU2") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                        drPrint("NINZU2") = 対象人数4.ToString("####")
 
-                        drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数3 + 対象人数4).ToString("####")
+                        drPrint("NINZUKEI") = (対象人数3 + 対象人数4).ToString("####")
 
                 End Select
 
@@ -432,39 +432,39 @@ Partial Public Class SKYM170F0
                     Case 0
 
                         drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名1)
-                        drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数1).ToString("####")
+                        drPrint("NINZU1") = 対象人数1.ToString("####")
 
                         drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(対象名2)
-                        drPrint("NINZU2") = ItsAppBase.SysValope.ObjToInt(対象人数2).ToString("####")
+                        drPrint("NINZU2") = 対象人数2.ToString("####")
 
-                        drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数1 + 対象人数2).ToString("####")
+                        drPrint("NINZUKEI") = (対象人数1 + 対象人数2).ToString("####")
 
                     Case 1
                         drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(対象名3)
-                        drPrint("NINZU1") = ItsAppBase.SysValope.ObjToInt(対象人数3).ToString("####")
+                        drPrint("NINZU1") = 対象人数3.ToString("####")
 
-                        drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                        drPrint("NINZU2") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                        drPrint("PTNNM2") = String.Empty
+                        drPrint("NINZU2") = String.Empty
 
                         ' The second target is blank here, so the total is just 対象人数3.
-                        drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数3).ToString("####")
+                        drPrint("NINZUKEI") = 対象人数3.ToString("####")
 
                 End Select
 
             ElseIf 学校区分 = 2 Then
 
-                drPrint("PTNNM1") = ItsAppBase.SysValope.ObjToStr(String.Empty)
-                drPrint("NINZU1") = ItsAppBase.SysValope.ObjToStr(String.Empty)
+                drPrint("PTNNM1") = String.Empty
+                drPrint("NINZU1") = String.Empty
 
                 drPrint("PTNNM2") = ItsAppBase.SysValope.ObjToStr(対象名4)
-                drPrint("NINZU2") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                drPrint("NINZU2") = 対象人数4.ToString("####")
 
-                drPrint("NINZUKEI") = ItsAppBase.SysValope.ObjToInt(対象人数4).ToString("####")
+                drPrint("NINZUKEI") = 対象人数4.ToString("####")
 
             End If
 
-            drPrint("NO") = ItsAppBase.SysValope.ObjToInt(j)
-            drPrint("LASTNO") = ItsAppBase.SysValope.ObjToInt(CintPageRowNum)
+            drPrint("NO") = j
+            drPrint("LASTNO") = CintPageRowNum
             drPrint("FODNM") = ItsAppBase.SysValope.ObjToStr(obj明細(0, i))
             drPrint("SIRNM") = ItsAppBase.SysValope.ObjToStr(obj明細(1, i))
 

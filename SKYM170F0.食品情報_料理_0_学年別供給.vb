@@ -302,42 +302,42 @@ Partial Public Class SKYM170F0
                 '小中学校の場合は6枠作成
                 TANKSU = 6
                 ReDim objNENJYO(TANKSU - 1)
-                objNENJYO(0) = ObjToInt(学年人数1)
-                objNENJYO(1) = ObjToInt(学年人数2)
-                objNENJYO(2) = ObjToInt(学年人数3)
-                objNENJYO(3) = ObjToInt(学年人数4)
-                objNENJYO(4) = ObjToInt(学年人数5)
+                objNENJYO(0) = 学年人数1
+                objNENJYO(1) = 学年人数2
+                objNENJYO(2) = 学年人数3
+                objNENJYO(3) = 学年人数4
+                objNENJYO(4) = 学年人数5
                 ' 教員数 joins the last group only when m_職員量区分 is 0.
                 If m_職員量区分 = 0 Then
-                    objNENJYO(5) = ObjToInt(学年人数6) + ObjToInt(教員数)
+                    objNENJYO(5) = 学年人数6 + 教員数
                 ElseIf m_職員量区分 = 1 Then
                     '空白
-                    objNENJYO(5) = ObjToInt(学年人数6)
+                    objNENJYO(5) = 学年人数6
                 End If
             Case 2
                 '高の場合は3枠作成
                 TANKSU = 3
                 ReDim objNENJYO(TANKSU - 1)
                 ' High school merges grades in pairs: 1+2, 3+4 and 5+6.
-                objNENJYO(0) = ObjToInt(学年人数1) + ObjToInt(学年人数2)
-                objNENJYO(1) = ObjToInt(学年人数3) + ObjToInt(学年人数4)
+                objNENJYO(0) = 学年人数1 + 学年人数2
+                objNENJYO(1) = 学年人数3 + 学年人数4
                 If m_職員量区分 = 0 Then
-                    objNENJYO(2) = ObjToInt(学年人数5) + ObjToInt(学年人数6) + ObjToInt(教員数)
+                    objNENJYO(2) = 学年人数5 + 学年人数6 + 教員数
                 ElseIf m_職員量区分 = 1 Then
                     '空白
-                    objNENJYO(2) = ObjToInt(学年人数5) + ObjToInt(学年人数6)
+                    objNENJYO(2) = 学年人数5 + 学年人数6
                 End If
             Case 3
                 '教員の場合は2枠作成
                 TANKSU = 2
                 ReDim objNENJYO(TANKSU - 1)
                 ' Grades 1 to 3 form the first group and grades 4 to 6 the second.
-                objNENJYO(0) = ObjToInt(学年人数1) + ObjToInt(学年人数2) + ObjToInt(学年人数3)
+                objNENJYO(0) = 学年人数1 + 学年人数2 + 学年人数3
                 If m_職員量区分 = 0 Then
-                    objNENJYO(1) = ObjToInt(学年人数4) + ObjToInt(学年人数5) + ObjToInt(学年人数6) + ObjToInt(教員数)
+                    objNENJYO(1) = 学年人数4 + 学年人数5 + 学年人数6 + 教員数
                 ElseIf m_職員量区分 = 1 Then
                     '空白
-                    objNENJYO(1) = ObjToInt(学年人数4) + ObjToInt(学年人数5) + ObjToInt(学年人数6)
+                    objNENJYO(1) = 学年人数4 + 学年人数5 + 学年人数6
                 End If
         End Select
 
