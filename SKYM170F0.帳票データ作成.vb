@@ -338,9 +338,7 @@ Partial Public Class SKYM170F0
 
         ' dttDT must hold at least one row, because Rows(0) throws on an empty table.
         Dim drDTROW As DataRow = dttDT.Rows(0)
-        Dim intRowNum As Integer = dttDT.Rows.Count
 
-        Dim intROWCNT As Integer = 0 '行数
 
         '献立情報分ループ
         For Each drRow As DataRow In dttDT.Rows
@@ -399,9 +397,7 @@ Partial Public Class SKYM170F0
         dtvVIEW = New DataView(dttDT_詳細)
 
         Dim drDTROW As DataRow = dttDT.Rows(0)
-        Dim intRowNum As Integer = dttDT.Rows.Count
 
-        Dim intROWCNT As Integer = 0 '行数
 
         '献立情報分ループ
         For Each drRow As DataRow In dttDT.Rows

@@ -221,7 +221,6 @@ Partial Public Class SKYM170F0
         Dim strSIRRYAKUNM As String = SysValope.ObjToStr(dtr食品("SIRRYAKUNM"))
         Dim decSIMGSUU As Decimal = SysValope.ObjToDec(dtr食品("SIMGSUU"))
         Dim decSIMKOSU As Decimal = SysValope.ObjToDec(dtr食品("SIMKOSU"))
-        Dim decFODSEIBN23 As Decimal = SysValope.ObjToDec(dtr食品("FODSEIBN23"))
         Dim decSIMYOTEI As Decimal = SysValope.ObjToDec(dtr食品("SIMYOTEI"))
         Dim intSIMKIKAK = SysValope.ObjToInt(dtr食品("SIMKIKAK"))
         Dim intKYOKEITAI = SysValope.ObjToInt(dtr食品("KYOKEITAI"))

@@ -38,7 +38,6 @@ Partial Public Class SKYM170F0
         Dim str略称 As String
         Dim dec重量 As Decimal
         Dim dec個数 As Decimal
-        Dim dec成分23 As Decimal
         Dim dec予定 As Decimal
         Dim intSIMKIKAK As Integer
 
@@ -87,13 +86,11 @@ Partial Public Class SKYM170F0
         str略称 = ObjToStr(drROW("SIRRYAKUNM"))
         dec重量 = ObjToDec(drROW("SIMGSUU"))
         dec個数 = ObjToDec(drROW("SIMKOSU"))
-        dec成分23 = ObjToDec(drROW("FODSEIBN23"))
         dec予定 = ObjToDec(drROW("SIMYOTEI"))
         intSIMKIKAK = ObjToInt(drROW("SIMKIKAK"))
         Dim intKYOKEITAI As Integer = ObjToInt(drROW("KYOKEITAI"))
 
 
-        Dim intSIMGNBKB As Integer = ObjToInt(drROW("SIMGNBKB"))   '原材料エンドユーザー名表示区分
 
         Dim strSIMCYORI As String = ObjToStr(drROW("SIMCYORI"))
         Dim strTANI As String = String.Empty
@@ -102,8 +99,6 @@ Partial Public Class SKYM170F0
         Dim dec総金額 As Decimal = 0
 
         Dim dec食数 As Decimal = 0
-        Dim dec喫食1個 As Decimal = 0
-        Dim dec譲渡 As Decimal = 0
 
 
         '食品数量単位換算
@@ -340,7 +335,6 @@ Partial Public Class SKYM170F0
         Dim str略称 As String
         Dim dec重量 As Decimal
         Dim dec個数 As Decimal
-        Dim dec成分23 As Decimal
         Dim dec予定 As Decimal
         Dim intSIMKIKAK As Integer
 
@@ -351,7 +345,6 @@ Partial Public Class SKYM170F0
         str略称 = ObjToStr(drRow("SIRRYAKUNM"))
         dec重量 = ObjToDec(drRow("SIMGSUU"))
         dec個数 = ObjToDec(drRow("SIMKOSU"))
-        dec成分23 = ObjToDec(drRow("FODSEIBN23"))
         dec予定 = ObjToDec(drRow("SIMYOTEI"))
         intSIMKIKAK = ObjToInt(drRow("SIMKIKAK"))
         Dim intKYOKEITAI As Integer = ObjToInt(drRow("KYOKEITAI"))
@@ -362,8 +355,6 @@ Partial Public Class SKYM170F0
         Dim dec総金額 As Decimal = 0
         Dim dec食数 As Decimal = 0
 
-        Dim dec喫食1個 As Decimal = 0
-        Dim dec譲渡 As Decimal = 0
 
         ' This is the number of supply rows searched later. It is 0 when KYOKEITAI is neither 1
         ' nor 2.

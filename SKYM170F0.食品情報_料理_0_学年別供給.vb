@@ -18,7 +18,6 @@ Partial Public Class SKYM170F0
                                    intTAIKB As Integer, ByRef obj明細(,) As Object, _
                                    ByRef int明細位置 As Integer, ByRef obj明細計() As Object)
 
-        Const NET細目 As Integer = 2
         Const SYOKUZAN_C2 As Integer = 0
         Const SYOKUZAN_C3 As Integer = 3
 
@@ -28,21 +27,17 @@ Partial Public Class SKYM170F0
         Dim strSIRRYAKUNM As String = String.Empty  '食品名称
         Dim decSIMGSUU As Decimal  '純使用量
         Dim decSIMKOSU As Decimal  'アクティブ個数
-        Dim decSIMSONRA As Decimal  '純正味量
         Dim decSIMYOTEI As Decimal  '予定価格
         Dim intSIMKIKAK As Integer  '機械価格計上区分   0:栄養量ベース、1:食品構成
         Dim intKYOKEITAI As Integer 'SIMKYOKU 1:小中、2:高校、3:教員
-        Dim csngSIMTIRYO2 As Single '利用可能量
         Dim intSIMGNBKB As Integer '運用基準を満たすための食品群別出力区分
 
         'グリッド項目名称用
         Dim strTNI1 As String       '単位１
         Dim decSIYORYO1 As Decimal  '使用量１
         Dim decKOSU As Decimal  '数量
-        Dim decSoyo As Decimal  '数量
         Dim decKingaku As Decimal  '金額
         Dim decGOKEI1_1 As Decimal  '合計金額
-        Dim decGOKEI1 As Decimal  '金額
         Dim decGOKEI2 As Decimal  '合計使用重量
         Dim decGOKEI3 As Decimal  '合計金額
         Dim decGOKEI4 As Decimal  '合計価格
@@ -51,8 +46,6 @@ Partial Public Class SKYM170F0
         Dim intC2 As Integer    '詳細項目
         Dim intC3 As Integer    '詳細項目
         Dim intTaishouNinzu As Integer  '対象人数
-        Dim intColn As Integer
-        Dim intColk As Integer
 
         intSIMRCODE = ObjToInt(drRow("SIMRCODE"))
         strSIMSCODE = ObjToStr(drRow("SIMSCODE"))
@@ -60,7 +53,6 @@ Partial Public Class SKYM170F0
         strSIRRYAKUNM = ObjToStr(drRow("SIRRYAKUNM"))
         decSIMGSUU = ObjToDec(drRow("SIMGSUU"))         '0 の場合は書いてはいけない
         decSIMKOSU = ObjToDec(drRow("SIMKOSU"))
-        decSIMSONRA = ObjToDec(drRow("FODSEIBN23"))     '確認
         decSIMYOTEI = ObjToDec(drRow("SIMYOTEI"))
         intSIMKIKAK = ObjToInt(drRow("SIMKIKAK"))
         intKYOKEITAI = ObjToInt(drRow("KYOKEITAI"))
@@ -70,10 +62,8 @@ Partial Public Class SKYM170F0
         strTNI1 = String.Empty
         decSIYORYO1 = 0
         decKOSU = 0
-        decSoyo = 0
         decKingaku = 0
         decGOKEI1_1 = 0
-        decGOKEI1 = 0
         decGOKEI2 = 0
         decGOKEI3 = 0
         decGOKEI4 = 0
@@ -290,10 +280,8 @@ Partial Public Class SKYM170F0
     Private Sub Sub_Set_食品詳細_学年別供給(intNINZU As Integer, ByRef int明細位置 As Integer, drFOD As DataRow, ByRef obj明細(,) As Object, intKEITAI As Integer, ByRef obj明細計() As Object)
         Const C1 As Integer = 0
         Const C2 As Integer = 2
-        Const C3 As Integer = 0
         Dim TANKSU As Integer = 0
         Dim intColn As Integer = 2
-        Dim intColk As Integer = 0
         Dim decGOKEI3 As Decimal = 0    '金額
         Dim objNENJYO() As Object
 
@@ -343,13 +331,10 @@ Partial Public Class SKYM170F0
 
         For X As Integer = 0 To TANKSU - 1
             Dim decSIMGSUU As Decimal           '純使用量
-            Dim intSIMNETKB As Integer          '0:純、1:量
             Dim decFODSEIBN23 As Decimal        '純正味量
             Dim intSIMKIKAK As Integer          '機械価格計上区分   0:栄養量ベース、1:食品構成
             Dim strFODNAME As String = String.Empty             '食材名称
             Dim strSIRRYAKUNM As String = String.Empty           '食品名称
-            Dim decSIMTIRYO2 As Decimal         '利用可能量
-            Dim dnPesoKosu As Decimal
             Dim decHIJU As Decimal              '必要量
             Dim decNINZU As Decimal             '人数
             Dim decKOSU As Decimal              '数量
@@ -358,7 +343,6 @@ Partial Public Class SKYM170F0
             Dim decSoyo As Decimal              '数量
             Dim dec単価 As Decimal               '単価
             decSIMGSUU = ObjToDec(drFOD("SIMGSUU"))
-            intSIMNETKB = ObjToInt(drFOD("SIMNETKB"))         '0:純、1:量
             decFODSEIBN23 = ObjToDec(drFOD("FODSEIBN23"))     '確認
             intSIMKIKAK = ObjToInt(drFOD("SIMKIKAK"))         '機械価格計上区分   0:栄養量ベース、1:食品構成
             strFODNAME = ObjToStr(drFOD("FODNAME"))           '食材名称
