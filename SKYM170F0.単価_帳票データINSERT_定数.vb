@@ -310,7 +310,7 @@ Partial Public Class SKYM170F0
 
         Next
         '最下項は常に空白行を挿入
-        For i = j To 41
+        For i = j To CintPageRowNum
             ' Pads the last page with blank rows up to row 41, so every page has the same number
             ' of rows. When the last item landed on row 41, j is 42 and nothing is added.
             Sub_INSERT空白行_0(intVersion, dttPrint, drDR, intPageNO, 2, i摘要行数, i, obj明細計)
@@ -514,7 +514,7 @@ Partial Public Class SKYM170F0
         Next
 
         '最下項は常に空白行を挿入
-        For i = j To 41
+        For i = j To CintPageRowNum
             ' Pads the last page up to row 41. Nothing is added when the last item filled row 41.
             Sub_INSERT空白行_1(intVersion, dttPrint, drDR, intPageNO, 2, i摘要行数, i, obj明細計)
         Next
