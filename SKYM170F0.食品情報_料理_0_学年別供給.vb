@@ -18,7 +18,6 @@ Partial Public Class SKYM170F0
                                    intTAIKB As Integer, ByRef obj明細(,) As Object, _
                                    ByRef int明細位置 As Integer, ByRef obj明細計() As Object)
 
-        Const NET細目 As Integer = 2
         Const SYOKUZAN_C2 As Integer = 0
         Const SYOKUZAN_C3 As Integer = 3
 
@@ -28,21 +27,17 @@ Partial Public Class SKYM170F0
         Dim strSIRRYAKUNM As String = String.Empty  '食品名称
         Dim decSIMGSUU As Decimal  '純使用量
         Dim decSIMKOSU As Decimal  'アクティブ個数
-        Dim decSIMSONRA As Decimal  '純正味量
         Dim decSIMYOTEI As Decimal  '予定価格
         Dim intSIMKIKAK As Integer  '機械価格計上区分   0:栄養量ベース、1:食品構成
         Dim intKYOKEITAI As Integer 'SIMKYOKU 1:小中、2:高校、3:教員
-        Dim csngSIMTIRYO2 As Single '利用可能量
         Dim intSIMGNBKB As Integer '運用基準を満たすための食品群別出力区分
 
         'グリッド項目名称用
         Dim strTNI1 As String       '単位１
         Dim decSIYORYO1 As Decimal  '使用量１
         Dim decKOSU As Decimal  '数量
-        Dim decSoyo As Decimal  '数量
         Dim decKingaku As Decimal  '金額
         Dim decGOKEI1_1 As Decimal  '合計金額
-        Dim decGOKEI1 As Decimal  '金額
         Dim decGOKEI2 As Decimal  '合計使用重量
         Dim decGOKEI3 As Decimal  '合計金額
         Dim decGOKEI4 As Decimal  '合計価格
@@ -51,8 +46,6 @@ Partial Public Class SKYM170F0
         Dim intC2 As Integer    '詳細項目
         Dim intC3 As Integer    '詳細項目
         Dim intTaishouNinzu As Integer  '対象人数
-        Dim intColn As Integer
-        Dim intColk As Integer
 
         intSIMRCODE = ObjToInt(drRow("SIMRCODE"))
         strSIMSCODE = ObjToStr(drRow("SIMSCODE"))
@@ -60,7 +53,6 @@ Partial Public Class SKYM170F0
         strSIRRYAKUNM = ObjToStr(drRow("SIRRYAKUNM"))
         decSIMGSUU = ObjToDec(drRow("SIMGSUU"))         '0 の場合は書いてはいけない
         decSIMKOSU = ObjToDec(drRow("SIMKOSU"))
-        decSIMSONRA = ObjToDec(drRow("FODSEIBN23"))     '確認
         decSIMYOTEI = ObjToDec(drRow("SIMYOTEI"))
         intSIMKIKAK = ObjToInt(drRow("SIMKIKAK"))
         intKYOKEITAI = ObjToInt(drRow("KYOKEITAI"))
@@ -70,10 +62,8 @@ Partial Public Class SKYM170F0
         strTNI1 = String.Empty
         decSIYORYO1 = 0
         decKOSU = 0
-        decSoyo = 0
         decKingaku = 0
         decGOKEI1_1 = 0
-        decGOKEI1 = 0
         decGOKEI2 = 0
         decGOKEI3 = 0
         decGOKEI4 = 0
@@ -187,14 +177,14 @@ Partial Public Class SKYM170F0
                     '「料理順」「食品順」から抽出した行の項目（c）「使用量（1ヶ月）」の値と一致した行の合算とする。
                     Dim dv As DataView = Nothing
                     Dim dt As DataTable
-                    Dim shokuhin As Integer = ObjToInt(drRow("食品順"))
+                    Dim int食品順 As Integer = ObjToInt(drRow("食品順"))
                     dv = New DataView(dttData)
                     ' Code 0000000 marks a dish row, which is matched by dish code. A food row is
                     ' matched by food code with SIMRCODE 0.
                     If strSIMSCODE = "0000000" Then
-                        dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE = '0000000' And 食品順 = " & shokuhin & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
+                        dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE = '0000000' And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
                     Else
-                        dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = 0 And 食品順 = " & shokuhin & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
+                        dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = 0 And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 AND SIMTAIKB = 3"
                     End If
                     dt = dv.ToTable
                     ' When the group-3 row for the same dish or food and 食品順 has a different
@@ -210,7 +200,7 @@ Partial Public Class SKYM170F0
             Else
                 ' Defaults to the current row. It changes only when a grade split has left
                 ' matching rows.
-                Dim intわからない As Integer = int明細位置
+                Dim int明細位置2 As Integer = int明細位置
                 If decSIMKOSU <> 0 Then
                     decSIYORYO1 = ObjToDec(drRow("SIYORYO1"))
                 Else
@@ -224,23 +214,23 @@ Partial Public Class SKYM170F0
                     ' When KYOKEITAI is 3, intTANKSU stays 0 and the line keeps its own row.
                     For intRow As Integer = PintKYOKYU_STT To PintKYOKYU_STT + intTANKSU - 1
                         If ObjToDec(obj明細(4, intRow)) = decSIYORYO1 Then
-                            intわからない = intRow
+                            int明細位置2 = intRow
                         End If
                     Next
                 End If
                 If decSIMGSUU <> 0 Then
-                    obj明細(intC2, intわからない) = decSIMKOSU.ToString("##0.00; ; ; ")   '数量
-                    obj明細(intC2 + 1, intわからない) = strTNI1            '単位
+                    obj明細(intC2, int明細位置2) = decSIMKOSU.ToString("##0.00; ; ; ")   '数量
+                    obj明細(intC2 + 1, int明細位置2) = strTNI1            '単位
                 End If
-                obj明細(intC2 + 2, intわからない) = decSIYORYO1.ToString("##0.00; ; ; ")    '使用量１
-                obj明細(intC2 + 3, intわからない) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定単価
-                obj明細(intC2 + 4, intわからない) = decKOSU.ToString("##0.00; ; ; ")
-                obj明細(intC2 + 5, intわからない) = decKingaku.ToString("#,##0; ; ; ")
+                obj明細(intC2 + 2, int明細位置2) = decSIYORYO1.ToString("##0.00; ; ; ")    '使用量１
+                obj明細(intC2 + 3, int明細位置2) = decSIMYOTEI.ToString("#,0.00; ; ; ")    '予定単価
+                obj明細(intC2 + 4, int明細位置2) = decKOSU.ToString("##0.00; ; ; ")
+                obj明細(intC2 + 5, int明細位置2) = decKingaku.ToString("#,##0; ; ; ")
 
                 If ObjToStr(drRow("TANI1")).Trim() <> String.Empty Then
-                    obj明細(15, intわからない) = ObjToStr(drRow("TANI1"))     '単位
+                    obj明細(15, int明細位置2) = ObjToStr(drRow("TANI1"))     '単位
                 Else
-                    obj明細(15, intわからない) = ObjToStr(drRow("TANI2"))     '単位
+                    obj明細(15, int明細位置2) = ObjToStr(drRow("TANI2"))     '単位
                 End If
             End If
 
@@ -290,10 +280,8 @@ Partial Public Class SKYM170F0
     Private Sub Sub_Set_食品詳細_学年別供給(intNINZU As Integer, ByRef int明細位置 As Integer, drFOD As DataRow, ByRef obj明細(,) As Object, intKEITAI As Integer, ByRef obj明細計() As Object)
         Const C1 As Integer = 0
         Const C2 As Integer = 2
-        Const C3 As Integer = 0
         Dim TANKSU As Integer = 0
         Dim intColn As Integer = 2
-        Dim intColk As Integer = 0
         Dim decGOKEI3 As Decimal = 0    '金額
         Dim objNENJYO() As Object
 
@@ -302,63 +290,59 @@ Partial Public Class SKYM170F0
                 '小中学校の場合は6枠作成
                 TANKSU = 6
                 ReDim objNENJYO(TANKSU - 1)
-                objNENJYO(0) = ObjToInt(学年人数1)
-                objNENJYO(1) = ObjToInt(学年人数2)
-                objNENJYO(2) = ObjToInt(学年人数3)
-                objNENJYO(3) = ObjToInt(学年人数4)
-                objNENJYO(4) = ObjToInt(学年人数5)
+                objNENJYO(0) = 学年人数1
+                objNENJYO(1) = 学年人数2
+                objNENJYO(2) = 学年人数3
+                objNENJYO(3) = 学年人数4
+                objNENJYO(4) = 学年人数5
                 ' 教員数 joins the last group only when m_職員量区分 is 0.
                 If m_職員量区分 = 0 Then
-                    objNENJYO(5) = ObjToInt(学年人数6) + ObjToInt(教員数)
+                    objNENJYO(5) = 学年人数6 + 教員数
                 ElseIf m_職員量区分 = 1 Then
                     '空白
-                    objNENJYO(5) = ObjToInt(学年人数6)
+                    objNENJYO(5) = 学年人数6
                 End If
             Case 2
                 '高の場合は3枠作成
                 TANKSU = 3
                 ReDim objNENJYO(TANKSU - 1)
                 ' High school merges grades in pairs: 1+2, 3+4 and 5+6.
-                objNENJYO(0) = ObjToInt(学年人数1) + ObjToInt(学年人数2)
-                objNENJYO(1) = ObjToInt(学年人数3) + ObjToInt(学年人数4)
+                objNENJYO(0) = 学年人数1 + 学年人数2
+                objNENJYO(1) = 学年人数3 + 学年人数4
                 If m_職員量区分 = 0 Then
-                    objNENJYO(2) = ObjToInt(学年人数5) + ObjToInt(学年人数6) + ObjToInt(教員数)
+                    objNENJYO(2) = 学年人数5 + 学年人数6 + 教員数
                 ElseIf m_職員量区分 = 1 Then
                     '空白
-                    objNENJYO(2) = ObjToInt(学年人数5) + ObjToInt(学年人数6)
+                    objNENJYO(2) = 学年人数5 + 学年人数6
                 End If
             Case 3
                 '教員の場合は2枠作成
                 TANKSU = 2
                 ReDim objNENJYO(TANKSU - 1)
                 ' Grades 1 to 3 form the first group and grades 4 to 6 the second.
-                objNENJYO(0) = ObjToInt(学年人数1) + ObjToInt(学年人数2) + ObjToInt(学年人数3)
+                objNENJYO(0) = 学年人数1 + 学年人数2 + 学年人数3
                 If m_職員量区分 = 0 Then
-                    objNENJYO(1) = ObjToInt(学年人数4) + ObjToInt(学年人数5) + ObjToInt(学年人数6) + ObjToInt(教員数)
+                    objNENJYO(1) = 学年人数4 + 学年人数5 + 学年人数6 + 教員数
                 ElseIf m_職員量区分 = 1 Then
                     '空白
-                    objNENJYO(1) = ObjToInt(学年人数4) + ObjToInt(学年人数5) + ObjToInt(学年人数6)
+                    objNENJYO(1) = 学年人数4 + 学年人数5 + 学年人数6
                 End If
         End Select
 
         For X As Integer = 0 To TANKSU - 1
             Dim decSIMGSUU As Decimal           '純使用量
-            Dim intSIMNETKB As Integer          '0:純、1:量
             Dim decFODSEIBN23 As Decimal        '純正味量
             Dim intSIMKIKAK As Integer          '機械価格計上区分   0:栄養量ベース、1:食品構成
             Dim strFODNAME As String = String.Empty             '食材名称
             Dim strSIRRYAKUNM As String = String.Empty           '食品名称
-            Dim decSIMTIRYO2 As Decimal         '利用可能量
-            Dim dnPesoKosu As Decimal
             Dim decHIJU As Decimal              '必要量
             Dim decNINZU As Decimal             '人数
             Dim decKOSU As Decimal              '数量
             Dim decKingaku As Decimal           '金額
             Dim strTani As String = String.Empty       '単位
             Dim decSoyo As Decimal              '数量
-            Dim dnPeso As Decimal               'Peso使用量
+            Dim dec単価 As Decimal               '単価
             decSIMGSUU = ObjToDec(drFOD("SIMGSUU"))
-            intSIMNETKB = ObjToInt(drFOD("SIMNETKB"))         '0:純、1:量
             decFODSEIBN23 = ObjToDec(drFOD("FODSEIBN23"))     '確認
             intSIMKIKAK = ObjToInt(drFOD("SIMKIKAK"))         '機械価格計上区分   0:栄養量ベース、1:食品構成
             strFODNAME = ObjToStr(drFOD("FODNAME"))           '食材名称
@@ -370,7 +354,7 @@ Partial Public Class SKYM170F0
             '人数
             decNINZU = ObjToDec(objNENJYO(X))
 
-            dnPeso = Fnc_Get_単価_学年別供給内訳(intNINZU, intKEITAI, X, drFOD, decSIMGSUU)
+            dec単価 = Fnc_Get_単価_学年別供給内訳(intNINZU, intKEITAI, X, drFOD, decSIMGSUU)
 
             strTani = ObjToStr(drFOD("HOUNAME" & CStr((X + 1) * intKEITAI - (intKEITAI - 1))))   '単位
 
@@ -392,7 +376,7 @@ Partial Public Class SKYM170F0
                 decKOSU = Math.Truncate(ObjToDec((decHIJU * decNINZU) + 0.99))
             End If
 
-            decKingaku = Math.Round(dnPeso * decNINZU, MidpointRounding.AwayFromZero)
+            decKingaku = Math.Round(dec単価 * decNINZU, MidpointRounding.AwayFromZero)
             obj明細(C1, int明細位置) = "　　" & strFODNAME   '食品名称
             obj明細(C1 + 1, int明細位置) = strSIRRYAKUNM   '食品名称
             If decSIMGSUU <> 0 Then
@@ -401,7 +385,7 @@ Partial Public Class SKYM170F0
             End If
 
             obj明細(C2 + 2, int明細位置) = decSoyo.ToString("##0.00; ; ; ")    '使用量
-            obj明細(C2 + 3, int明細位置) = dnPeso.ToString("#,0.00; ; ; ")    '単価
+            obj明細(C2 + 3, int明細位置) = dec単価.ToString("#,0.00; ; ; ")    '単価
             obj明細(C2 + 4, int明細位置) = decKOSU.ToString("##0.00; ; ; ")
             obj明細(C2 + 5, int明細位置) = decKingaku.ToString("#,##0; ; ; ")
 
