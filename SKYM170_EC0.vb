@@ -42,7 +42,7 @@ Public Class SKYM170_EC0
     ''' </summary>
     Private Pint明細_2(5) As Object
     Private Pdec使用量_2(5) As Object
-    Private Pint数2 As Integer
+    Private Pint学級数_2 As Integer
     Private Pint明細_3 As Integer
     Private Pdec使用量_3 As Decimal
     Private Pint明細_4 As Integer
@@ -482,7 +482,7 @@ Public Class SKYM170_EC0
     Private Sub Sub_SetExcel_ヘッダー(ByVal objSheet As Object, ByVal intページ数 As Integer, ByVal drRow As DataRow, ByVal objヘッダー As clsヘッダー)
 
         Dim objRANGE As Object
-        Dim dtm今日の日付 As Date
+        Dim dtmSIMYMD As Date
         Try
 
 
@@ -495,8 +495,8 @@ Public Class SKYM170_EC0
 
             ' An unparseable SIMYMD falls back to 1900-01-01. If the era conversion fails, F keeps
             ' the template text.
-            If ItsAppBase.SysValope.ObjTryToDate(drRow("SIMYMD"), dtm今日の日付) <> ItsAppBase.SysConst.Returns.Success Then
-                dtm今日の日付 = CdtmErr_日付
+            If ItsAppBase.SysValope.ObjTryToDate(drRow("SIMYMD"), dtmSIMYMD) <> ItsAppBase.SysConst.Returns.Success Then
+                dtmSIMYMD = CdtmErr_日付
             End If
 
             Dim strGengou As String = String.Empty
@@ -504,9 +504,9 @@ Public Class SKYM170_EC0
             Dim lngY As Integer = 0
             Dim strL As String = String.Empty
 
-            If ItsCustom.Calendar.Get和暦情報(dtm今日の日付, strGengou, strY, lngY, strL) = ItsAppBase.SysConst.Returns.Success Then
+            If ItsCustom.Calendar.Get和暦情報(dtmSIMYMD, strGengou, strY, lngY, strL) = ItsAppBase.SysConst.Returns.Success Then
                 objRANGE = objSheet.Range("F" & CStr(intページ数 * 50 + 5))
-                objRANGE.Value = strGengou & lngY & "　年　" & dtm今日の日付.Month & "　月　" & dtm今日の日付.Day & "　日"
+                objRANGE.Value = strGengou & lngY & "　年　" & dtmSIMYMD.Month & "　月　" & dtmSIMYMD.Day & "　日"
             End If
 
             objRANGE = objSheet.Range("J" & CStr(intページ数 * 50 + 5))
@@ -599,7 +599,7 @@ Public Class SKYM170_EC0
         ' up per group later.
         dvView.RowFilter = "(SIMSCODE = '0000000' OR SIMRCODE = 0) AND SIMTAIKB = 1"
         dtSIM = dvView.ToTable
-        Dim cntK As Integer = 0
+        Dim int項目番号 As Integer = 0
 
         For Each drRow As DataRow In dtSIM.Rows
             Dim intSIMRCODE As Integer = 0
@@ -809,10 +809,10 @@ Public Class SKYM170_EC0
                 ReDim Preserve obj明細(30, int明細位置)     '3330Add
             End If
             ' A blank row separates items; none follows the last one.
-            If cntK <> dtSIM.Rows.Count - 1 Then
+            If int項目番号 <> dtSIM.Rows.Count - 1 Then
                 int明細位置 += 1
                 ReDim Preserve obj明細(30, int明細位置)     '3330Add
-                cntK += 1
+                int項目番号 += 1
             End If
         Next
     End Sub
@@ -825,7 +825,7 @@ Public Class SKYM170_EC0
         Dim drTmp As DataRow
         Dim intSIMRCODE As Integer = 0
         Dim strSIMSCODE As String = String.Empty
-        Dim flg_Keikaku As Boolean = False
+        Dim flg_牛乳除去 As Boolean = False
         intSIMRCODE = ItsAppBase.SysValope.ObjToInt(drFOD("SIMRCODE"))
         strSIMSCODE = ItsAppBase.SysValope.ObjToStr(drFOD("SIMSCODE"))
         Dim dv = New DataView(dttData)
@@ -863,20 +863,20 @@ Public Class SKYM170_EC0
         Dim decK数 As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("SIMKOSU"))
         Dim dec100g As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("FODSEIBN23"))
         Dim dec予定 As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("SIMYOTEI"))
-        Dim int機関 As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("SIMKIKAK"))
-        Dim int刻印 As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("KYOKEITAI"))
-        Dim int牛乳除去 As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("SIMGNBKB"))
+        Dim intSIMKIKAK As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("SIMKIKAK"))
+        Dim intKYOKEITAI As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("KYOKEITAI"))
+        Dim intSIMGNBKB As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("SIMGNBKB"))
 
-        Dim str単位 As String = ItsAppBase.SysValope.ObjToStr(dr料理("SIMCYORI"))
+        Dim strSIMCYORI As String = ItsAppBase.SysValope.ObjToStr(dr料理("SIMCYORI"))
         ''出力  string
         Dim str単位1 As String = String.Empty
         Dim decSIYORYO1 As Decimal = 0
-        Dim dec正味重量 As Decimal = 0
         Dim dec総使用量 As Decimal = 0
-        Dim dec予定量 As Decimal = 0
+        Dim dec使用量計 As Decimal = 0
+        Dim dec予定計 As Decimal = 0
         Dim dec総金額計 As Decimal = 0
         Dim dec総金額 As Decimal = 0
-        Select Case int刻印
+        Select Case intKYOKEITAI
             Case 1                  ''小刻印 三食単位
 
             Case 2                  ''小刻印 給食単位
@@ -889,8 +889,8 @@ Public Class SKYM170_EC0
         Dim int対象人数_Add As Integer = 0
         ' Dishes whose code starts with "210", or whose SIMCYORI is "210", use the milk-removed
         ' headcounts. The code must have at least three digits or Substring throws.
-        If intSIMRCODE.ToString.Substring(0, 3) = "210" Or str単位 = "210" Then
-            flg_Keikaku = True
+        If intSIMRCODE.ToString.Substring(0, 3) = "210" Or strSIMCYORI = "210" Then
+            flg_牛乳除去 = True
             Select Case intTAIKB
                 Case 1
                     int対象人数_Add = objヘッダー.対象人数1_牛乳除去
@@ -929,13 +929,13 @@ Public Class SKYM170_EC0
         ''
         ''******************************************************************************************************************
         ''******************************************************************************************************************
-        Dim flg_Dummy As Boolean = False
+        Dim flg_行共有 As Boolean = False
         Dim int使用量の明細位置 As Integer = int明細位置
         ' This block applies only to per-grade supply (pattern 0, SIMGNBKB not 0). Group 1 records
         ' its row and SIYORYO2. Groups 3 and 4 reuse the row of an earlier group or grade band
         ' with the same SIYORYO2, so equal amounts share one line. Later matches win: for group 4
         ' the grade bands override group 1, and group 3 overrides both.
-        If int牛乳除去 <> 0 And objヘッダー.パターン区分 = 0 Then
+        If intSIMGNBKB <> 0 And objヘッダー.パターン区分 = 0 Then
             Select Case intTAIKB
                 Case 1
                     ' Once set, PblnKYOKYU stays True until the next food, and this method adds
@@ -955,14 +955,14 @@ Public Class SKYM170_EC0
                     Pdec使用量_1 = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2"))
                 Case 3              ''中学校
                     If Pdec使用量_1 = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2")) Then     '' 小学校があるかを確認して
-                        flg_Dummy = True
+                        flg_行共有 = True
                         int使用量の明細位置 = Pint明細_1
                     End If
 
-                    ' Pint数2 is the band count left by the last per-grade call: 6, 3 or 2.
-                    For i2 As Integer = 0 To Pint数2 - 1
+                    ' Pint学級数_2 is the band count left by the last per-grade call: 6, 3 or 2.
+                    For i2 As Integer = 0 To Pint学級数_2 - 1
                         If ItsAppBase.SysValope.ObjToDec(Pdec使用量_2(i2)) = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2")) Then
-                            flg_Dummy = True
+                            flg_行共有 = True
                             int使用量の明細位置 = ItsAppBase.SysValope.ObjToInt(Pint明細_2(i2))
                         End If
                     Next
@@ -973,19 +973,19 @@ Public Class SKYM170_EC0
 
                 Case 4              ''市職員
                     If Pdec使用量_1 = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2")) Then     '' 小学校があるかを確認して
-                        flg_Dummy = True
+                        flg_行共有 = True
                         int使用量の明細位置 = Pint明細_1
                     End If
 
-                    For i2 As Integer = 0 To Pint数2 - 1
+                    For i2 As Integer = 0 To Pint学級数_2 - 1
                         If ItsAppBase.SysValope.ObjToDec(Pdec使用量_2(i2)) = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2")) Then
-                            flg_Dummy = True
+                            flg_行共有 = True
                             int使用量の明細位置 = ItsAppBase.SysValope.ObjToInt(Pint明細_2(i2))
                         End If
                     Next
 
                     If Pdec使用量_3 = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2")) Then     '' 中校があるかを確認して
-                        flg_Dummy = True
+                        flg_行共有 = True
                         int使用量の明細位置 = Pint明細_3
                     End If
 
@@ -1025,39 +1025,39 @@ Public Class SKYM170_EC0
         Dim int開始列 As Integer = 6 + (intTAIKB - 1) * 6
         Dim int開始列計 As Integer = (intTAIKB - 1) * 6
 
-        If int機関 <> 0 Then
+        If intSIMKIKAK <> 0 Then
             If flgFirst = True Then
                 ''対象人数に対する食数依頼がある場合
                 Dim dtResult As DataTable
                 dv = New DataView(dttData)
 
-                Dim str献立区分 As String = ""
+                Dim str対象区分条件 As String = ""
 
                 ' Limits the distinct-amount lookup to the groups this report covers.
                 If objヘッダー.パターン区分 = 0 Then
                     Select Case objヘッダー.学校区分
                         Case 1              ''小学校
-                            str献立区分 = " AND SIMTAIKB = 2 "
+                            str対象区分条件 = " AND SIMTAIKB = 2 "
                         Case 2              ''中学校
-                            str献立区分 = " AND SIMTAIKB = 3 "
+                            str対象区分条件 = " AND SIMTAIKB = 3 "
                         Case 3, 6               ''市職員・県職員
-                            str献立区分 = " AND SIMTAIKB = 4 "
+                            str対象区分条件 = " AND SIMTAIKB = 4 "
                         Case 5              ''給食センター
-                            str献立区分 = " AND SIMTAIKB = 1 "
+                            str対象区分条件 = " AND SIMTAIKB = 1 "
                     End Select
                 Else
                     Select Case objヘッダー.学校区分
                         Case 1              ''教職員
-                            str献立区分 = " AND SIMTAIKB <> 2 "
+                            str対象区分条件 = " AND SIMTAIKB <> 2 "
                         Case 2              ''県職員
-                            str献立区分 = " AND SIMTAIKB = 4 "
+                            str対象区分条件 = " AND SIMTAIKB = 4 "
                     End Select
                 End If
 
                 If strSIMSCODE = "0000000" Then
-                    dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE <> '0000000' And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str献立区分
+                    dv.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE <> '0000000' And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str対象区分条件
                 Else
-                    dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = " & intSIMRCODE & " And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str献立区分
+                    dv.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = " & intSIMRCODE & " And 食品順 = " & intFODJUN & " AND SIYORYO1 <> 0 " & str対象区分条件
                 End If
                 ' This collects the distinct SIYORYO1 values in group order. Each value gets its
                 ' own row, the first on the current row. Example: groups 1-4 with 50, 50, 60, 50
@@ -1088,7 +1088,7 @@ Public Class SKYM170_EC0
             If intTAIKB = 2 Then            ''学校とは給食単位(学校だけ)
                 ''麦飯/
 
-                If int牛乳除去 <> 0 And objヘッダー.パターン区分 = 0 Then
+                If intSIMGNBKB <> 0 And objヘッダー.パターン区分 = 0 Then
                     ''****************************************************
                     ''パターン2（献立はデータ上は全学校同じであるから、学校を消去しながら出力する（数の配分する））
                     ''****************************************************
@@ -1096,7 +1096,7 @@ Public Class SKYM170_EC0
                         obj明細(0, int明細位置) = "　　" & strHinnm  ''ForDummy
                         obj明細(5, int明細位置) = strFOD略称
 
-                        Call Sub_Set_食品詳細_学年別供給(objヘッダー, int対象人数_Add, int明細位置, dr料理, obj明細, int刻印, obj明細計)
+                        Call Sub_Set_食品詳細_学年別供給(objヘッダー, int対象人数_Add, int明細位置, dr料理, obj明細, intKYOKEITAI, obj明細計)
 
                         ' Tells Sub_Set_明細 not to move the cursor back, because the grade rows
                         ' already advanced it.
@@ -1105,7 +1105,7 @@ Public Class SKYM170_EC0
                         If objヘッダー.学校区分 = 0 Then            '' 全学校
                             ' With no grams, the next food continues on the last grade row.
                             If decG数 <> 0 Then
-                                If flg_Dummy = False And flg_Keikaku = False Then
+                                If flg_行共有 = False And flg_牛乳除去 = False Then
                                     int明細位置 += 1
                                     ReDim Preserve obj明細(30, int明細位置)
                                 End If
@@ -1125,7 +1125,7 @@ Public Class SKYM170_EC0
                     decSIYORYO1 = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO1"))
                     ' Total quantity rounds up unless the fraction is under 0.01. Examples: 0.5 ×
                     ' 213 = 106.5 gives 107, 10.005 gives 10, and 107 stays 107.
-                    dec正味重量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
+                    dec総使用量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
                     ' Amount is unit price × headcount, rounded with halves away from zero.
                     ' Example: 12.5 × 3 = 37.5 gives 38.
                     dec総金額 = System.Math.Round(dec予定 * int対象人数_Add, MidpointRounding.AwayFromZero)
@@ -1146,7 +1146,7 @@ Public Class SKYM170_EC0
                         obj明細(int開始列 + 2, int明細位置) = "'" & decSIYORYO1.ToString("##0.00; ; ; ")
                     End If
                     obj明細(int開始列 + 3, int明細位置) = "'" & dec予定.ToString("#,0.00; ; ; ")
-                    obj明細(int開始列 + 4, int明細位置) = dec正味重量.ToString("##0.00; ; ; ")
+                    obj明細(int開始列 + 4, int明細位置) = dec総使用量.ToString("##0.00; ; ; ")
                     obj明細(int開始列 + 5, int明細位置) = dec総金額.ToString("#,##0; ; ; ")
                 End If
             Else                            ''学校とは給食単位(学校だけ)以外(全校と(市職員県職員同じ）)
@@ -1158,7 +1158,7 @@ Public Class SKYM170_EC0
                 End If
 
                 str単位1 = ItsAppBase.SysValope.ObjToStr(dr料理("TANI1"))
-                dec正味重量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
+                dec総使用量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
                 dec総金額 = System.Math.Round(dec予定 * int対象人数_Add, MidpointRounding.AwayFromZero)
 
                 If decG数 <> 0 Then                 '2015Add
@@ -1183,7 +1183,7 @@ Public Class SKYM170_EC0
 
                 End If
                 obj明細(int開始列 + 3, int使用量の明細位置) = "'" & dec予定.ToString("#,0.00; ; ; ")
-                obj明細(int開始列 + 4, int使用量の明細位置) = dec正味重量.ToString("##0.00; ; ; ")
+                obj明細(int開始列 + 4, int使用量の明細位置) = dec総使用量.ToString("##0.00; ; ; ")
                 obj明細(int開始列 + 5, int使用量の明細位置) = dec総金額.ToString("#,##0; ; ; ")
 
             End If
@@ -1192,7 +1192,7 @@ Public Class SKYM170_EC0
             ' 200 × 0.001 = 7.00.
             str単位1 = ItsAppBase.SysValope.ObjToStr(dr料理("HOUNAME"))
             decSIYORYO1 = ItsAppBase.SysValope.ObjToDec(dr料理("SIYORYO2"))                                                    '2014066追加
-            dec正味重量 = ItsAppBase.SysValope.ObjToDec((decSIYORYO1 * int対象人数_Add) * 0.001)                  '総消化吸収                         '2014066追加
+            dec総使用量 = ItsAppBase.SysValope.ObjToDec((decSIYORYO1 * int対象人数_Add) * 0.001)                  '総消化吸収                         '2014066追加
             dec総金額 = System.Math.Round(dec予定 * int対象人数_Add, MidpointRounding.AwayFromZero)
 
             If decG数 <> 0 Then                 '2015Add
@@ -1216,7 +1216,7 @@ Public Class SKYM170_EC0
                 End If
             End If
             obj明細(int開始列 + 3, int使用量の明細位置) = "'" & dec予定.ToString("#,0.00; ; ; ")
-            obj明細(int開始列 + 4, int使用量の明細位置) = dec正味重量.ToString("##0.00; ; ; ")
+            obj明細(int開始列 + 4, int使用量の明細位置) = dec総使用量.ToString("##0.00; ; ; ")
             obj明細(int開始列 + 5, int使用量の明細位置) = dec総金額.ToString("#,##0; ; ; ")
         End If
 
@@ -1228,8 +1228,8 @@ Public Class SKYM170_EC0
         ''******************************************************************************************************************
         ''******************************************************************************************************************
         If PblnKYOKYU = False Then
-            dec総使用量 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 2)) : obj明細計(0, int開始列計 + 2) = dec総使用量 + decSIYORYO1
-            dec予定量 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 3)) : obj明細計(0, int開始列計 + 3) = dec予定量 + dec予定
+            dec使用量計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 2)) : obj明細計(0, int開始列計 + 2) = dec使用量計 + decSIYORYO1
+            dec予定計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 3)) : obj明細計(0, int開始列計 + 3) = dec予定計 + dec予定
 
             dec総金額計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 5)) : obj明細計(0, int開始列計 + 5) = dec総金額計 + dec総金額
         End If
@@ -1254,20 +1254,20 @@ Public Class SKYM170_EC0
         Dim decK数 As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("SIMKOSU"))
         Dim dec100g As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("FODSEIBN23"))
         Dim dec予定 As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("SIMYOTEI"))
-        Dim int機関 As Integer = ItsAppBase.SysValope.ObjToInt(drRow("SIMKIKAK"))
-        Dim int刻印 As Integer = ItsAppBase.SysValope.ObjToInt(drRow("KYOKEITAI"))
-        Dim int牛乳除去 As Integer = ItsAppBase.SysValope.ObjToInt(drRow("SIMGNBKB"))
+        Dim intSIMKIKAK As Integer = ItsAppBase.SysValope.ObjToInt(drRow("SIMKIKAK"))
+        Dim intKYOKEITAI As Integer = ItsAppBase.SysValope.ObjToInt(drRow("KYOKEITAI"))
+        Dim intSIMGNBKB As Integer = ItsAppBase.SysValope.ObjToInt(drRow("SIMGNBKB"))
 
         ''出力  string
         Dim str単位1 As String = String.Empty
         Dim decSIYORYO1 As Decimal = 0
-        Dim dec正味重量 As Decimal = 0
         Dim dec総使用量 As Decimal = 0
-        Dim dec予定量 As Decimal = 0
+        Dim dec使用量計 As Decimal = 0
+        Dim dec予定計 As Decimal = 0
         Dim dec総金額計 As Decimal = 0
         Dim dec総金額 As Decimal = 0
 
-        Select Case int刻印
+        Select Case intKYOKEITAI
             Case 1                  ''小刻印 三食単位
 
             Case 2                  ''小刻印 給食単位
@@ -1304,40 +1304,40 @@ Public Class SKYM170_EC0
             obj明細(5, int明細位置) = strFOD略称
         End If
 
-        If int機関 <> 0 Then
+        If intSIMKIKAK <> 0 Then
             If flgFirst = True Then   '' 料理名の後しか処理しない
                 ''対象人数に対する食数依頼がある場合
                 Dim dtResult As DataTable
                 Dim dvView = New DataView(dttData)
 
                 Dim int食品順 As Integer = ItsAppBase.SysValope.ObjToInt(drRow("食品順"))
-                Dim stre献立区分 As String = ""
+                Dim str対象区分条件 As String = ""
 
                 If objヘッダー.パターン区分 = 0 Then
                     Select Case objヘッダー.学校区分
                         Case 1              ''小学校
-                            stre献立区分 = " AND SIMTAIKB = 2 "
+                            str対象区分条件 = " AND SIMTAIKB = 2 "
                         Case 2              ''中学校
-                            stre献立区分 = " AND SIMTAIKB = 3 "
+                            str対象区分条件 = " AND SIMTAIKB = 3 "
                         Case 3, 6               ''市職員・県職員
-                            stre献立区分 = " AND SIMTAIKB = 4 "
+                            str対象区分条件 = " AND SIMTAIKB = 4 "
                         Case 5              ''給食センター
-                            stre献立区分 = " AND SIMTAIKB = 1 "
+                            str対象区分条件 = " AND SIMTAIKB = 1 "
                     End Select
                 Else
                     Select Case objヘッダー.学校区分
                         Case 1              ''教職員
-                            stre献立区分 = " AND SIMTAIKB <> 2 "
+                            str対象区分条件 = " AND SIMTAIKB <> 2 "
                         Case 2              ''県職員
-                            stre献立区分 = " AND SIMTAIKB = 4 "
+                            str対象区分条件 = " AND SIMTAIKB = 4 "
                     End Select
                 End If
 
                 If strSIMSCODE = "0000000" Then
                     ' This standalone food's own rows across groups.
-                    dvView.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE = '0000000' And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 " & stre献立区分
+                    dvView.RowFilter = "SIMRCODE = " & intSIMRCODE & " AND SIMSCODE = '0000000' And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 " & str対象区分条件
                 Else
-                    dvView.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = 0 And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 " & stre献立区分
+                    dvView.RowFilter = "SIMSCODE = '" & strSIMSCODE & "' AND SIMRCODE = 0 And 食品順 = " & int食品順 & " AND SIYORYO1 <> 0 " & str対象区分条件
                 End If
                 dvView.Sort = "SIMTAIKB ASC"
                 dtResult = dvView.ToTable(True, "SIYORYO1")
@@ -1370,18 +1370,18 @@ Public Class SKYM170_EC0
 
             If intTAIKB = 2 Then            ''学校とは給食単位(学校だけ)
                 ''麦飯/
-                If int牛乳除去 <> 0 And objヘッダー.パターン区分 = 0 Then
+                If intSIMGNBKB <> 0 And objヘッダー.パターン区分 = 0 Then
                     ''****************************************************
                     ''パターン2（献立はデータ上は全学校同じであるから、学校を消去しながら出力する（数の配分する））
                     ''****************************************************
                     If decK数 = ItsAppBase.SysValope.ObjToDec(drRow("KYOKOSUU3")) And decG数 = (ItsAppBase.SysValope.ObjToDec(drRow("KYOKOSUU3"))) * ItsAppBase.SysValope.ObjToDec(drRow("KYOKIKSU3")) Then
-                        Sub_Set_食品詳細_学年別供給(objヘッダー, int対象人数_Add, int明細位置, drRow, obj明細, int刻印, obj明細計)
+                        Sub_Set_食品詳細_学年別供給(objヘッダー, int対象人数_Add, int明細位置, drRow, obj明細, intKYOKEITAI, obj明細計)
                     End If
                 Else
                     '' 一般の献立（２行）
                     str単位1 = ItsAppBase.SysValope.ObjToStr(drRow("TANI1"))
                     decSIYORYO1 = ItsAppBase.SysValope.ObjToDec(drRow("SIYORYO1"))
-                    dec正味重量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
+                    dec総使用量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
                     dec総金額 = System.Math.Round(dec予定 * int対象人数_Add, MidpointRounding.AwayFromZero)
 
                     If decG数 <> 0 Then                 '2015Add
@@ -1391,7 +1391,7 @@ Public Class SKYM170_EC0
 
                     obj明細(int開始列 + 2, int明細位置) = "'" & decSIYORYO1.ToString("##0.00; ; ; ")
                     obj明細(int開始列 + 3, int明細位置) = "'" & dec予定.ToString("#,0.00; ; ; ")
-                    obj明細(int開始列 + 4, int明細位置) = dec正味重量.ToString("##0.00; ; ; ")
+                    obj明細(int開始列 + 4, int明細位置) = dec総使用量.ToString("##0.00; ; ; ")
                     obj明細(int開始列 + 5, int明細位置) = dec総金額.ToString("#,##0; ; ; ")
                 End If
             Else                            ''学校とは給食単位(学校だけ)以外(全校と(市職員県職員同じ）)
@@ -1405,7 +1405,7 @@ Public Class SKYM170_EC0
                 End If
 
                 str単位1 = ItsAppBase.SysValope.ObjToStr(drRow("TANI1"))
-                dec正味重量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
+                dec総使用量 = ItsAppBase.SysValope.ObjToDec(System.Math.Truncate((decK数 * int対象人数_Add) + 0.99))    '総消化吸収
                 dec総金額 = System.Math.Round(dec予定 * int対象人数_Add, MidpointRounding.AwayFromZero)
 
 
@@ -1416,13 +1416,13 @@ Public Class SKYM170_EC0
 
                 obj明細(int開始列 + 2, int明細位置) = "'" & decSIYORYO1.ToString("##0.00; ; ; ")
                 obj明細(int開始列 + 3, int明細位置) = "'" & dec予定.ToString("#,0.00; ; ; ")
-                obj明細(int開始列 + 4, int明細位置) = dec正味重量.ToString("##0.00; ; ; ")
+                obj明細(int開始列 + 4, int明細位置) = dec総使用量.ToString("##0.00; ; ; ")
                 obj明細(int開始列 + 5, int明細位置) = dec総金額.ToString("#,##0; ; ; ")
             End If
         Else
             str単位1 = ItsAppBase.SysValope.ObjToStr(drRow("TANI2"))
             decSIYORYO1 = ItsAppBase.SysValope.ObjToDec(drRow("SIYORYO2"))                                                    '2014066追加
-            dec正味重量 = ItsAppBase.SysValope.ObjToDec((decSIYORYO1 * int対象人数_Add) * 0.001)                  '総消化吸収             '2014066追加
+            dec総使用量 = ItsAppBase.SysValope.ObjToDec((decSIYORYO1 * int対象人数_Add) * 0.001)                  '総消化吸収             '2014066追加
             dec総金額 = System.Math.Round(dec予定 * int対象人数_Add, MidpointRounding.AwayFromZero)
 
             If decG数 <> 0 Then                 '2015Add
@@ -1441,7 +1441,7 @@ Public Class SKYM170_EC0
                 End If
             End If
             obj明細(int開始列 + 3, int明細位置) = "'" & dec予定.ToString("#,0.00; ; ; ")
-            obj明細(int開始列 + 4, int明細位置) = dec正味重量.ToString("##0.00; ; ; ")
+            obj明細(int開始列 + 4, int明細位置) = dec総使用量.ToString("##0.00; ; ; ")
             obj明細(int開始列 + 5, int明細位置) = dec総金額.ToString("#,##0; ; ; ")
         End If
         ''******************************************************************************************************************
@@ -1453,8 +1453,8 @@ Public Class SKYM170_EC0
         ''******************************************************************************************************************
         If PblnKYOKYU = True And intTAIKB = 2 Then
         Else
-            dec総使用量 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 2)) : obj明細計(0, int開始列計 + 2) = dec総使用量 + decSIYORYO1
-            dec予定量 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 3)) : obj明細計(0, int開始列計 + 3) = dec予定量 + dec予定
+            dec使用量計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 2)) : obj明細計(0, int開始列計 + 2) = dec使用量計 + decSIYORYO1
+            dec予定計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 3)) : obj明細計(0, int開始列計 + 3) = dec予定計 + dec予定
             dec総金額計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int開始列計 + 5)) : obj明細計(0, int開始列計 + 5) = dec総金額計 + dec総金額
         End If
     End Sub
@@ -1470,12 +1470,12 @@ Public Class SKYM170_EC0
         Dim int列_開始 As Integer = 12                                  '1食数(予定)
         Dim int列_総 As Integer = 11                                    '1食数(計)を累計する場所
 
-        Dim decSOUYOUKBN As Decimal = 0.0
+        Dim dec総金額計 As Decimal = 0.0
         Dim objNinzu() As Object
         Select Case intKEITAI
             Case 1
                 intWK学級数 = 6
-                Pint数2 = 6
+                Pint学級数_2 = 6
                 ReDim objNinzu(intWK学級数 - 1)
                 objNinzu(0) = objヘッダー.学年人数1
                 objNinzu(1) = objヘッダー.学年人数2
@@ -1492,7 +1492,7 @@ Public Class SKYM170_EC0
 
             Case 2
                 intWK学級数 = 3
-                Pint数2 = 3
+                Pint学級数_2 = 3
                 ReDim objNinzu(intWK学級数 - 1)
 
                 objNinzu(0) = objヘッダー.学年人数1 + objヘッダー.学年人数2
@@ -1504,7 +1504,7 @@ Public Class SKYM170_EC0
                 End If
             Case 3
                 intWK学級数 = 2
-                Pint数2 = 2
+                Pint学級数_2 = 2
                 ReDim objNinzu(intWK学級数 - 1)
                 objNinzu(0) = objヘッダー.学年人数1 + objヘッダー.学年人数2 + objヘッダー.学年人数3
                 If objヘッダー.職員区分 = 0 Then
@@ -1517,15 +1517,15 @@ Public Class SKYM170_EC0
         For iR As Integer = 0 To intWK学級数 - 1
             Dim decG数 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("SIMGSUU"))
             Dim int正味 As Integer = ItsAppBase.SysValope.ObjToInt(drFOD("SIMNETKB"))
-            Dim dec100g As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("FODSEIBN23"))
-            Dim int機関 As Integer = ItsAppBase.SysValope.ObjToInt(drFOD("SIMKIKAK"))
+            Dim decFODSEIBN23 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("FODSEIBN23"))
+            Dim intSIMKIKAK As Integer = ItsAppBase.SysValope.ObjToInt(drFOD("SIMKIKAK"))
             ' Column suffix is iR × KEITAI + 1. KEITAI 1 gives 1-6, KEITAI 2 gives 1, 3, 5, and
             ' KEITAI 3 gives 1, 4.
             Dim decK数 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KYOKOSUU" & CStr((iR + 1) * intKEITAI - (intKEITAI - 1))))
-            Dim deckiki As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KYOKIKSU" & CStr((iR + 1) * intKEITAI - (intKEITAI - 1))))
+            Dim decKYOKIKSU As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KYOKIKSU" & CStr((iR + 1) * intKEITAI - (intKEITAI - 1))))
 
-            Dim int数 As Decimal
-            int数 = ItsAppBase.SysValope.ObjToDec(objNinzu(iR))
+            Dim dec人数 As Decimal
+            dec人数 = ItsAppBase.SysValope.ObjToDec(objNinzu(iR))
 
             Dim dec単価 As Decimal = Fnc_Get_単価_学年別供給内訳(intNINZU, intKEITAI, iR, drFOD, decG数)         '単価
 
@@ -1534,37 +1534,37 @@ Public Class SKYM170_EC0
             Dim dec使用量 As Decimal = 0.0
             Dim dec総金額 As Decimal = 0.0
 
-            If int機関 = 0 Then
+            If intSIMKIKAK = 0 Then
                 ' Yield adjustment is G × headcount × 100 / (100 − FODSEIBN23); 0 and 100 take the
                 ' other formula, and 100 would divide by zero. Example: 50 g, 100 people and 20
                 ' give 6250. The other formula is KYOKIKSUn × SDKNINZU1n, with the suffix
                 ' appended, e.g. SDKNINZU13.
-                If dec100g <> 0 And dec100g <> 100 Then
-                    dec使用量 = ((decG数 * int数) * 100) / (100 - dec100g)
+                If decFODSEIBN23 <> 0 And decFODSEIBN23 <> 100 Then
+                    dec使用量 = ((decG数 * dec人数) * 100) / (100 - decFODSEIBN23)
                 Else
-                    dec使用量 = (deckiki * ItsAppBase.SysValope.ObjToDec(drFOD("SDKNINZU1" & CStr((iR + 1) * intKEITAI - (intKEITAI - 1)))))
+                    dec使用量 = (decKYOKIKSU * ItsAppBase.SysValope.ObjToDec(drFOD("SDKNINZU1" & CStr((iR + 1) * intKEITAI - (intKEITAI - 1)))))
                 End If
             Else
                 ' Same round-up as the dish rows: fractions under 0.01 are dropped.
-                dec使用量 = Math.Truncate(ItsAppBase.SysValope.ObjToDec((decK数 * int数) + 0.99))
+                dec使用量 = Math.Truncate(ItsAppBase.SysValope.ObjToDec((decK数 * dec人数) + 0.99))
             End If
-            dec総金額 = System.Math.Round(dec単価 * int数, MidpointRounding.AwayFromZero)
+            dec総金額 = System.Math.Round(dec単価 * dec人数, MidpointRounding.AwayFromZero)
 
             '対象学級使用量は食数詳細（シート列「１食使用料(計)」)に入れる。
             '      対象人数1 = 0.5　　対象人数2 = 0.5　　対象人数3 = 1　と、対象人数1の始めのみに
             '      対象学級使用量が出力されていたのを対象人数2の位置に出力する。
 
             Dim int明細位置2 As Integer = int明細位置
-            Dim flg_Dmey As Boolean = False
+            Dim flg_行共有 As Boolean = False
             ' A band with the same amount as group 1 shares group 1's row. Band rows and amounts
             ' are kept for groups 3 and 4 to reuse.
-            If Pdec使用量_1 = deckiki Then
-                flg_Dmey = True
+            If Pdec使用量_1 = decKYOKIKSU Then
+                flg_行共有 = True
                 int明細位置2 = Pint明細_1
             End If
 
             Pint明細_2(iR) = int明細位置2
-            Pdec使用量_2(iR) = deckiki
+            Pdec使用量_2(iR) = decKYOKIKSU
 
 
             Dim intSIMRCODE As Integer = 0
@@ -1587,16 +1587,16 @@ Public Class SKYM170_EC0
                 obj明細(int列_開始 + 1, int明細位置2) = str単位2
             End If
 
-            obj明細(int列_開始 + 2, int明細位置2) = "'" & deckiki.ToString("##0.00; ; ; ")
+            obj明細(int列_開始 + 2, int明細位置2) = "'" & decKYOKIKSU.ToString("##0.00; ; ; ")
             obj明細(int列_開始 + 3, int明細位置2) = "'" & dec単価.ToString("#,0.00; ; ; ")
             obj明細(int列_開始 + 4, int明細位置2) = dec使用量.ToString("##0.00; ; ; ")
             obj明細(int列_開始 + 5, int明細位置2) = dec総金額.ToString("#,##0; ; ; ")
             ' Only the amount goes into the footer, under group 2.
-            decSOUYOUKBN = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int列_総))
-            obj明細計(0, int列_総) = decSOUYOUKBN + dec総金額
+            dec総金額計 = ItsAppBase.SysValope.ObjToDec(obj明細計(0, int列_総))
+            obj明細計(0, int列_総) = dec総金額計 + dec総金額
             ' No new row is opened after the last band or when the band shares group 1's row.
             If Not (iR = intWK学級数 - 1) Then      ''最後の行では改行しない
-                If flg_Dmey = False Then
+                If flg_行共有 = False Then
                     int明細位置 += 1
                     ReDim Preserve obj明細(30, int明細位置)     '3330Add
                 End If
@@ -1615,8 +1615,8 @@ Public Class SKYM170_EC0
         ' on Pdec税率, which Export sets.
         Dim str価格区分 As String = ItsAppBase.SysValope.ObjToStr(drFOD("KIKKBN1" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
         Dim int消費税区分 As Integer = ItsAppBase.SysValope.ObjToInt(drFOD("KIKSZEIKBN" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
-        Dim decG数 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KIKSURYO" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
-        Dim decKikanTanka As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KIKTANKA" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
+        Dim decKIKSURYO As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KIKSURYO" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
+        Dim decKIKTANKA As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KIKTANKA" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
         Dim decKYOKOSUU As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("KYOKOSUU" & CStr((intR + 1) * intKEITAI - (intKEITAI - 1))))
         Dim dec予定 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("SIMYOTEI"))
 
@@ -1628,16 +1628,16 @@ Public Class SKYM170_EC0
         ' 0.
         If str価格区分 <> "" Then
             If int消費税区分 = 0 Then
-                decRet = ItsAppBase.SysValope.ObjToDec(decKikanTanka * (1 + Pdec税率 * 0.01))
+                decRet = ItsAppBase.SysValope.ObjToDec(decKIKTANKA * (1 + Pdec税率 * 0.01))
 
             Else
-                decRet = ItsAppBase.SysValope.ObjToDec(decKikanTanka * decKYOKOSUU)
+                decRet = ItsAppBase.SysValope.ObjToDec(decKIKTANKA * decKYOKOSUU)
 
             End If
 
         Else
-            If decG数 <> 0 Then
-                decRet = ((decG数 * dec予定) / decGSUU) * decKYOKOSUU
+            If decKIKSURYO <> 0 Then
+                decRet = ((decKIKSURYO * dec予定) / decGSUU) * decKYOKOSUU
             Else
                 decRet = 0
             End If
@@ -1667,25 +1667,25 @@ Public Class SKYM170_EC0
             Next
 
             'dtCols 行項目数
-            Dim intTotalCols As Integer
+            Dim intTotalRows As Integer
             Dim intPages As Integer
             Dim intFODCmn As Integer
 
             intPages = 0
-            intTotalCols = obj明細3.GetLength(0)
+            intTotalRows = obj明細3.GetLength(0)
             ' Rows per page are capped at PintEiyousoSu. Example: 85 detail rows give 3 pages of
             ' 39, 39 and 7 rows.
-            intPages = CInt(Math.Ceiling(CDec(intTotalCols) / PintEiyousoSu))
+            intPages = CInt(Math.Ceiling(CDec(intTotalRows) / PintEiyousoSu))
 
             intFODCmn = 0
             For rw1 As Integer = 0 To intPages - 1  '1-1=0で実行しないことに気をつけて！
                 Dim intRW As Integer = 0
                 Dim intColmn As Integer = obj明細3.GetLength(1) - 1
-                If intTotalCols <= PintEiyousoSu Then
-                    intRW = intTotalCols
+                If intTotalRows <= PintEiyousoSu Then
+                    intRW = intTotalRows
                 Else
-                    If (intTotalCols - (rw1 * PintEiyousoSu)) <= PintEiyousoSu Then
-                        intRW = (intTotalCols - (rw1 * PintEiyousoSu))
+                    If (intTotalRows - (rw1 * PintEiyousoSu)) <= PintEiyousoSu Then
+                        intRW = (intTotalRows - (rw1 * PintEiyousoSu))
                     Else
                         intRW = PintEiyousoSu
                     End If
@@ -1701,24 +1701,24 @@ Public Class SKYM170_EC0
                         obj明細4(i, j) = obj明細3(i + rw1 * PintEiyousoSu, j)
                     Next
 
-                    Dim sfod As String
-                    Dim sfod1 As String
-                    Dim sfod2 As String
-                    Dim sfod3 As String
+                    Dim str単位_1 As String
+                    Dim str単位_2 As String
+                    Dim str単位_3 As String
+                    Dim str単位_4 As String
                     ' Indexes 7, 13, 19 and 25 are the unit columns of the group blocks that start
                     ' at 6, 12, 18 and 24. Column AF shows the first unit found in group order.
-                    sfod = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 7)).Trim
-                    sfod1 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 13)).Trim
-                    sfod2 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 19)).Trim
-                    sfod3 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 25)).Trim
-                    If sfod <> "" Then
-                        obj明細2(i, 0) = sfod
-                    ElseIf sfod1 <> "" Then
-                        obj明細2(i, 0) = sfod1
-                    ElseIf sfod2 <> "" Then
-                        obj明細2(i, 0) = sfod2
-                    ElseIf sfod3 <> "" Then
-                        obj明細2(i, 0) = sfod3
+                    str単位_1 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 7)).Trim
+                    str単位_2 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 13)).Trim
+                    str単位_3 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 19)).Trim
+                    str単位_4 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 25)).Trim
+                    If str単位_1 <> "" Then
+                        obj明細2(i, 0) = str単位_1
+                    ElseIf str単位_2 <> "" Then
+                        obj明細2(i, 0) = str単位_2
+                    ElseIf str単位_3 <> "" Then
+                        obj明細2(i, 0) = str単位_3
+                    ElseIf str単位_4 <> "" Then
+                        obj明細2(i, 0) = str単位_4
                     End If
 
                 Next
@@ -1794,9 +1794,9 @@ Public Class SKYM170_EC0
 
     End Sub
     Private Sub Sub_Set_数量(ByRef objヘッダー As clsヘッダー, ByVal objRow As DataRow)
-        Dim dtm今日の日付 As Date
-        If ItsAppBase.SysValope.ObjTryToDate(objRow("SIMYMD"), dtm今日の日付) <> ItsAppBase.SysConst.Returns.Success Then
-            dtm今日の日付 = CdtmErr_日付
+        Dim dtmSIMYMD As Date
+        If ItsAppBase.SysValope.ObjTryToDate(objRow("SIMYMD"), dtmSIMYMD) <> ItsAppBase.SysConst.Returns.Success Then
+            dtmSIMYMD = CdtmErr_日付
         End If
 
         Dim obj As New ItsAppBase.DataAccess(ItsAppBase.DataAccess.DBConnection.SQLServer)
@@ -1805,7 +1805,7 @@ Public Class SKYM170_EC0
             Try
                 obj検索.Item.Clear()
                 obj検索.Add_In("@i試案コード", ItsAppBase.SysValope.ObjToInt(objRow("SDKCODE")))
-                obj検索.Add_In("@i摘要日", dtm今日の日付)
+                obj検索.Add_In("@i摘要日", dtmSIMYMD)
                 obj検索.Add_In("@i献立種類", ItsAppBase.SysValope.ObjToInt(objRow("SIMYOBIKBN1")))
                 obj検索.Add_In("@i献立区分", ItsAppBase.SysValope.ObjToInt(objRow("SIMYOBIKBN2")))
                 obj検索.Add_In("@i学校コード", ItsAppBase.SysValope.ObjToInt(objヘッダー.学校コード))
@@ -1872,13 +1872,13 @@ Public Class SKYM170_EC0
                         Next
                     ElseIf objヘッダー.職員区分 = 1 Then
                         '教員数を職員の人数に加算する
-                        Dim wGakkyu As Integer = 0
+                        Dim int教員数計 As Integer = 0
                         For Each dr As DataRow In dtResult.Rows
                             Select Case ItsAppBase.SysValope.ObjToInt(dr("SDKTAIKB"))
                                 Case 1
                                     objヘッダー.対象人数1 = ItsAppBase.SysValope.ObjToInt(dr("NINZU"))
                                     objヘッダー.対象人数1_牛乳除去 = ItsAppBase.SysValope.ObjToInt(dr("NINZU_JO"))
-                                    wGakkyu += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
+                                    int教員数計 += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
 
                                 Case 2
                                     objヘッダー.対象人数2 = ItsAppBase.SysValope.ObjToInt(dr("NINZU"))
@@ -1890,17 +1890,17 @@ Public Class SKYM170_EC0
                                     objヘッダー.学年人数5 = ItsAppBase.SysValope.ObjToInt(dr("NINZU5"))
                                     objヘッダー.学年人数6 = ItsAppBase.SysValope.ObjToInt(dr("NINZU6"))
                                     objヘッダー.教員数 = ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
-                                    wGakkyu += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
+                                    int教員数計 += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
 
                                 Case 3
                                     objヘッダー.対象人数3 = ItsAppBase.SysValope.ObjToInt(dr("NINZU"))
                                     objヘッダー.対象人数3_牛乳除去 = ItsAppBase.SysValope.ObjToInt(dr("NINZU_JO"))
-                                    wGakkyu += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
+                                    int教員数計 += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
 
                                 Case 4
-                                    wGakkyu += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
-                                    objヘッダー.対象人数4 = ItsAppBase.SysValope.ObjToInt(dr("NINZU")) + wGakkyu
-                                    objヘッダー.対象人数4_牛乳除去 = ItsAppBase.SysValope.ObjToInt(dr("NINZU_JO")) + wGakkyu
+                                    int教員数計 += ItsAppBase.SysValope.ObjToInt(dr("NINZU7"))
+                                    objヘッダー.対象人数4 = ItsAppBase.SysValope.ObjToInt(dr("NINZU")) + int教員数計
+                                    objヘッダー.対象人数4_牛乳除去 = ItsAppBase.SysValope.ObjToInt(dr("NINZU_JO")) + int教員数計
 
                             End Select
                         Next
