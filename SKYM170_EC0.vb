@@ -277,7 +277,6 @@ Public Class SKYM170_EC0
 
                     ' Pdec税率 is read by Fnc_Get_単価_学年別供給内訳.
                     Pdec税率 = objヘッダー.税率
-                    Dim intRowCount As Integer = dttDT.Rows.Count
                     intPage += 1
                     ' Page 0 (rows 1-50) stays untouched as the template that every page is copied
                     ' from. Output starts at page 1 (row 51).
@@ -455,7 +454,6 @@ Public Class SKYM170_EC0
 
     Private Sub Sub_Delete_ページ(ByVal objSheet As Object, ByVal intPage As Integer)
         Dim objROW As Object = Nothing
-        Dim objCell As Object = Nothing
 
         Dim intRowFrom As Integer
         Dim intRowTo As Integer
@@ -468,10 +466,6 @@ Public Class SKYM170_EC0
 
             objROW.delete()
         Finally
-            Try
-                PobjEXCEL.Fnc_Release_Object(objCell, ItsEditFile.Excel.ReleaseCOM.Release)
-            Catch ex As Exception
-            End Try
             Try
                 PobjEXCEL.Fnc_Release_Object(objROW, ItsEditFile.Excel.ReleaseCOM.Release)
             Catch ex As Exception
@@ -861,7 +855,6 @@ Public Class SKYM170_EC0
         Dim strFOD略称 As String = ItsAppBase.SysValope.ObjToStr(dr料理("SIRRYAKUNM"))
         Dim decG数 As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("SIMGSUU"))
         Dim decK数 As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("SIMKOSU"))
-        Dim dec100g As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("FODSEIBN23"))
         Dim dec予定 As Decimal = ItsAppBase.SysValope.ObjToDec(dr料理("SIMYOTEI"))
         Dim intSIMKIKAK As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("SIMKIKAK"))
         Dim intKYOKEITAI As Integer = ItsAppBase.SysValope.ObjToInt(dr料理("KYOKEITAI"))
@@ -1252,7 +1245,6 @@ Public Class SKYM170_EC0
         Dim strFOD略称 As String = ItsAppBase.SysValope.ObjToStr(drRow("SIRRYAKUNM"))
         Dim decG数 As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("SIMGSUU"))
         Dim decK数 As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("SIMKOSU"))
-        Dim dec100g As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("FODSEIBN23"))
         Dim dec予定 As Decimal = ItsAppBase.SysValope.ObjToDec(drRow("SIMYOTEI"))
         Dim intSIMKIKAK As Integer = ItsAppBase.SysValope.ObjToInt(drRow("SIMKIKAK"))
         Dim intKYOKEITAI As Integer = ItsAppBase.SysValope.ObjToInt(drRow("KYOKEITAI"))
@@ -1516,7 +1508,6 @@ Public Class SKYM170_EC0
 
         For iR As Integer = 0 To intWK学級数 - 1
             Dim decG数 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("SIMGSUU"))
-            Dim int正味 As Integer = ItsAppBase.SysValope.ObjToInt(drFOD("SIMNETKB"))
             Dim decFODSEIBN23 As Decimal = ItsAppBase.SysValope.ObjToDec(drFOD("FODSEIBN23"))
             Dim intSIMKIKAK As Integer = ItsAppBase.SysValope.ObjToInt(drFOD("SIMKIKAK"))
             ' Column suffix is iR × KEITAI + 1. KEITAI 1 gives 1-6, KEITAI 2 gives 1, 3, 5, and
@@ -1669,7 +1660,6 @@ Public Class SKYM170_EC0
             'dtCols 行項目数
             Dim intTotalRows As Integer
             Dim intPages As Integer
-            Dim intFODCmn As Integer
 
             intPages = 0
             intTotalRows = obj明細3.GetLength(0)
@@ -1677,7 +1667,6 @@ Public Class SKYM170_EC0
             ' 39, 39 and 7 rows.
             intPages = CInt(Math.Ceiling(CDec(intTotalRows) / PintEiyousoSu))
 
-            intFODCmn = 0
             For rw1 As Integer = 0 To intPages - 1  '1-1=0で実行しないことに気をつけて！
                 Dim intRW As Integer = 0
                 Dim intColmn As Integer = obj明細3.GetLength(1) - 1
@@ -1722,7 +1711,6 @@ Public Class SKYM170_EC0
                     End If
 
                 Next
-                intFODCmn += (intRW + 1)
                 Sub_Set_ヘッダー高(objSheet, intPage)
                 Sub_SetExcel_ヘッダー(objSheet, intPage, objRow, objヘッダー)
                 Dim intR1 As Integer = 0
