@@ -1622,7 +1622,7 @@ Public Class SKYM170_EC0
                 decRet = ItsAppBase.SysValope.ObjToDec(decKIKTANKA * (1 + Pdec税率 * 0.01))
 
             Else
-                decRet = ItsAppBase.SysValope.ObjToDec(decKIKTANKA * decKYOKOSUU)
+                decRet = decKIKTANKA * decKYOKOSUU
 
             End If
 
@@ -1754,23 +1754,23 @@ Public Class SKYM170_EC0
     Private Sub Sub_Set_ヘッダー高(ByVal objSheet As Object, ByVal intページ数 As Integer)
         Dim objRANGE As Object
         Try
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 1)) & ":" & "A" & CStr((intページ数 * 50 + 1))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 1)) & ":" & "A" & CStr((intページ数 * 50 + 1)))
             objRANGE.RowHeight = 8.25
-            objRANGE = objSheet.Range(CStr("A" & CStr(intページ数 * 50 + 2) & ":" & "A" & CStr((intページ数 * 50 + 2))))
+            objRANGE = objSheet.Range("A" & CStr(intページ数 * 50 + 2) & ":" & "A" & CStr((intページ数 * 50 + 2)))
             objRANGE.RowHeight = 24.75
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 3)) & ":" & "A" & CStr((intページ数 * 50 + 3))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 3)) & ":" & "A" & CStr((intページ数 * 50 + 3)))
             objRANGE.RowHeight = 8.25
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 4)) & ":" & "A" & CStr((intページ数 * 50 + 5))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 4)) & ":" & "A" & CStr((intページ数 * 50 + 5)))
             objRANGE.RowHeight = 13.5
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 6)) & ":" & "A" & CStr((intページ数 * 50 + 6))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 6)) & ":" & "A" & CStr((intページ数 * 50 + 6)))
             objRANGE.RowHeight = 9
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 7)) & ":" & "A" & CStr((intページ数 * 50 + 8))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 7)) & ":" & "A" & CStr((intページ数 * 50 + 8)))
             objRANGE.RowHeight = 14.25
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 9)) & ":" & "A" & CStr((intページ数 * 50 + 9))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 9)) & ":" & "A" & CStr((intページ数 * 50 + 9)))
             objRANGE.RowHeight = 12
             ' This range reaches six rows into the next page block; those rows get their own
             ' heights when that page is written.
-            objRANGE = objSheet.Range(CStr("A" & CStr((intページ数 * 50 + 10)) & ":" & "A" & CStr((intページ数 * 50 + 56))))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 10)) & ":" & "A" & CStr((intページ数 * 50 + 56)))
             objRANGE.RowHeight = 12
         Finally
             Try
@@ -1796,9 +1796,9 @@ Public Class SKYM170_EC0
                 obj検索.Add_In("@i摘要日", dtmSIMYMD)
                 obj検索.Add_In("@i献立種類", ItsAppBase.SysValope.ObjToInt(objRow("SIMYOBIKBN1")))
                 obj検索.Add_In("@i献立区分", ItsAppBase.SysValope.ObjToInt(objRow("SIMYOBIKBN2")))
-                obj検索.Add_In("@i学校コード", ItsAppBase.SysValope.ObjToInt(objヘッダー.学校コード))
-                obj検索.Add_In("@iパターン区分", ItsAppBase.SysValope.ObjToInt(objヘッダー.パターン区分))
-                obj検索.Add_In("@i職員区分", ItsAppBase.SysValope.ObjToInt(objヘッダー.職員区分))
+                obj検索.Add_In("@i学校コード", objヘッダー.学校コード)
+                obj検索.Add_In("@iパターン区分", objヘッダー.パターン区分)
+                obj検索.Add_In("@i職員区分", objヘッダー.職員区分)
 
                 Dim dtResult As New DataTable
                 Try
