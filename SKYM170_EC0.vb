@@ -481,10 +481,10 @@ Public Class SKYM170_EC0
 
 
             ''' 献立表名
-            objRANGE = objSheet.Range("A" & CStr(intページ数 * 50 + 4))
+            objRANGE = objSheet.Range("A" & CStr(intページ数 * CintPageRowNum + 4))
             objRANGE.Value = drRow("KONNM1")
 
-            objRANGE = objSheet.Range("A" & CStr(intページ数 * 50 + 5))
+            objRANGE = objSheet.Range("A" & CStr(intページ数 * CintPageRowNum + 5))
             objRANGE.Value = drRow("KONNM2")
 
             ' An unparseable SIMYMD falls back to 1900-01-01. If the era conversion fails, F keeps
@@ -499,48 +499,48 @@ Public Class SKYM170_EC0
             Dim strL As String = String.Empty
 
             If ItsCustom.Calendar.Get和暦情報(dtmSIMYMD, strGengou, strY, lngY, strL) = ItsAppBase.SysConst.Returns.Success Then
-                objRANGE = objSheet.Range("F" & CStr(intページ数 * 50 + 5))
+                objRANGE = objSheet.Range("F" & CStr(intページ数 * CintPageRowNum + 5))
                 objRANGE.Value = strGengou & lngY & "　年　" & dtmSIMYMD.Month & "　月　" & dtmSIMYMD.Day & "　日"
             End If
 
-            objRANGE = objSheet.Range("J" & CStr(intページ数 * 50 + 5))
+            objRANGE = objSheet.Range("J" & CStr(intページ数 * CintPageRowNum + 5))
             objRANGE.Value = drRow("曜日")
 
 
             ''発行日
-            objRANGE = objSheet.Range("Q" & CStr(intページ数 * 50 + 5))
+            objRANGE = objSheet.Range("Q" & CStr(intページ数 * CintPageRowNum + 5))
             ' The issue date is the day of printing, not the menu date.
             objRANGE.Value = Date.Today.ToString("yyyy.MM.dd")
 
             ' 学校名
-            objRANGE = objSheet.Range("S" & CStr(intページ数 * 50 + 4))
+            objRANGE = objSheet.Range("S" & CStr(intページ数 * CintPageRowNum + 4))
             objRANGE.Value = objヘッダー.印刷学校名
-            objRANGE = objSheet.Range("S" & CStr(intページ数 * 50 + 5))
+            objRANGE = objSheet.Range("S" & CStr(intページ数 * CintPageRowNum + 5))
             objRANGE.Value = objヘッダー.印刷ｾﾝﾀｰ名
 
             ' 献立区分
-            objRANGE = objSheet.Range("K" & CStr(intページ数 * 50 + 5))
+            objRANGE = objSheet.Range("K" & CStr(intページ数 * CintPageRowNum + 5))
             objRANGE.Value = drRow("KONKBNM")
 
             ' 対象名 人数
-            objRANGE = objSheet.Range("G" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("G" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象名1
-            objRANGE = objSheet.Range("K" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("K" & CStr(intページ数 * CintPageRowNum + 7))
             ' Format "####" prints a zero headcount as an empty cell.
             objRANGE.Value = objヘッダー.対象人数1.ToString("####")
-            objRANGE = objSheet.Range("M" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("M" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象名2
-            objRANGE = objSheet.Range("Q" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("Q" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象人数2.ToString("####")
-            objRANGE = objSheet.Range("S" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("S" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象名3
-            objRANGE = objSheet.Range("W" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("W" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象人数3.ToString("####")
-            objRANGE = objSheet.Range("Y" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("Y" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象名4
-            objRANGE = objSheet.Range("AC" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("AC" & CStr(intページ数 * CintPageRowNum + 7))
             objRANGE.Value = objヘッダー.対象人数4.ToString("####")
-            objRANGE = objSheet.Range("AF" & CStr(intページ数 * 50 + 7))
+            objRANGE = objSheet.Range("AF" & CStr(intページ数 * CintPageRowNum + 7))
             ' Unlike the group counts, the total always prints, e.g. "0人分".
             objRANGE.Value = objヘッダー.人数合計.ToString("#,##0") & "人分"
 
@@ -561,7 +561,7 @@ Public Class SKYM170_EC0
         Try
             Dim intRow As Integer = 0
             ' The footer is the last row of the page block, 50p+50.
-            intRow = CintPageRowNum * intPage + 50
+            intRow = CintPageRowNum * intPage + CintMeisaiFootRow
 
             ' In each group block, +2 becomes text with a leading apostrophe, and +3 and +5 become
             ' formatted strings; zero and negative values come out blank. The array is changed in
@@ -1754,23 +1754,23 @@ Public Class SKYM170_EC0
     Private Sub Sub_Set_ヘッダー高(ByVal objSheet As Object, ByVal intページ数 As Integer)
         Dim objRANGE As Object
         Try
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 1)) & ":" & "A" & CStr((intページ数 * 50 + 1)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 1)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 1)))
             objRANGE.RowHeight = 8.25
-            objRANGE = objSheet.Range("A" & CStr(intページ数 * 50 + 2) & ":" & "A" & CStr((intページ数 * 50 + 2)))
+            objRANGE = objSheet.Range("A" & CStr(intページ数 * CintPageRowNum + 2) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 2)))
             objRANGE.RowHeight = 24.75
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 3)) & ":" & "A" & CStr((intページ数 * 50 + 3)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 3)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 3)))
             objRANGE.RowHeight = 8.25
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 4)) & ":" & "A" & CStr((intページ数 * 50 + 5)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 4)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 5)))
             objRANGE.RowHeight = 13.5
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 6)) & ":" & "A" & CStr((intページ数 * 50 + 6)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 6)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 6)))
             objRANGE.RowHeight = 9
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 7)) & ":" & "A" & CStr((intページ数 * 50 + 8)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 7)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 8)))
             objRANGE.RowHeight = 14.25
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 9)) & ":" & "A" & CStr((intページ数 * 50 + 9)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 9)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 9)))
             objRANGE.RowHeight = 12
             ' This range reaches six rows into the next page block; those rows get their own
             ' heights when that page is written.
-            objRANGE = objSheet.Range("A" & CStr((intページ数 * 50 + 10)) & ":" & "A" & CStr((intページ数 * 50 + 56)))
+            objRANGE = objSheet.Range("A" & CStr((intページ数 * CintPageRowNum + 10)) & ":" & "A" & CStr((intページ数 * CintPageRowNum + 56)))
             objRANGE.RowHeight = 12
         Finally
             Try
