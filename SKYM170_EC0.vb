@@ -10,13 +10,13 @@ Public Class SKYM170_EC0
     ''----------------------------------------------------------------------------------------
     Private Const CintPageRowNum As Integer = 50            ' 帳票 1ページの行数
     ''' <summary>
-    ''' Detail data starts two rows below this (row 11). With PintEiyousoSu at 39 it ends at row 49,
+    ''' Detail data starts two rows below this (row 11). With CintMeisaiRowNum at 39 it ends at row 49,
     ''' just above the footer row.
     ''' </summary>
     Private Const CintMeisaiTopRow As Integer = 9           ' 帳票 明細開始行　←　行数が異なる場合は、注意が必要
     Private Const CintKONMeisaiRowSu As Integer = 7         ' 帳票 コード、名称の行数
     Private Const CintMeisaiFootRow As Integer = 50         ' 帳票 明細フッター行
-    Private Const CintMeisaiRowNum As Integer = 39          ' 帳票 1ページあたりの英養素配置開始行
+    Private Const CintMeisaiRowNum As Integer = 39          ' 帳票 1ページあたりの明細行数
 
     '' 保存用
     Public Const PstrShok90 As String = "90"
@@ -165,7 +165,6 @@ Public Class SKYM170_EC0
 
     Public Const PintKenky999 As Integer = 999         '県 999
     Public Const PintHoknjo999 As Integer = 999        '保管所 999
-    Public Const PintEiyousoSu As Integer = 39         '帳票  英養素印字数
 
     Public Sub New()
         Initialize()
@@ -1663,20 +1662,20 @@ Public Class SKYM170_EC0
 
             intPages = 0
             intTotalRows = obj明細3.GetLength(0)
-            ' Rows per page are capped at PintEiyousoSu. Example: 85 detail rows give 3 pages of
+            ' Rows per page are capped at CintMeisaiRowNum. Example: 85 detail rows give 3 pages of
             ' 39, 39 and 7 rows.
-            intPages = CInt(Math.Ceiling(CDec(intTotalRows) / PintEiyousoSu))
+            intPages = CInt(Math.Ceiling(CDec(intTotalRows) / CintMeisaiRowNum))
 
             For rw1 As Integer = 0 To intPages - 1  '1-1=0で実行しないことに気をつけて！
                 Dim intRW As Integer = 0
                 Dim intColmn As Integer = obj明細3.GetLength(1) - 1
-                If intTotalRows <= PintEiyousoSu Then
+                If intTotalRows <= CintMeisaiRowNum Then
                     intRW = intTotalRows
                 Else
-                    If (intTotalRows - (rw1 * PintEiyousoSu)) <= PintEiyousoSu Then
-                        intRW = (intTotalRows - (rw1 * PintEiyousoSu))
+                    If (intTotalRows - (rw1 * CintMeisaiRowNum)) <= CintMeisaiRowNum Then
+                        intRW = (intTotalRows - (rw1 * CintMeisaiRowNum))
                     Else
-                        intRW = PintEiyousoSu
+                        intRW = CintMeisaiRowNum
                     End If
                 End If
 
@@ -1687,7 +1686,7 @@ Public Class SKYM170_EC0
 
                 For i As Integer = 0 To intRW
                     For j As Integer = 0 To obj明細3.GetLength(1) - 1
-                        obj明細4(i, j) = obj明細3(i + rw1 * PintEiyousoSu, j)
+                        obj明細4(i, j) = obj明細3(i + rw1 * CintMeisaiRowNum, j)
                     Next
 
                     Dim str単位_1 As String
@@ -1696,10 +1695,10 @@ Public Class SKYM170_EC0
                     Dim str単位_4 As String
                     ' Indexes 7, 13, 19 and 25 are the unit columns of the group blocks that start
                     ' at 6, 12, 18 and 24. Column AF shows the first unit found in group order.
-                    str単位_1 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 7)).Trim
-                    str単位_2 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 13)).Trim
-                    str単位_3 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 19)).Trim
-                    str単位_4 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * PintEiyousoSu), 25)).Trim
+                    str単位_1 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * CintMeisaiRowNum), 7)).Trim
+                    str単位_2 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * CintMeisaiRowNum), 13)).Trim
+                    str単位_3 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * CintMeisaiRowNum), 19)).Trim
+                    str単位_4 = ItsAppBase.SysValope.ObjToStr(obj明細3(i + (rw1 * CintMeisaiRowNum), 25)).Trim
                     If str単位_1 <> "" Then
                         obj明細2(i, 0) = str単位_1
                     ElseIf str単位_2 <> "" Then
