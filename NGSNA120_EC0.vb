@@ -133,8 +133,7 @@ Public Class NGSNA120_EC0
         Try
             strOrgExcelName = System.IO.Path.Combine(Common.FilePath, Common.v8ExcelOrgName)
             strExcelName = System.IO.Path.Combine(Common.KONPath, Common.v8ExcelName)
-            ' This is Nothing when no Excel application is registered. Fnc_CHK_ExcelFile reports
-            ' that case before any COM object is created.
+            ' CreateObject throws when Excel is not registered; the outer Catch handles it.
             Dim typClassType As Type = CreateObject("Excel.Application").GetType()
 
             If PobjEXCEL.StartUp() <> SysConst.Returns.RTN_NORMAL Then

@@ -107,9 +107,8 @@ Public Class NGSNA130_EC0
             strExcelName = IO.Path.Combine(KONPath, v8ExcelName)
 
             Dim strClassName As String = "Excel.Application"
-            ' GetTypeFromProgID returns Nothing when Excel is not registered; Fnc_CHK_ExcelFile
-            ' reports that case. Its Returns result is tested as a Boolean, so any nonzero value
-            ' aborts.
+            ' CreateObject throws when Excel is not registered; the outer Catch handles it.
+            ' Fnc_CHK_ExcelFile's Returns result is tested as a Boolean, so any nonzero value aborts.
             Dim clsType As Type = CreateObject(strClassName).GetType()
 
             ' StartUp returning True is treated as failure.

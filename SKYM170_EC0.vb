@@ -215,7 +215,7 @@ Public Class SKYM170_EC0
         Try
             strFile_Moto = System.IO.Path.Combine(ItsAppBase.Common.FilePath, ItsAppBase.Common.v8ExcelOrgName)
             strFile = System.IO.Path.Combine(ItsAppBase.Common.KONPath, ItsAppBase.Common.v8ExcelName)
-            ' Returns Nothing when Excel is not registered; Fnc_CHK_ExcelFile rejects that.
+            ' CreateObject throws when Excel is not registered; the outer Catch handles it.
             typClassType = CreateObject("Excel.Application").GetType()                              'OFFICE EXCELがインストール済かを調べる
 
             ''' 初期処理
